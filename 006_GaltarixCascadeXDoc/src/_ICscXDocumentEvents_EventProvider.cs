@@ -1061,7 +1061,7 @@ namespace Galtarix.Cascade.XDoc
         }
         public void Dispose()
         {
-            Finalize();
+            //Finalize();
             // SuppressFinalize comes after Finalize, so if Finalize throws, the object is still
             // queued for finalization.
             GC.SuppressFinalize(this);

@@ -402,7 +402,7 @@ namespace Galtarix.Memphis.FR
 		//------------------------------------------------------------------------
 		public void Dispose()
 		{
-			Finalize();
+			//Finalize();
 			System.GC.SuppressFinalize(this);
 		}
 	}

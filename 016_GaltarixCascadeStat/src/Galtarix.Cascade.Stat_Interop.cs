@@ -1174,7 +1174,7 @@ namespace Galtarix.Cascade.Stat {
 		}
 		
 		public void Dispose() {
-			this.Finalize();
+			//this.Finalize();
 			System.GC.SuppressFinalize(this);
 		}
 	}
