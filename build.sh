@@ -10,6 +10,10 @@ trap 'rm -rf "$registry"' EXIT
 export MONO_REGISTRY_PATH="$registry/machine" MONO_IOMAP=all
 cd bin
 status=0
-HOME="$registry" xvfb-run -a mono "$runner" Galtarix.Tests.CS.dll Galtarix.Tests.VB.dll -noshadow -parallel none | tee "$registry/out.txt" || status=$?
-awk '/GRAND TOTAL:/ { print "tests: " $3 - $4 - $5 - $6 " passed, " $4 + $5 " failed, " $6 " skipped" }' "$registry/out.txt"
+# One runner process an assembly: Mono does not survive some test assemblies side by side in one process.
+for tests in Galtarix.Tests.CS.dll Galtarix.Tests.VB.dll; do
+  HOME="$registry" xvfb-run -a mono "$runner" "$tests" -noshadow -parallel none | tee -a "$registry/out.txt" || status=1
+done
+awk '/Total:/ { for (i = 1; i <= NF; i++) { if ($i == "Total:") t += $(i+1); if ($i == "Errors:" || $i == "Failed:") f += $(i+1); if ($i == "Skipped:") k += $(i+1) } }
+  END { print "tests: " t - f - k " passed, " f + 0 " failed, " k + 0 " skipped" }' "$registry/out.txt"
 exit $status

@@ -6,12 +6,18 @@ name="$1"; shift
 export MONO_IOMAP=all
 if [ -d "$root/registry" ]; then
   export MONO_REGISTRY_PATH="$root/bin/registry"
-  [ -d "$MONO_REGISTRY_PATH" ] || cp -r "$root/registry" "$MONO_REGISTRY_PATH"
+  [ -d "$MONO_REGISTRY_PATH" ] || { cp -r "$root/registry" "$MONO_REGISTRY_PATH"
+    grep -rl @CAPTURE@ "$MONO_REGISTRY_PATH" | xargs -d '\n' sed -i "s|@CAPTURE@|$root/bin/capture|g"; }
 fi
+# The capture installation that the seed points at: programs, server and local folders of the capture host stand-in.
+mkdir -p "$root/bin/capture/Bin" "$root/bin/capture/Server/Config" "$root/bin/capture/Local"
+[ -f "$root/bin/AscentCapture.dll" ] && cp "$root/bin/AscentCapture.dll" "$root/bin/capture/Bin/ACLicClnt.dll"
 case "$name" in
   PatchInstaller) exe=PatchInstaller.exe; window=no ;;
+  ServerScheduler) exe=Galtarix.Server.SchedulerService.exe; window=no; service=yes ;;
   *) echo "unknown program: $name" >&2; exit 2 ;;
 esac
 run=(mono "$root/bin/$exe")
+[ "${service:-no}" = yes ] && run=(mono-service --no-daemon "$root/bin/$exe")
 [ "$window" = yes ] && [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a "${run[@]}")
 exec "${run[@]}" "$@"

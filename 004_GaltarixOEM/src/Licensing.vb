@@ -8,6 +8,12 @@ Public Class Licensing
         RecSearchLic
         PageRecogLic
         ZoneRecogLic
+        licIMAddOn = ImageLic
+        licPrj = ProjectLic
+        licXDoc = XDocLic
+        licOCR = FRLic
+        licPageReco = PageRecogLic
+        licPageLayoutReco = ZoneRecogLic
     End Enum
 
     Enum eApplicationType
@@ -374,7 +380,7 @@ Public Class Licensing
         IsExpired = bExpired
     End Function
 
-    Public Sub SetLicense(ByVal LD As clsLicenceData, ByVal Name As String, ByVal Company As String)
+    Public Sub SetLicense(ByVal LD As clsLicenceData50, Optional ByVal Name As String = "", Optional ByVal Company As String = "")
         Dim sExpDate As String
         Dim LicType As Integer
 

@@ -51,6 +51,13 @@ Public Class OEMInfo 'global OEM class factory
         Return m_oLicense.Exists()
     End Function
 
+    ''' <summary>
+    ''' The licence files lie in the resources folder.
+    ''' </summary>
+    Public Function InitServerResources(ByVal sPath As String) As IOEM_Server
+        Return InitServerResources(sPath, sPath)
+    End Function
+
     Public Function InitServerResources(ByVal sResourcesPath As String, ByVal sLicensePath As String) As IOEM_Server
         Dim oUI As IOEM_Server
 
@@ -119,6 +126,13 @@ Public Class OEMInfo 'global OEM class factory
 
         oUI.License = m_oLicense
         Return oUI
+    End Function
+
+    ''' <summary>
+    ''' The licence files lie in the resources folder.
+    ''' </summary>
+    Public Function InitProjectBuilderResources(ByVal sPath As String) As IOEM_ProjectBuilder
+        Return InitProjectBuilderResources(sPath, sPath)
     End Function
 
     Public Function InitProjectBuilderResources(ByVal sResourcesPath As String, ByVal sLicensePath As String) As IOEM_ProjectBuilder

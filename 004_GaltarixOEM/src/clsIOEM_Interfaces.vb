@@ -36,6 +36,16 @@ Public Interface IOEM_ProjectBuilder
     ReadOnly Property SupportInvoiceEdition() As Boolean
     Sub ShowAbout(ByVal pOwner As System.Windows.Forms.Form, ByVal sVersion As String)
     ReadOnly Property SystemBasePath() As String
+    ReadOnly Property Hardware() As HardwareType
+    ReadOnly Property RuntimeModuleServerInst1() As String
+    ReadOnly Property RuntimeModuleServerInst2() As String
+    ReadOnly Property RuntimeModuleDocumentReview() As String
+    ReadOnly Property RuntimeModuleValidation() As String
+    ''' <summary>
+    ''' A format with {0} for the number of the validation step.
+    ''' </summary>
+    ReadOnly Property RuntimeModuleValidationStepN() As String
+    ReadOnly Property RuntimeModuleVerification() As String
 End Interface
 
 ''' <summary>

@@ -357,21 +357,8 @@ Public Module [Global]
 
 
     Public Function CreateGUIDStr() As String
-        Dim sGuid As String
-        Dim GUID1 As GUID
-        Dim iLen As Integer
-        ' Indices 0 to 15 give the 16 bytes of a GUID.
-        ReDim GUID1.Bytes(15)
-        ' 78 characters is well above the 39 that the braced GUID text needs, including its
-        ' terminating null.
-        sGuid = Space(78)
-        CoCreateGuid(GUID1) 'this creates the new GUID
-        ' Passing Len(sGuid) as the limit tells the call the buffer size. The return value counts
-        ' the terminating null, so a braced GUID returns 39.
-        iLen = StringFromGUID2(GUID1, sGuid, Len(sGuid)) 'this converts it from a GUID to a string, placing the string directly in the sGuid buffer.
-        ' iLen - 1 drops the null: 39 becomes 38 characters. If the conversion returns 0, Left
-        ' receives -1 and raises an ArgumentException.
-        CreateGUIDStr = Left(StrConv(sGuid, VbStrConv.Wide), iLen - 1)
+        ' The braced upper-case text that StringFromGUID2 gives, 38 characters, from the framework (no ole32 here).
+        CreateGUIDStr = System.Guid.NewGuid().ToString("B").ToUpper()
     End Function
 
     Public Function ServerPath() As String

@@ -65,17 +65,17 @@ Public Class ACSetup
             ' Dispose other objects.
 
             If Not m_oSetupElement Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oSetupElement)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oSetupElement) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oSetupElement)
                 m_oSetupElement = Nothing
             End If
 
             If Not m_oRecoProfiles Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oRecoProfiles)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oRecoProfiles) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oRecoProfiles)
                 m_oRecoProfiles = Nothing
             End If
 
             If Not m_oDocClasses Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oDocClasses)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oDocClasses) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oDocClasses)
                 m_oDocClasses = Nothing
             End If
 
@@ -91,7 +91,7 @@ Public Class ACSetup
             End If
 
             If Not m_oBatchClass Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oBatchClass)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oBatchClass) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oBatchClass)
                 m_oBatchClass = Nothing
             End If
 
@@ -100,12 +100,12 @@ Public Class ACSetup
             End If
 
             If Not m_oBatch Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oBatch)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oBatch) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oBatch)
                 m_oBatch = Nothing
             End If
 
             If Not m_oFolderClasses Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oFolderClasses)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_oFolderClasses) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oFolderClasses)
                 m_oFolderClasses = Nothing
             End If
 

@@ -405,7 +405,7 @@ Public Class AEXFile
             If sLine = "[Modules]" Then
                 sLine = oFile.ReadLine
                 m_sModuleName = sLine
-            Else
+            ElseIf sLine <> "" Then
                 Dim sProperty As String
                 sProperty = sLine.Substring(0, sLine.IndexOf("="))
 

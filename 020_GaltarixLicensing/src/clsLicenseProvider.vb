@@ -78,7 +78,7 @@ Public Class clsLicenseProvider
     End Function
 
     ' get all licensed datat from AC License
-    Public Function GetLicDataAC(ByVal MsgBoxTitle As String) As Galtarix.OEM.clsLicenceData
+    Public Function GetLicDataAC(ByVal MsgBoxTitle As String) As Galtarix.OEM.clsLicenceData50
 
         Dim oLicData As New clsLicenceData
         Dim oLicCLient As Object = Nothing
@@ -316,6 +316,39 @@ Public Class clsLicenseProvider
             oLicCLient.ClientDispose()
             oLicCLient = Nothing
         End If
+
+        Return oLicData
+
+    End Function
+
+    ' get all licensed data from the SAL licence service; a message only where a title is given
+    Public Function GetLicDataSAL(ByVal MsgBoxTitle As String) As Galtarix.OEM.clsLicenceData50
+
+        Dim oLicData As New clsLicenceData50
+        Dim oService As New LicenseServices.SalLicenseService
+
+        Try
+            oLicData.DongleNumber = oService.GetSerialNumber()
+            oLicData.Expires = oService.GetExpirationDate()
+            If oService.IsEvaluationMode Then
+                oLicData.LicType = clsLicenceData50.eLicType.TRIAL
+            Else
+                oLicData.LicType = clsLicenceData50.eLicType.PRODUCTION
+            End If
+            oLicData.FeatureIDs.AddRange(oService.GetLicensedFeatureIds())
+
+            ' volume ids as the extraction server counts them
+            oLicData.Base_5Fields = oService.VolumeLicenseExists(209)
+            oLicData.Base_UnlimitedFields = oService.VolumeLicenseExists(210)
+            oLicData.DocumentSeparation = oService.VolumeLicenseExists(186)
+            oLicData.Loc_A2iA_Document = oService.VolumeLicenseExists(200)
+            oLicData.ArabicOCR = oService.VolumeLicenseExists(201)
+            oLicData.Loc_Table = oService.VolumeLicenseExists(525)
+            oLicData.Kadmos = oService.VolumeLicenseExists(527)
+        Catch ex As Exception
+            If Len(MsgBoxTitle) > 0 Then MsgBox(String.Format(m_oResMgr.GetString("lic"), ex.Message), MsgBoxStyle.Exclamation, MsgBoxTitle)
+            oLicData = Nothing
+        End Try
 
         Return oLicData
 

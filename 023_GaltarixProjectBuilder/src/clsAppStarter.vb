@@ -57,7 +57,7 @@ Public Class clsAppStarter
         ' Load Station
         Dim sLocation As String = System.Reflection.Assembly.GetExecutingAssembly.Location
         ' Folder of the executing assembly, without a trailing backslash.
-        Dim sPath As String = sLocation.Substring(0, sLocation.LastIndexOf("\"c))
+        Dim sPath As String = sLocation.Substring(0, sLocation.LastIndexOfAny("\/"))
 
         ' Load General OEM DLL
         If Not System.IO.File.Exists(sPath & "\Galtarix.OEM.Product.dll") Then

@@ -403,13 +403,7 @@ Partial Public Class frmDocView
 		Me.UltraToolbarsManager1.Tools("PrevDoc").SharedProps.Enabled = Enable
 	End Sub
 
-	' allow to hook into next/prev doc event
-	Public Event NextDocPressed As Galtarix.Locator.IViewerControl.NextDocPressedEventHandler Implements Galtarix.Locator.IViewerControl.NextDocPressed
-	Public Event PrevDocPressed As Galtarix.Locator.IViewerControl.PrevDocPressedEventHandler Implements Galtarix.Locator.IViewerControl.PrevDocPressed
 
-	' allow to hook into next/prev page event
-	Public Event NextPagePressed As Galtarix.Locator.IViewerControl.NextPagePressedEventHandler Implements Galtarix.Locator.IViewerControl.NextPagePressed
-	Public Event PrevPagePressed As Galtarix.Locator.IViewerControl.PrevPagePressedEventHandler Implements Galtarix.Locator.IViewerControl.PrevPagePressed
 
 	' expose method to set the page
 	Public Sub ShowDocNodePage(ByVal PageIndex As Integer) Implements Galtarix.Locator.IDocumentViewer.ShowDocNodePage

@@ -29,7 +29,6 @@ Partial Public Class frmDocView
 
     'IDocumentViewerProperties
 
-    Public Event WordsSelected As Galtarix.Locator.IDocumentViewer.WordsSelectedEventHandler Implements Galtarix.Locator.IDocumentViewer.WordsSelected
 
     Private Sub MpsViewer1_MouseDownEvent(ByVal sender As Object, ByVal e As Galtarix.Memphis.Viewer._IMpsViewerEvents_MouseDownEvent) Handles MpsViewer1.MouseDownEvent
         ' Clicks before a document is assigned are ignored.

@@ -230,7 +230,7 @@ namespace Galtarix.Server.Scheduler
                             int UniqueEPPID = GetUniqueResourceID();
                             // The pipe name gets a fresh Guid so a restarted process with a reused
                             // numeric id never collides with an old endpoint.
-                            string UniqueProcessName = String.Format("net.pipe://localhost/EPP{0}-{1}", UniqueEPPID, Guid.NewGuid());
+                            string UniqueProcessName = String.Format("net.tcp://localhost:{2}/EPP{0}-{1}", UniqueEPPID, Guid.NewGuid(), ExtractionProcessProxy.GetFreeTcpPort());
                             AddAndStartResource(new ExtractionProcessProxy(UniqueEPPID, this, UniqueProcessName, m_ActivationCodesProvider, m_ExtractionProcessPath));
                         }
                     }

@@ -140,7 +140,7 @@ namespace Galtarix.Server.Scheduler
                     // runs find the built executables.
                     if (sAssemblyDir.Contains("Test"))
                     {
-                        sAssemblyDir = Path.Combine(sAssemblyDir, @"..\..\bin");
+                        sAssemblyDir = Path.Combine(sAssemblyDir, @"../../bin");
                         sAssemblyDir = Path.GetFullPath(sAssemblyDir);
                     }
                     if (File.Exists(Path.Combine(sAssemblyDir, sPath)))
@@ -177,10 +177,10 @@ namespace Galtarix.Server.Scheduler
                 string sAssemblyDir = SchedulerHelperClass.GetAssemblyPath();
                 if (sAssemblyDir.Contains("Test"))
                 {
-                    sAssemblyDir = Path.Combine(sAssemblyDir, @"..\..\bin");
+                    sAssemblyDir = Path.Combine(sAssemblyDir, @"../../bin");
                     sAssemblyDir = Path.GetFullPath(sAssemblyDir);
                 }
-                sAssemblyDir = Path.Combine(sAssemblyDir, @"..\..\Integration\Ascent7\Tourmalet\MailroomProcess\bin");
+                sAssemblyDir = Path.Combine(sAssemblyDir, @"../../Integration/Ascent7/Tourmalet/MailroomProcess/bin");
                 sAssemblyDir = Path.GetFullPath(sAssemblyDir);
 
                 if (sAssemblyDir != null)

@@ -1,0 +1,47 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    '''<summary>
+    '''  The images of the project (Resources.resx).
+    '''</summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("Galtarix.ProjectBuilder.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property Help_16_256() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Help_16_256"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property LightBulb_16_256() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("LightBulb_16_256"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property PageWithImage_256_16() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("PageWithImage_256_16"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property SortData() As Global.System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("SortData"), Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace

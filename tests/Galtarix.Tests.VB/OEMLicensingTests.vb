@@ -1,0 +1,83 @@
+Imports System.Windows.Forms
+Imports Galtarix.OEM
+Imports Galtarix.Licensing
+Imports Xunit
+
+Public Class OEMLicensingTests
+
+    ' The programs' folder: the branding assembly lies there, and no licence file.
+    Private ReadOnly m_sBinPath As String = IO.Path.GetDirectoryName(GetType(OEMLicensingTests).Assembly.Location)
+
+    ''' <summary>
+    ''' Runs Action while a timer closes each message box it shows; gives the titles shown.
+    ''' </summary>
+    Private Shared Function CloseMessageBoxes(ByVal Action As Action) As List(Of String)
+        Dim Titles As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 100}
+        AddHandler Closer.Tick, Sub()
+                                    For Each Box As Form In Application.OpenForms
+                                        Titles.Add(Box.Text)
+                                        Box.Close()
+                                        Exit For
+                                    Next
+                                End Sub
+        Closer.Start()
+        Try
+            Action()
+        Finally
+            Closer.Dispose()
+        End Try
+        Return Titles
+    End Function
+
+    <Fact>
+    Public Sub InitServerResources_WithoutLicenceFile_TheCaptureLicenceClientRefusesAndGivesNothing()
+        Dim Server As IOEM_Server = Nothing
+        Dim Titles = CloseMessageBoxes(Sub() Server = New OEMInfo().InitServerResources(m_sBinPath))
+        Assert.Null(Server)
+        Assert.Equal({"Galtarix Transformation Mailroom Server"}, Titles)
+    End Sub
+
+    <Fact>
+    Public Sub InitProjectBuilderResources_WithoutLicenceFile_GivesNothing()
+        Dim Info As New OEMInfo
+        Dim Builder As IOEM_ProjectBuilder = Nothing
+        Dim Titles = CloseMessageBoxes(Sub() Builder = Info.InitProjectBuilderResources(m_sBinPath))
+        Assert.Null(Builder)
+        Assert.Equal({"Galtarix Transformation Project Builder"}, Titles)
+        Assert.False(Info.License.Exists())
+    End Sub
+
+    <Fact>
+    Public Sub IsExpired_FollowsTheExpiryDateOfTheLicenceData()
+        Dim License As New Licensing(m_sBinPath, Licensing.eApplicationType.Production, "Test", True, False)
+        Dim Data As New clsLicenceData50
+        Data.LicType = clsLicenceData50.eLicType.ltEval
+        Data.Expires = "2001-02-03"
+        License.SetLicense(Data)
+        Assert.True(License.IsExpired(True))
+        Assert.Equal(New Date(2001, 2, 3), License.ExpirationDate2)
+
+        Data.Expires = ""
+        License.SetLicense(Data)
+        Assert.False(License.IsExpired(True))
+    End Sub
+
+    <Fact>
+    Public Sub GetLicDataAC_TheCaptureLicenceClientRefuses_GivesAnExpiredUnknownLicence()
+        Dim Data As clsLicenceData50 = Nothing
+        Dim Titles = CloseMessageBoxes(Sub() Data = New clsLicenseProvider().GetLicDataAC("Test"))
+        Assert.Empty(Titles)
+        Assert.Equal(clsLicenceData50.eLicType.UNKNOWN, Data.LicType)
+        Assert.True(Data.ExpirationDate < Date.Today)
+        Assert.False(Data.FineReader Or Data.ContentClassification Or Data.Validation)
+    End Sub
+
+    <Fact>
+    Public Sub SALLicenceService_Refuses_NoVolumeNoEvaluationNoLicenceData()
+        Dim Provider As ILicenseProvider = New clsSALLicenseProvider
+        Assert.False(Provider.IsEvaluationMode)
+        Assert.False(Provider.VolumeLicenseExists(208))
+        Assert.Null(New clsLicenseProvider().GetLicDataSAL(""))
+    End Sub
+End Class
