@@ -15,6 +15,7 @@ mkdir -p "$root/bin/capture/Bin" "$root/bin/capture/Server/Config" "$root/bin/ca
 case "$name" in
   PatchInstaller) exe=PatchInstaller.exe; window=no ;;
   ServerScheduler) exe=Galtarix.Server.SchedulerService.exe; window=no; service=yes ;;
+  ExtractionService[1-4]) exe=Galtarix.Server.$name.exe; window=no; service=yes ;;
   *) echo "unknown program: $name" >&2; exit 2 ;;
 esac
 run=(mono "$root/bin/$exe")

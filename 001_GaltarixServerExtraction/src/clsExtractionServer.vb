@@ -246,11 +246,11 @@ Public Class clsExtractionServer
         End SyncLock
 
         'clean up
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oXDoc)
+        If oXDoc.GetType.IsCOMObject Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oXDoc)
 
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(pXDocInfo)
+        If pXDocInfo.GetType.IsCOMObject Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pXDocInfo)
 
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oRootFolder)
+        If oRootFolder.GetType.IsCOMObject Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oRootFolder)
 
         oXDoc = Nothing
         pXDocInfo = Nothing
@@ -1065,11 +1065,11 @@ Public Class clsExtractionServer
             If Not pOriginalImage Is Nothing Then
                 ' The images are released explicitly so the COM objects and the files behind them
                 ' are freed right away, not at a later garbage collection.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(pOriginalImage)
+                If pOriginalImage.GetType.IsCOMObject Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pOriginalImage)
                 pOriginalImage = Nothing
             End If
             If Not pDisplayImage Is Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(pDisplayImage)
+                If pDisplayImage.GetType.IsCOMObject Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pDisplayImage)
                 pDisplayImage = Nothing
             End If
         Else

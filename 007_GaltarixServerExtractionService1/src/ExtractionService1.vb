@@ -42,7 +42,7 @@ Public Class ExtractionService1
 
         myargs = System.Environment.GetCommandLineArgs()
 
-        If (myargs.GetLength(0) >= 2) Then
+        If (myargs.GetLength(0) >= 2) AndAlso myargs(1).ToLower.EndsWith("install") Then
             If (String.Compare(myargs(1), "-Install", True) = 0) Or _
                 (String.Compare(myargs(1), "/Install", True) = 0) Then
                 Dim arguments(myargs.Length - 1) As String

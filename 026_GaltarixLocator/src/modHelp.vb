@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' Help of the locator dialogs. A class with shared members, not a Module, so that files importing both
@@ -10,10 +9,9 @@ Public NotInheritable Class modHelp
     End Sub
 
     ''' <summary>
-    ''' Opens the topic ContextID of the help file beside HelpAssembly (same name, extension .chm).
+    ''' Opens the help of HelpAssembly through Galtarix.Shared (command 0: the topic ContextID).
     ''' </summary>
-    Public Shared Sub ShowHelp(ByVal HelpFileIndex As Integer, ByVal ContextID As Long, ByVal HelpAssembly As [Assembly], ByVal Title As String)
-        Dim sHelpFile As String = IO.Path.ChangeExtension(HelpAssembly.Location, ".chm")
-        Help.ShowHelp(Form.ActiveForm, sHelpFile, HelpNavigator.TopicId, CStr(ContextID))
+    Public Shared Sub ShowHelp(ByVal Command As Integer, ByVal ContextID As Long, ByVal HelpAssembly As [Assembly], ByVal Title As String)
+        Galtarix.Shared.modHelp.ShowHelp(Command, CInt(ContextID), HelpAssembly, Title, "")
     End Sub
 End Class

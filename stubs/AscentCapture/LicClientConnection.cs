@@ -1,5 +1,5 @@
 // Stand-in for the capture licence client (ProgID "ACLicClnt.LicClientConnection"), reached through CreateObject.
-// There is no capture licence server here: it always refuses. No serial number, no evaluation mode, and every feature check throws.
+// There is no capture licence server here: it always refuses. No serial number (asking for it throws), no evaluation mode, and every feature check throws.
 using System;
 using System.Runtime.InteropServices;
 
@@ -14,8 +14,11 @@ namespace ACLicClnt
 
         public bool IsEvaluationMode { get { return false; } }
 
-        /// <summary>No hardware key is present, so the serial number is empty.</summary>
-        public string GetDisplayAscentSerialNumber() { return ""; }
+        /// <summary>No hardware key is present: there is no serial number to match a licence file with.</summary>
+        public string GetDisplayAscentSerialNumber()
+        {
+            throw new InvalidOperationException("No hardware key was found.");
+        }
 
         public void CheckFeatureLicense(int featureId, int count)
         {

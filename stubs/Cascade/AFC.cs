@@ -71,7 +71,6 @@ namespace Galtarix.Cascade.AFC
     }
     public class CscInstructionPhrases : CscCollection<CscInstructionPhrase>
     {
-        public CscInstructionPhrase Item(int Index) { return L[Index]; }
         public void Append(CscInstructionPhrase Phrase) { L.Add(Phrase); }
     }
 

@@ -6,123 +6,131 @@ using System.IO;
 using System.Linq;
 using System.Xml.Linq;
 using Galtarix.Cascade.XDoc;
+using CscXDocument = Galtarix.Cascade.Project.CscXDocTypes.CscXDocument;
 
 namespace Galtarix.Cascade.Project
 {
-    public interface ICscXDocument
+    /// <summary>The names that the project library shares with XDoc. They sit in a VB standard module, so that
+    /// Galtarix.Cascade.Project.CscXDocument names them while a file importing both namespaces gets the XDoc type.</summary>
+    [Microsoft.VisualBasic.CompilerServices.StandardModule]
+    public static class CscXDocTypes
     {
-        CscCDocument CDoc { get; }
-        CscXDocRepresentations Representations { get; }
-    }
-
-    public class CscXDocField
-    {
-        public string Text { get; set; }
-        public bool Valid { get; set; }
-        public double Confidence { get; set; }
-    }
-
-    /// <summary>The document: source files, pages with their words, fields, locator results, representations
-    /// and classification result. XDoc.CscXDocument derives from it, so one object passes under both names.</summary>
-    public abstract class CscXDocument : Galtarix.Cascade.XDoc.ICscXDocument
-    {
-        internal readonly List<CscXDocPage> PageList;
-        internal readonly CscCDocSourceFiles Sources;
-        protected CscXDocument()
+        public interface ICscXDocument
         {
-            Pages = new CscXDocPages();
-            PageList = Pages.L;
-            Sources = new CscCDocSourceFiles { Doc = this };
-            CDoc = new CscCDocument { Doc = this };
-        }
-        public CscCDocument CDoc { get; }
-        public CscXDocPages Pages { get; }
-        public CscXDocFields Fields { get; } = new CscXDocFields();
-        public CscXDocFields Locators { get; } = new CscXDocFields();
-        public CscXDocRepresentations Representations { get; } = new CscXDocRepresentations();
-        public string ExtractionClass { get; set; } = "";
-        public string FileName { get; private set; } = "";
-        public int TimeOCR { get; set; }
-        public int TimeExtraction { get; set; }
-        public CscResult ClassificationResult { get; set; }
-
-        /// <summary>The words of all pages, in page order.</summary>
-        public CscXDocWords Words
-        {
-            get { var w = new CscXDocWords(); foreach (var p in PageList) w.L.AddRange(p.Words.L); return w; }
+            CscCDocument CDoc { get; }
+            CscXDocRepresentations Representations { get; }
         }
 
-        internal void AddPage(CscXDocPage p, int at = -1)
+        public class CscXDocField
         {
-            p.Doc = this;
-            if (at < 0 || at > PageList.Count) PageList.Add(p); else PageList.Insert(at, p);
-            for (int i = 0; i < PageList.Count; i++) foreach (CscXDocWord w in PageList[i].Words) w.PageIndex = i;
+            public string Text { get; set; }
+            public bool Valid { get; set; }
+            public double Confidence { get; set; }
         }
 
-        public CscXDocWord GetWordAtPoint(int PageIndex, int X, int Y)
+        /// <summary>The document: source files, pages with their words, fields, locator results, representations
+        /// and classification result. XDoc.CscXDocument derives from it, so one object passes under both names.</summary>
+        public abstract class CscXDocument : Galtarix.Cascade.XDoc.ICscXDocument
         {
-            return PageList[PageIndex].Words.L.FirstOrDefault(w => X >= w.Left && X < w.Left + w.Width && Y >= w.Top && Y < w.Top + w.Height);
-        }
-
-        /// <summary>Inserts Count pages of Source, from SourceStart, before page Index (with their source files and words).</summary>
-        public void InsertPages(CscXDocument Source, int Index, int SourceStart, int Count)
-        {
-            for (int i = 0; i < Count; i++)
+            internal readonly List<CscXDocPage> PageList;
+            internal readonly CscCDocSourceFiles Sources;
+            protected CscXDocument()
             {
-                var sp = Source.PageList[SourceStart + i];
-                string file = sp.SourceFileName;
-                int si = Sources.L.FindIndex(s => s.FileName == file);
-                if (si < 0) { var sf = Source.Sources.L[sp.IndexOfSourceFile]; Sources.L.Add(new CscCDocSourceFile { Doc = this, FileName = sf.FileName, FileType = sf.FileType }); si = Sources.Count - 1; }
-                var np = new CscXDocPage { IndexOfSourceFile = si, PageIndexInSourceFile = sp.PageIndexInSourceFile, Rotation = sp.Rotation, LongTag = sp.LongTag,
-                    SplitPage = sp.SplitPage, PageClassificationResult = sp.PageClassificationResult, ClassificationResult = sp.ClassificationResult };
-                foreach (CscXDocWord w in sp.Words) np.Words.Append(new CscXDocWord { Text = w.Text, Left = w.Left, Top = w.Top, Width = w.Width, Height = w.Height });
-                AddPage(np, Index + i);
+                Pages = new CscXDocPages();
+                PageList = Pages.L;
+                Sources = new CscCDocSourceFiles { Doc = this };
+                CDoc = new CscCDocument { Doc = this };
+            }
+            public CscCDocument CDoc { get; }
+            public CscXDocPages Pages { get; }
+            public CscXDocFields Fields { get; } = new CscXDocFields();
+            public CscXDocFields Locators { get; } = new CscXDocFields();
+            public CscXDocRepresentations Representations { get; } = new CscXDocRepresentations();
+            public string ExtractionClass { get; set; } = "";
+            public string FileName { get; private set; } = "";
+            public int TimeOCR { get; set; }
+            public int TimeExtraction { get; set; }
+            public CscResult ClassificationResult { get; set; }
+
+            /// <summary>The words of all pages, in page order.</summary>
+            public CscXDocWords Words
+            {
+                get { var w = new CscXDocWords(); foreach (var p in PageList) w.L.AddRange(p.Words.L); return w; }
+            }
+
+            internal void AddPage(CscXDocPage p, int at = -1)
+            {
+                p.Doc = this;
+                if (at < 0 || at > PageList.Count) PageList.Add(p); else PageList.Insert(at, p);
+                for (int i = 0; i < PageList.Count; i++) foreach (CscXDocWord w in PageList[i].Words) w.PageIndex = i;
+            }
+
+            public CscXDocWord GetWordAtPoint(int PageIndex, int X, int Y)
+            {
+                return PageList[PageIndex].Words.L.FirstOrDefault(w => X >= w.Left && X < w.Left + w.Width && Y >= w.Top && Y < w.Top + w.Height);
+            }
+
+            /// <summary>Inserts Count pages of Source, from SourceStart, before page Index (with their source files and words).</summary>
+            public void InsertPages(CscXDocument Source, int Index, int SourceStart, int Count)
+            {
+                for (int i = 0; i < Count; i++)
+                {
+                    var sp = Source.PageList[SourceStart + i];
+                    string file = sp.SourceFileName;
+                    int si = Sources.L.FindIndex(s => s.FileName == file);
+                    if (si < 0) { var sf = Source.Sources.L[sp.IndexOfSourceFile]; Sources.L.Add(new CscCDocSourceFile { Doc = this, FileName = sf.FileName, FileType = sf.FileType }); si = Sources.Count - 1; }
+                    var np = new CscXDocPage { IndexOfSourceFile = si, PageIndexInSourceFile = sp.PageIndexInSourceFile, Rotation = sp.Rotation, LongTag = sp.LongTag,
+                        SplitPage = sp.SplitPage, PageClassificationResult = sp.PageClassificationResult, ClassificationResult = sp.ClassificationResult };
+                    foreach (CscXDocWord w in sp.Words) np.Words.Append(new CscXDocWord { Text = w.Text, Left = w.Left, Top = w.Top, Width = w.Width, Height = w.Height });
+                    AddPage(np, Index + i);
+                }
+            }
+            public void CopyPages(CscXDocument Source, int StartPage, int Count) { InsertPages(Source, PageList.Count, StartPage, Count); }
+
+            public void Save(string FileName = null)
+            {
+                if (!string.IsNullOrEmpty(FileName)) this.FileName = Path.GetFullPath(FileName);
+                if (string.IsNullOrEmpty(this.FileName)) throw new InvalidOperationException("The document has no file name.");
+                new XDocument(new XElement("XDocument", new XAttribute("ExtractionClass", ExtractionClass ?? ""),
+                    new XAttribute("TimeOCR", TimeOCR), new XAttribute("TimeExtraction", TimeExtraction),
+                    Sources.L.Select(s => new XElement("SourceFile", new XAttribute("FileName", s.FileName), new XAttribute("FileType", s.FileType ?? ""))),
+                    PageList.Select(p => new XElement("Page", new XAttribute("Source", p.IndexOfSourceFile), new XAttribute("PageInSource", p.PageIndexInSourceFile),
+                        new XAttribute("Rotation", (int)p.Rotation), new XAttribute("LongTag", p.LongTag), new XAttribute("ExecuteOCR", p.ExecuteOCR),
+                        new XAttribute("SplitPage", p.SplitPage), new XAttribute("PageClass", p.PageClassificationResult ?? ""),
+                        p.Words.L.Select(w => w.ToXml()), CscResult.ToXml(p.ClassificationResult))),
+                    Representations.L.Select(r => new XElement("Representation", new XAttribute("Name", r.Name ?? ""), new XAttribute("Text", r.Text ?? ""))),
+                    Fields.L.Select(f => f.ToXml()),
+                    Locators.L.Select(f => new XElement("Locator", f.ToXml())),
+                    CscResult.ToXml(ClassificationResult))).Save(this.FileName);
+            }
+
+            public void Load(string FileName)
+            {
+                this.FileName = Path.GetFullPath(FileName);
+                var e = System.Xml.Linq.XDocument.Load(this.FileName).Root;
+                PageList.Clear(); Sources.L.Clear(); Fields.L.Clear(); Locators.L.Clear(); Representations.L.Clear();
+                ExtractionClass = X.S(e, "ExtractionClass"); TimeOCR = X.I(e, "TimeOCR"); TimeExtraction = X.I(e, "TimeExtraction");
+                foreach (var s in e.Elements("SourceFile")) Sources.L.Add(new CscCDocSourceFile { Doc = this, FileName = X.Full(this.FileName, X.S(s, "FileName")), FileType = X.S(s, "FileType") });
+                foreach (var p in e.Elements("Page"))
+                {
+                    var page = new CscXDocPage { IndexOfSourceFile = X.I(p, "Source"), PageIndexInSourceFile = X.I(p, "PageInSource"), Rotation = (Galtarix.Cascade.XDoc.CscXDocRotationTypeEnum)X.I(p, "Rotation"),
+                        LongTag = X.I(p, "LongTag"), ExecuteOCR = X.B(p, "ExecuteOCR"), SplitPage = X.B(p, "SplitPage"), PageClassificationResult = X.S(p, "PageClass"),
+                        ClassificationResult = CscResult.FromXml(p.Element("Result")) };
+                    foreach (var w in p.Elements("Word")) page.Words.Append(CscXDocWord.FromXml(w));
+                    page.Doc = this; PageList.Add(page);
+                }
+                foreach (var r in e.Elements("Representation")) Representations.L.Add(new CscXDocRepresentation { Name = X.S(r, "Name"), Text = X.S(r, "Text") });
+                foreach (var f in e.Elements("Field")) Fields.L.Add(Galtarix.Cascade.XDoc.CscXDocField.FromXml(f));
+                foreach (var f in e.Elements("Locator")) Locators.L.Add(Galtarix.Cascade.XDoc.CscXDocField.FromXml(f.Element("Field")));
+                ClassificationResult = CscResult.FromXml(e.Element("Result"));
             }
         }
-        public void CopyPages(CscXDocument Source, int StartPage, int Count) { InsertPages(Source, PageList.Count, StartPage, Count); }
 
-        public void Save(string FileName = null)
-        {
-            if (!string.IsNullOrEmpty(FileName)) this.FileName = Path.GetFullPath(FileName);
-            if (string.IsNullOrEmpty(this.FileName)) throw new InvalidOperationException("The document has no file name.");
-            new XDocument(new XElement("XDocument", new XAttribute("ExtractionClass", ExtractionClass ?? ""),
-                new XAttribute("TimeOCR", TimeOCR), new XAttribute("TimeExtraction", TimeExtraction),
-                Sources.L.Select(s => new XElement("SourceFile", new XAttribute("FileName", s.FileName), new XAttribute("FileType", s.FileType ?? ""))),
-                PageList.Select(p => new XElement("Page", new XAttribute("Source", p.IndexOfSourceFile), new XAttribute("PageInSource", p.PageIndexInSourceFile),
-                    new XAttribute("Rotation", (int)p.Rotation), new XAttribute("LongTag", p.LongTag), new XAttribute("ExecuteOCR", p.ExecuteOCR),
-                    new XAttribute("SplitPage", p.SplitPage), new XAttribute("PageClass", p.PageClassificationResult ?? ""),
-                    p.Words.L.Select(w => w.ToXml()), CscResult.ToXml(p.ClassificationResult))),
-                Representations.L.Select(r => new XElement("Representation", new XAttribute("Name", r.Name ?? ""), new XAttribute("Text", r.Text ?? ""))),
-                Fields.L.Select(f => f.ToXml()),
-                Locators.L.Select(f => new XElement("Locator", f.ToXml())),
-                CscResult.ToXml(ClassificationResult))).Save(this.FileName);
-        }
+        public class CscXDocumentClass : Galtarix.Cascade.XDoc.CscXDocument { }
 
-        public void Load(string FileName)
-        {
-            this.FileName = Path.GetFullPath(FileName);
-            var e = System.Xml.Linq.XDocument.Load(this.FileName).Root;
-            PageList.Clear(); Sources.L.Clear(); Fields.L.Clear(); Locators.L.Clear(); Representations.L.Clear();
-            ExtractionClass = X.S(e, "ExtractionClass"); TimeOCR = X.I(e, "TimeOCR"); TimeExtraction = X.I(e, "TimeExtraction");
-            foreach (var s in e.Elements("SourceFile")) Sources.L.Add(new CscCDocSourceFile { Doc = this, FileName = X.Full(this.FileName, X.S(s, "FileName")), FileType = X.S(s, "FileType") });
-            foreach (var p in e.Elements("Page"))
-            {
-                var page = new CscXDocPage { IndexOfSourceFile = X.I(p, "Source"), PageIndexInSourceFile = X.I(p, "PageInSource"), Rotation = (CscXDocRotationTypeEnum)X.I(p, "Rotation"),
-                    LongTag = X.I(p, "LongTag"), ExecuteOCR = X.B(p, "ExecuteOCR"), SplitPage = X.B(p, "SplitPage"), PageClassificationResult = X.S(p, "PageClass"),
-                    ClassificationResult = CscResult.FromXml(p.Element("Result")) };
-                foreach (var w in p.Elements("Word")) page.Words.Append(CscXDocWord.FromXml(w));
-                page.Doc = this; PageList.Add(page);
-            }
-            foreach (var r in e.Elements("Representation")) Representations.L.Add(new CscXDocRepresentation { Name = X.S(r, "Name"), Text = X.S(r, "Text") });
-            foreach (var f in e.Elements("Field")) Fields.L.Add(Galtarix.Cascade.XDoc.CscXDocField.FromXml(f));
-            foreach (var f in e.Elements("Locator")) Locators.L.Add(Galtarix.Cascade.XDoc.CscXDocField.FromXml(f.Element("Field")));
-            ClassificationResult = CscResult.FromXml(e.Element("Result"));
-        }
+        public enum CscXDocRotationTypeEnum { cscXDocRotationNone = 0, cscXDocRotationBy90 = 1, cscXDocRotationBy180 = 2, cscXDocRotationBy270 = 3 }
     }
 
-    public class CscXDocumentClass : Galtarix.Cascade.XDoc.CscXDocument { }
-
-    public enum CscXDocRotationTypeEnum { cscXDocRotationNone = 0, cscXDocRotationBy90 = 1, cscXDocRotationBy180 = 2, cscXDocRotationBy270 = 3 }
     public enum CscResultType { cscResultTypeNone = 0, cscResultTypeCandidate = 1, cscResultTypeFinal = 2 }
 
     /// <summary>A classification result: a confidence and a result type for each class id; the final classes

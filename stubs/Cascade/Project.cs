@@ -8,6 +8,8 @@ using System.Linq;
 using System.Xml.Linq;
 using Galtarix.Cascade.XDoc;
 using XDocField = Galtarix.Cascade.XDoc.CscXDocField;
+using CscXDocument = Galtarix.Cascade.Project.CscXDocTypes.CscXDocument;
+using CscXDocRotationTypeEnum = Galtarix.Cascade.Project.CscXDocTypes.CscXDocRotationTypeEnum;
 
 namespace Galtarix.Cascade.Project
 {
@@ -52,7 +54,6 @@ namespace Galtarix.Cascade.Project
     {
         internal Func<T, string> NameOf;
         public T this[string Name] { get { return ItemByName(Name); } }
-        public T Item(object Index) { return Index is string ? ItemByName((string)Index) : L[Convert.ToInt32(Index)]; }
         public bool ItemExists(string Name) { return L.Any(x => string.Equals(NameOf(x), Name, StringComparison.OrdinalIgnoreCase)); }
         public T ItemByName(string Name)
         {
@@ -67,7 +68,6 @@ namespace Galtarix.Cascade.Project
     public class CscClasses : CscCollection<CscClass>
     {
         public override CscClass this[int Index] { get { return L[Index - 1]; } }
-        public CscClass Item(int Index) { return L[Index - 1]; }
     }
 
     /// <summary>A document class: fields to extract, locators, sub-classes.</summary>
@@ -200,9 +200,9 @@ namespace Galtarix.Cascade.Project
     public class CscResultMatrixExceptions : CscCollection<CscResultMatrixException>
     {
         public void Add(CscResultMatrixException Exception) { L.Add(Exception); }
-        public CscResultMatrixException Item(int SourceClassID, int DestinationClassID)
+        public CscResultMatrixException this[int SourceClassID, int DestinationClassID]
         {
-            return L.FirstOrDefault(e => e.SourceClassID == SourceClassID && e.DestinationClassID == DestinationClassID);
+            get { return L.FirstOrDefault(e => e.SourceClassID == SourceClassID && e.DestinationClassID == DestinationClassID); }
         }
     }
 
@@ -239,7 +239,6 @@ namespace Galtarix.Cascade.Project
     {
         public override CscView this[int Index] { get { return L[Index - 1]; } }
         public CscView this[string Name] { get { return L.First(v => v.Name == Name); } }
-        public CscView Item(object Index) { return Index is string ? this[(string)Index] : L[Convert.ToInt32(Index) - 1]; }
         public override CscView ItemByIndex(int Index) { return L[Index - 1]; }
         public int ItemIndex(string Name) { return L.FindIndex(v => v.Name == Name) + 1; }
         public bool ItemNameExists(string Name) { return L.Any(v => v.Name == Name); }
@@ -575,7 +574,6 @@ namespace Galtarix.Cascade.Project
     }
     public class CscDatabaseResItems : CscCollection<CscDatabaseResItem>
     {
-        public CscDatabaseResItem Item(int Index) { return L[Index]; }
     }
 
     /// <summary>A database of records read from a CSV file (first line: field names; a name starting with '_' is an internal field).</summary>

@@ -6,7 +6,7 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Xml.Linq;
-using PrjDoc = Galtarix.Cascade.Project.CscXDocument;
+using PrjDoc = Galtarix.Cascade.Project.CscXDocTypes.CscXDocument;
 using PrjResult = Galtarix.Cascade.Project.CscResult;
 
 namespace Galtarix.Cascade
@@ -44,7 +44,7 @@ namespace Galtarix.Cascade.XDoc
     public enum CscXFolderAccessPermissions : uint { cscXFolderAccessPermissionNone = 0 }
     public enum CscExtractionFieldType { cscExtractionFieldTypeSimple = 0, cscExtractionFieldTypeTable = 1 }
 
-    public interface ICscXDocument : Galtarix.Cascade.Project.ICscXDocument { }
+    public interface ICscXDocument : Galtarix.Cascade.Project.CscXDocTypes.ICscXDocument { }
 
     /// <summary>All members live on Project.CscXDocument, so one object passes as either name.</summary>
     public class CscXDocument : PrjDoc { }
@@ -113,7 +113,6 @@ namespace Galtarix.Cascade.XDoc
 
     public class CscXDocPages : CscCollection<CscXDocPage>
     {
-        public CscXDocPage Item(int Index) { return L[Index]; }
     }
 
     public class CscCDocSourceFile
@@ -176,7 +175,6 @@ namespace Galtarix.Cascade.XDoc
     }
     public class CscXDocKeywords : CscCollection<CscXDocKeyword>
     {
-        public CscXDocKeyword Item(int Index) { return L[Index]; }
     }
 
     public class CscXDocSubField
@@ -250,7 +248,7 @@ namespace Galtarix.Cascade.XDoc
     }
     public class CscXDocFieldAlternatives : CscCollection<CscXDocFieldAlternative> { }
 
-    public class CscXDocField : Galtarix.Cascade.Project.CscXDocField
+    public class CscXDocField : Galtarix.Cascade.Project.CscXDocTypes.CscXDocField
     {
         public string Name { get; set; }
         public bool Verified { get; set; }
@@ -347,9 +345,8 @@ namespace Galtarix.Cascade.XDoc
     public class CscXDocInfos : CscCollection<CscXDocInfo>
     {
         internal CscXFolder Folder;
-        public CscXDocInfo Item(int Index) { return L[Index]; }
         /// <summary>Adds a document held in memory; it gets a file beside the folder file when the folder is saved.</summary>
-        public void AddByXDoc(Galtarix.Cascade.Project.CscXDocument pXDoc)
+        public void AddByXDoc(PrjDoc pXDoc)
         {
             var i = new CscXDocInfo { Folder = Folder, FileName = pXDoc.FileName };
             i.Set((CscXDocument)pXDoc);
@@ -368,7 +365,6 @@ namespace Galtarix.Cascade.XDoc
     public class CscXFolders : CscCollection<CscXFolder>
     {
         internal CscXFolder Parent;
-        public CscXFolder Item(int Index) { return L[Index]; }
         /// <summary>Adds an empty sub-folder and raises FolderAdded on the root folder.</summary>
         public CscXFolder Add()
         {

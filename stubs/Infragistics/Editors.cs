@@ -6,8 +6,10 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinEditors
 {
-    public class UltraTextEditor : TextBox
+    public class UltraTextEditor : TextBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         Appearance appearance;
         public UltraTextEditor() { Multiline = false; }
         public Appearance Appearance { get { return appearance; } set { appearance = value; if (value != null) value.ApplyTo(this); } }
@@ -23,8 +25,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>A combo box whose items are value list items: the list shows DisplayText, Value is the DataValue.</summary>
-    public class UltraComboEditor : ComboBox
+    public class UltraComboEditor : ComboBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         readonly ValueList valueList = new ValueList();
         Appearance appearance;
         bool filling;
@@ -90,7 +94,9 @@ namespace Infragistics.Win.UltraWinEditors
 
     public class UltraNumericEditor : NumericUpDown
     {
-        public string MaskInput { get { return new string('n', Math.Max(1, Maximum.ToString().Length)); } set { if (!string.IsNullOrEmpty(value)) Maximum = (decimal)Math.Pow(10, value.Length) - 1; } }
+        string maskInput;
+        /// <summary>A mask of n digits allows values up to n nines.</summary>
+        public string MaskInput { get { return maskInput; } set { maskInput = value; if (!string.IsNullOrEmpty(value)) Maximum = (decimal)Math.Pow(10, value.Length) - 1; } }
         public object MaxValue { get { return Maximum; } set { Maximum = Convert.ToDecimal(value); } }
         public object MinValue { get { return Minimum; } set { Minimum = Convert.ToDecimal(value); } }
         public char PromptChar { get; set; }
@@ -99,8 +105,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>A set of radio buttons, one for each value list item; Value is the DataValue of the checked one.</summary>
-    public class UltraOptionSet : Panel
+    public class UltraOptionSet : Panel, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         readonly ValueList valueList = new ValueList();
         int checkedIndex = -1;
         bool filling;
@@ -123,11 +131,12 @@ namespace Infragistics.Win.UltraWinEditors
             set
             {
                 if (value == checkedIndex) return;
+                ValueListItem old = CheckedItem;
                 checkedIndex = value;
                 filling = true;
                 for (int i = 0; i < Controls.Count; i++) ((RadioButton)Controls[i]).Checked = i == value;
                 filling = false;
-                if (ValueChanged != null) ValueChanged(this, EventArgs.Empty);
+                if (CheckedItem != old && ValueChanged != null) ValueChanged(this, EventArgs.Empty);
             }
         }
         public ValueListItem CheckedItem

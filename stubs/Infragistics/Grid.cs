@@ -148,7 +148,7 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridColumn Add(string key) { return Add(key, key); }
         public UltraGridColumn Add(string key, string caption)
         {
-            UltraGridColumn c = new UltraGridColumn(key);
+            UltraGridColumn c = new UltraGridColumn(key) { Unbound = true };
             c.Header.Caption = caption;
             Attach(c);
             if (band.Grid != null) band.Grid.AddUnbound(c);
@@ -157,6 +157,12 @@ namespace Infragistics.Win.UltraWinGrid
         public void AddRange(object[] columns) { foreach (UltraGridColumn c in columns) Attach(c); }
         internal void Attach(UltraGridColumn c) { c.Band = band; c.index = list.Count; list.Add(c); }
         internal UltraGridColumn Find(string key) { return list.Find(c => string.Equals(c.Key, key, StringComparison.OrdinalIgnoreCase)); }
+        /// <summary>A new data source drops the columns that code added: its InitializeLayout adds them again.</summary>
+        internal void RemoveAdded()
+        {
+            foreach (UltraGridColumn c in list.FindAll(x => x.Unbound)) { if (c.Col != null && c.Col.DataGridView != null) c.Col.DataGridView.Columns.Remove(c.Col); list.Remove(c); }
+            for (int i = 0; i < list.Count; i++) list[i].index = i;
+        }
         public IEnumerator GetEnumerator() { return list.GetEnumerator(); }
     }
 
@@ -219,7 +225,9 @@ namespace Infragistics.Win.UltraWinGrid
             ValueList = valueList as ValueList; this.sortIndicator = sortIndicator; this.hidden = hidden;
         }
         internal UltraGridBand Band;
-        public string Key { get; set; }
+        internal bool Unbound;
+        string key;
+        public string Key { get { return key; } set { key = value; Apply(); } }
         public int Index { get { return index; } }
         public ColumnHeader Header { get { return header; } }
         public RowLayoutColumnInfo RowLayoutColumnInfo { get { return rowLayoutColumnInfo; } }
@@ -232,9 +240,11 @@ namespace Infragistics.Win.UltraWinGrid
         public Control EditorControl { get; set; }
         public IComparer SortComparer { get; set; }
         public SortComparisonType SortComparisonType { get; set; }
-        public ColumnStyle Style { get; set; }
+        ColumnStyle style;
+        public ColumnStyle Style { get { return style; } set { style = value; Apply(); } }
         public ValueList ValueList { get; set; }
-        public Type DataType { get; set; }
+        Type dataType;
+        public Type DataType { get { return dataType; } set { dataType = value; Apply(); } }
         public bool Hidden { get { return hidden; } set { hidden = value; Apply(); } }
         public int Width { get { return Col != null ? Col.Width : width; } set { width = value; Apply(); } }
         public int MinWidth { get { return minWidth; } set { minWidth = value; Apply(); } }
@@ -263,13 +273,14 @@ namespace Infragistics.Win.UltraWinGrid
             Col.ToolTipText = header.tip ?? Col.ToolTipText;
             Col.Visible = !hidden;
             if (minWidth > 0) Col.MinimumWidth = Math.Max(2, minWidth);
-            if (width > 0) Col.Width = Math.Max(Col.MinimumWidth, width);
-            Col.ReadOnly = activation != Activation.AllowEdit;
+            if (width > 0) { Col.Width = Math.Max(Col.MinimumWidth, width); Col.FillWeight = width; }
+            DataGridView g = Col.DataGridView;
+            if (activation != Activation.AllowEdit || Style == ColumnStyle.DropDownList) Col.ReadOnly = true;
+            else if (g == null || !g.ReadOnly) Col.ReadOnly = false;
             if (format != null) Col.DefaultCellStyle.Format = format;
             if (multiLine == DefaultableBoolean.True) Col.DefaultCellStyle.WrapMode = DataGridViewTriState.True;
-            if (DataType != null && Col.ValueType == null) Col.ValueType = DataType;
+            if (dataType != null && Col.DataPropertyName.Length == 0) Col.ValueType = dataType;
             Col.SortMode = DataGridViewColumnSortMode.Programmatic;
-            DataGridView g = Col.DataGridView;
             if (g != null && header.StoredPosition >= 0 && header.StoredPosition < g.Columns.Count) Col.DisplayIndex = header.StoredPosition;
             if (g != null && header.Fixed && Band != null && Band.Layout != null && Band.Layout.UseFixedHeaders) Col.Frozen = true;
         }
@@ -351,7 +362,12 @@ namespace Infragistics.Win.UltraWinGrid
         public Activation Activation
         {
             get { return activation ?? Column.CellActivation; }
-            set { activation = value; Inner.ReadOnly = value != Activation.AllowEdit; }
+            set
+            {
+                activation = value;
+                if (value != Activation.AllowEdit || Column.Style == ColumnStyle.DropDownList) Inner.ReadOnly = true;
+                else if (!grid.ReadOnly && !col.ReadOnly) Inner.ReadOnly = false;
+            }
         }
         public bool Activated
         {

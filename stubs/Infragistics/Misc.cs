@@ -1,4 +1,5 @@
 // Stand-in for the Infragistics controls: buttons, labels and group boxes (Infragistics.Win.Misc) on their WinForms twins.
+using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -26,8 +27,10 @@ namespace Infragistics.Win.Misc
         }
     }
 
-    public class UltraGroupBox : GroupBox
+    public class UltraGroupBox : GroupBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         Appearance appearance;
         public Appearance Appearance { get { return appearance; } set { appearance = value; if (value != null) value.ApplyTo(this); } }
         public Color BackColorInternal { get { return BackColor; } set { BackColor = value; } }

@@ -217,8 +217,10 @@ namespace Infragistics.Win.UltraWinTabControl
     }
     public delegate void SelectedTabChangedEventHandler(object sender, SelectedTabChangedEventArgs e);
 
-    public class UltraTabControl : TabControl
+    public class UltraTabControl : TabControl, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         readonly UltraTabsCollection tabs;
         public UltraTabControl() { tabs = new UltraTabsCollection(this); }
         public UltraTabsCollection Tabs { get { return tabs; } }

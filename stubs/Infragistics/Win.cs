@@ -92,6 +92,7 @@ namespace Infragistics.Win
             Image img = Image as Image;
             if (img != null && c is ButtonBase) ((ButtonBase)c).Image = img;
             if (img != null && c is Label) ((Label)c).Image = img;
+            if (TextHAlign != HAlign.Default && c is TextBox) ((TextBox)c).TextAlign = TextHAlign == HAlign.Center ? HorizontalAlignment.Center : TextHAlign == HAlign.Right ? HorizontalAlignment.Right : HorizontalAlignment.Left;
             if (TextHAlign != HAlign.Default && c is Label) ((Label)c).TextAlign = TextHAlign == HAlign.Center ? ContentAlignment.MiddleCenter : TextHAlign == HAlign.Right ? ContentAlignment.MiddleRight : ContentAlignment.MiddleLeft;
         }
 

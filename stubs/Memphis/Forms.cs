@@ -1,10 +1,13 @@
 // Stand-in for the recognition engine's page and zone recognizing objects, their profiles and profile registries
 // (Galtarix.Memphis.Forms). Recognizing a page reads its words from the text file beside the page image.
 using System;
+using System.Collections;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Reflection;
+using System.Text;
+using System.Text.RegularExpressions;
 using System.Xml.Linq;
 
 namespace Galtarix.Memphis.Forms
@@ -152,7 +155,7 @@ namespace Galtarix.Memphis.Forms
                 // A text file has no orientation, so a page never needs turning.
                 OnRotate?.Invoke(i, MpsRotationType.mpsRotationNone, ref rotated, ref cancel);
                 if (cancel) return;
-                PageWords.Store(XDoc, i, PageWords.Read((string)Late.Get(page, "SourceFileName")));
+                PageWords.Recognize(XDoc, page, (string)Late.Get(page, "SourceFileName"), (hostProfile ?? Profile).Name);
                 OnEndPageProcessing?.Invoke(i, count, ref cancel);
                 if (cancel) return;
             }
@@ -167,19 +170,48 @@ namespace Galtarix.Memphis.Forms
     }
     public class MpsZoneRecognizingClass : MpsZoneRecognizing { }
 
+    /// <summary>
+    /// The words of a page, laid out as in its text file: one text line a line of words, each character 20 pixels wide
+    /// and each line 40 pixels high. The document takes them through its page's AddWord and its first representation.
+    /// </summary>
     internal static class PageWords
     {
-        public static string[] Read(string SourceFile)
+        const int CharWidth = 20, LineHeight = 40;
+
+        public static void Recognize(object XDoc, object Page, string SourceFile, string RepresentationName)
         {
             string txt = Path.ChangeExtension(SourceFile, ".txt");
-            if (!File.Exists(txt)) return new string[0];
-            return File.ReadAllText(txt).Split((char[])null, StringSplitOptions.RemoveEmptyEntries);
-        }
-
-        public static void Store(object XDoc, int PageIndex, string[] Words)
-        {
-            // Hands the words to the document through its own members (see PLAN: engine stand-in).
-            Late.Call(XDoc, "AddPageWords", PageIndex, Words);
+            string[] lines = File.Exists(txt) ? File.ReadAllLines(txt) : new string[0];
+            Late.Call(Late.Get(Page, "Words"), "Clear");
+            MethodInfo add = Page.GetType().GetMethod("AddWord");
+            for (int l = 0; l < lines.Length; l++)
+                foreach (Match m in Regex.Matches(lines[l], @"\S+"))
+                {
+                    object word = Activator.CreateInstance(add.GetParameters()[0].ParameterType);
+                    Late.Set(word, "Text", m.Value);
+                    Late.Set(word, "Left", m.Index * CharWidth);
+                    Late.Set(word, "Top", l * LineHeight);
+                    Late.Set(word, "Width", m.Length * CharWidth);
+                    Late.Set(word, "Height", LineHeight - 8);
+                    add.Invoke(Page, new[] { word });
+                }
+            // The document's text: its pages' words, a line break where the line changes.
+            object reps = Late.Get(XDoc, "Representations");
+            if ((int)Late.Get(reps, "Count") == 0) Late.Call(reps, "Create", RepresentationName);
+            object pages = Late.Get(XDoc, "Pages");
+            var text = new StringBuilder();
+            for (int p = 0; p < (int)Late.Get(pages, "Count"); p++)
+            {
+                int top = -1;
+                foreach (object w in (IEnumerable)Late.Get(Late.Call(pages, "ItemByIndex", p), "Words"))
+                {
+                    int t = (int)Late.Get(w, "Top");
+                    if (text.Length > 0) text.Append(t != top ? "\r\n" : " ");
+                    text.Append(Late.Get(w, "Text"));
+                    top = t;
+                }
+            }
+            Late.Set(Late.Call(reps, "ItemByIndex", 0), "Text", text.ToString());
         }
     }
 
@@ -188,6 +220,7 @@ namespace Galtarix.Memphis.Forms
     {
         const BindingFlags Flags = BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase;
         public static object Get(object o, string name) => o.GetType().InvokeMember(name, Flags | BindingFlags.GetProperty, null, o, null);
+        public static void Set(object o, string name, object value) => o.GetType().InvokeMember(name, Flags | BindingFlags.SetProperty, null, o, new[] { value });
         public static object Call(object o, string name, params object[] args) =>
             o.GetType().InvokeMember(name, Flags | BindingFlags.InvokeMethod | BindingFlags.GetProperty, null, o, args);
     }

@@ -31,11 +31,9 @@ Public Class OEMLicensingTests
     End Function
 
     <Fact>
-    Public Sub InitServerResources_WithoutLicenceFile_TheCaptureLicenceClientRefusesAndGivesNothing()
-        Dim Server As IOEM_Server = Nothing
-        Dim Titles = CloseMessageBoxes(Sub() Server = New OEMInfo().InitServerResources(m_sBinPath))
-        Assert.Null(Server)
-        Assert.Equal({"Galtarix Transformation Mailroom Server"}, Titles)
+    Public Sub InitServerResources_TheCaptureLicenceClientRefusesTheHardwareKey()
+        Dim Refused = Assert.Throws(Of InvalidOperationException)(Sub() Call New OEMInfo().InitServerResources(m_sBinPath))
+        Assert.Equal("No hardware key was found.", Refused.Message)
     End Sub
 
     <Fact>
@@ -64,13 +62,11 @@ Public Class OEMLicensingTests
     End Sub
 
     <Fact>
-    Public Sub GetLicDataAC_TheCaptureLicenceClientRefuses_GivesAnExpiredUnknownLicence()
-        Dim Data As clsLicenceData50 = Nothing
+    Public Sub GetLicDataAC_TheCaptureLicenceClientRefuses_GivesNoLicence()
+        Dim Data As clsLicenceData50 = New clsLicenceData50
         Dim Titles = CloseMessageBoxes(Sub() Data = New clsLicenseProvider().GetLicDataAC("Test"))
-        Assert.Empty(Titles)
-        Assert.Equal(clsLicenceData50.eLicType.UNKNOWN, Data.LicType)
-        Assert.True(Data.ExpirationDate < Date.Today)
-        Assert.False(Data.FineReader Or Data.ContentClassification Or Data.Validation)
+        Assert.Equal({"Test"}, Titles)
+        Assert.Null(Data)
     End Sub
 
     <Fact>
