@@ -16,6 +16,7 @@ case "$name" in
   PatchInstaller) exe=PatchInstaller.exe; window=no ;;
   ServerScheduler) exe=Galtarix.Server.SchedulerService.exe; window=no; service=yes ;;
   ExtractionService[1-4]) exe=Galtarix.Server.$name.exe; window=no; service=yes ;;
+  ServiceConfiguration) exe=ServiceConfiguration.exe; window=yes ;;
   *) echo "unknown program: $name" >&2; exit 2 ;;
 esac
 run=(mono "$root/bin/$exe")

@@ -77,7 +77,7 @@ Module modMain
         sAssemblyPath = Assembly.GetExecutingAssembly().Location
         ' Keeps the folder without the trailing backslash, e.g. "C:\Tools\cfg.exe" gives
         ' "C:\Tools".
-        sAppPath = sAssemblyPath.Substring(0, sAssemblyPath.LastIndexOf("\"c))
+        sAppPath = sAssemblyPath.Substring(0, sAssemblyPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         oInfo = New OEMInfo() 'This class is required for Galtarix.OEM to recognize the rootpath
         Try
             m_IOEM_PB = oInfo.InitProjectBuilderResources(sAppPath)

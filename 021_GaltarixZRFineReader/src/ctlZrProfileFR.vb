@@ -67,7 +67,6 @@ Partial Public Class ctlZrProfileFR
 #End Region
     Friend WithEvents chkRemoveNoise As Infragistics.Win.UltraWinEditors.UltraCheckEditor
 
-    Private Const CONTEXTID As Integer = 1211
     Private m_bLoading As Boolean = False
     Private m_Profile As MpsZoneRecogProfileFR
     Private m_Recognizer As MpsZoneRecognizerFR
@@ -135,11 +134,6 @@ Partial Public Class ctlZrProfileFR
         LocalizeControls()
     End Sub
 
-    ''' <summary>
-    ''' This event implements the interface's Modified event, so the host can subscribe to it
-    ''' through IZoneRecogProfileControl without knowing this class.
-    ''' </summary>
-    Public Event Modified As Galtarix.Recognizer.IZoneRecogProfileControl.ModifiedEventHandler Implements Galtarix.Recognizer.IZoneRecogProfileControl.Modified
 
 
 End Class

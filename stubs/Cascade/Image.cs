@@ -11,7 +11,6 @@ namespace Galtarix.Cascade.Image
 {
     public enum CscImageFileFormat { CscImgFileFormatUnknown = 0, eCscImageFileTiff = 1, eCscImageFilePng = 2, eCscImageFileJpeg = 3, eCscImageFileBmp = 4 }
     public enum CscStgControlOptions { eCscImageQueryColorFormat = 1 }
-    public interface ICscColorConversion { }
 
     public interface ICscImageLicensing { void ActivateLicense(string Company, string Developer, string ExpirationDate, int CheckSum); }
     /// <summary>Stand-in activation: makes and checks no key.</summary>

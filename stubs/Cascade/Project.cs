@@ -7,6 +7,7 @@ using System.IO;
 using System.Linq;
 using System.Xml.Linq;
 using Galtarix.Cascade.XDoc;
+using Galtarix.Memphis.Forms;
 using XDocField = Galtarix.Cascade.XDoc.CscXDocField;
 using CscXDocument = Galtarix.Cascade.Project.CscXDocTypes.CscXDocument;
 using CscXDocRotationTypeEnum = Galtarix.Cascade.Project.CscXDocTypes.CscXDocRotationTypeEnum;
@@ -288,9 +289,10 @@ namespace Galtarix.Cascade.Project
         public CscGlobalColumns GlobalColumns { get; private set; }
         public CscTableModels TableModels { get; private set; }
         public CscResultMatrixExceptions ResultMatrixExceptions { get; private set; }
-        /// <summary>The recognition profiles of the project (objects of the recognition engine); none in this stand-in's projects.</summary>
-        public object RecogProfiles { get; set; }
+        /// <summary>The recognition profiles of the project, objects of the recognition engine.</summary>
+        public MpsRecogProfiles RecogProfiles { get; private set; }
         public string ClsResultRepTag { get { return "ClsResult"; } }
+        public ICscColorConversion ColorConversion { get; } = new CscColorConversion();
 
         public bool AllowScriptDebugging { get; set; }
         public bool AutoXDocClassification { get; set; }
@@ -349,6 +351,12 @@ namespace Galtarix.Cascade.Project
             TableModels = new CscTableModels();
             ResultMatrixExceptions = new CscResultMatrixExceptions();
             m_ProtectedLicenses = new List<int>();
+            // A new project recognizes pages with the engine's first page profile.
+            RecogProfiles = new MpsRecogProfiles();
+            var first = new MpsPageRecogProfileRegistryClass().CreatePageRecogProfileByIndex(0);
+            first.Id = 0;
+            RecogProfiles.Add(first);
+            RecogProfiles.DefaultProfileIdPr = 0;
             MinConfidence = 0; DefaultClassId = 0; FolderByClass = false; ValidateAfterBatchRestructuring = false; RotationOnDisk = false;
         }
 
@@ -391,6 +399,20 @@ namespace Galtarix.Cascade.Project
                 ResultMatrixExceptions.Add(new CscResultMatrixExceptionClass { SourceClassID = X.I(x, "Source"), DestinationClassID = X.I(x, "Destination"),
                     ExceptionStatus = (CscResultMatrixExceptionStatus)X.I(x, "Status"), Comment = X.S(x, "Comment") });
             foreach (var p in e.Elements("ProtectedLicense")) m_ProtectedLicenses.Add(X.I(p, "Id"));
+            if (e.Elements("RecogProfile").Any())
+            {
+                RecogProfiles = new MpsRecogProfiles { DefaultProfileIdPr = X.I(e, "DefaultProfileId") };
+                foreach (var r in e.Elements("RecogProfile"))
+                {
+                    string cls = X.S(r, "Class");
+                    var page = new MpsPageRecogProfileRegistryClass();
+                    IMpsRecogProfile p = Enumerable.Range(0, page.Count).Any(i => page.ClassName(i) == cls)
+                        ? (IMpsRecogProfile)page.CreatePageRecogProfileByClassname(cls) : new MpsZoneRecogProfileRegistryClass().CreateZoneRecogProfileByClassname(cls);
+                    p.DataXML = r.Value;
+                    p.Id = X.I(r, "Id");
+                    RecogProfiles.Add(p);
+                }
+            }
         }
 
         void ReadClass(CscClass c, XElement e)
@@ -434,6 +456,9 @@ namespace Galtarix.Cascade.Project
             e.Add(ResultMatrixExceptions.L.Select(x => new XElement("ResultMatrixException", new XAttribute("Source", x.SourceClassID), new XAttribute("Destination", x.DestinationClassID),
                 new XAttribute("Status", (int)x.ExceptionStatus), new XAttribute("Comment", x.Comment ?? ""))));
             e.Add(m_ProtectedLicenses.Select(p => new XElement("ProtectedLicense", new XAttribute("Id", p))));
+            e.Add(new XAttribute("DefaultProfileId", RecogProfiles.DefaultProfileIdPr));
+            for (int i = 0; i < RecogProfiles.Count; i++)
+                e.Add(new XElement("RecogProfile", new XAttribute("Id", RecogProfiles[i].Id), new XAttribute("Class", RecogProfiles[i].ClassName), RecogProfiles[i].DataXML));
             new System.Xml.Linq.XDocument(e).Save(this.FileName);
         }
 

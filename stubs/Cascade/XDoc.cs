@@ -44,6 +44,10 @@ namespace Galtarix.Cascade.XDoc
     public enum CscXFolderAccessPermissions : uint { cscXFolderAccessPermissionNone = 0 }
     public enum CscExtractionFieldType { cscExtractionFieldTypeSimple = 0, cscExtractionFieldTypeTable = 1 }
 
+    /// <summary>Settings for turning a colour page into black and white; this stand-in uses a fixed middle threshold.</summary>
+    public interface ICscColorConversion { }
+    public class CscColorConversion : ICscColorConversion { }
+
     public interface ICscXDocument : Galtarix.Cascade.Project.CscXDocTypes.ICscXDocument { }
 
     /// <summary>All members live on Project.CscXDocument, so one object passes as either name.</summary>
@@ -99,7 +103,7 @@ namespace Galtarix.Cascade.XDoc
             }
             return Img;
         }
-        public Galtarix.Cascade.Image.CscImage GetBitonalImage(object ColorConversion = null) { return GetImage().Bitonal(); }
+        public Galtarix.Cascade.Image.CscImage GetBitonalImage(ICscColorConversion ColorConversion = null) { return GetImage().Bitonal(); }
         /// <summary>This stand-in renders no separate display images.</summary>
         public bool HasDisplayImage() { return false; }
         public Galtarix.Cascade.Image.CscImage GetDisplayImage() { return GetImage(); }

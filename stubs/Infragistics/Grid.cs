@@ -31,13 +31,12 @@ namespace Infragistics.Win.UltraWinGrid
     public enum SortComparisonType { Default, CaseSensitive, CaseInsensitive }
     public enum SortIndicator { Default, None, Ascending, Descending, Disabled }
     public enum TipStyle { Default, Show, Hide }
-    public enum UltraGridAction { EnterEditMode, ExitEditMode, NextCell, PrevCell }
+    public enum UltraGridAction { EnterEditMode, ExitEditMode, NextCell }
     public enum UpdateMode { OnCellChangeOrLostFocus, OnCellChange, OnRowChange, OnUpdate }
     public enum ViewStyle { SingleBand, MultiBand }
 
     public class UltraGridOverride
     {
-        public DefaultableBoolean AllowAddNew { get; set; }
         public AllowColMoving AllowColMoving { get; set; }
         public AllowColSwapping AllowColSwapping { get; set; }
         public DefaultableBoolean AllowDelete { get; set; }
@@ -144,12 +143,9 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridColumn this[string key] { get { UltraGridColumn c = Find(key); if (c == null) throw new ArgumentException("Key not found: " + key); return c; } }
         public bool Exists(string key) { return Find(key) != null; }
         /// <summary>Adds an unbound column.</summary>
-        public UltraGridColumn Add() { return Add("Column " + list.Count); }
-        public UltraGridColumn Add(string key) { return Add(key, key); }
-        public UltraGridColumn Add(string key, string caption)
+        public UltraGridColumn Add()
         {
-            UltraGridColumn c = new UltraGridColumn(key) { Unbound = true };
-            c.Header.Caption = caption;
+            UltraGridColumn c = new UltraGridColumn("Column " + list.Count) { Unbound = true };
             Attach(c);
             if (band.Grid != null) band.Grid.AddUnbound(c);
             return c;
@@ -297,7 +293,6 @@ namespace Infragistics.Win.UltraWinGrid
         public object ListObject { get { return Row.DataBoundItem; } }
         public Appearance Appearance { get { return appearance; } }
         public CellsCollection Cells { get { return new CellsCollection(this); } }
-        public UltraGridBand Band { get { return grid.DisplayLayout.Bands[0]; } }
         public bool Hidden { get { return !Row.Visible; } set { grid.SetRowVisible(Row, !value); } }
         public bool Activated
         {
@@ -323,7 +318,6 @@ namespace Infragistics.Win.UltraWinGrid
         public int Count { get { return row.Row.Cells.Count; } }
         public UltraGridCell this[int index] { get { return row.Cell(row.Row.DataGridView.Columns[index]); } }
         public UltraGridCell this[string key] { get { return row.Cell(row.Row.DataGridView.Columns[key]); } }
-        public UltraGridCell this[UltraGridColumn column] { get { return row.Cell(column.Col); } }
         public IEnumerator GetEnumerator() { foreach (DataGridViewColumn c in row.Row.DataGridView.Columns) yield return row.Cell(c); }
     }
 

@@ -15,11 +15,18 @@ namespace Infragistics.Win.UltraWinScrollBar
 
 namespace Infragistics.Win.FormattedLinkLabel
 {
-    /// <summary>Shows its value as read-only text.</summary>
+    /// <summary>Shows its value, text with markup such as &lt;b&gt; and &amp;nbsp;, as plain read-only text.</summary>
     public class UltraFormattedTextEditor : TextBox
     {
+        object value;
         public UltraFormattedTextEditor() { ReadOnly = true; Multiline = true; BorderStyle = BorderStyle.None; }
-        public object Value { get { return Text; } set { Text = value == null ? "" : value.ToString(); } }
+        public object Value { get { return value; } set { this.value = value; Text = PlainText(value); } }
+        internal static string PlainText(object markup)
+        {
+            if (markup == null || markup == DBNull.Value) return "";
+            string s = System.Text.RegularExpressions.Regex.Replace(markup.ToString(), "<br\\s*/?>", Environment.NewLine, System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+            return System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(s, "<[^>]*>", ""));
+        }
         public UltraWinScrollBar.ScrollBarDisplayStyle ScrollBarDisplayStyle
         {
             get { return ScrollBars == ScrollBars.None ? UltraWinScrollBar.ScrollBarDisplayStyle.Never : UltraWinScrollBar.ScrollBarDisplayStyle.WhenNeeded; }
@@ -58,14 +65,27 @@ namespace Infragistics.Win.UltraWinStatusBar
         public int Count { get { return items.Count; } }
         public UltraStatusPanel this[int index] { get { return (UltraStatusPanel)items[index]; } }
         public UltraStatusPanel this[string key] { get { foreach (UltraStatusPanel p in items) if (p.Key == key) return p; throw new ArgumentException("Key not found: " + key); } }
-        public void AddRange(UltraStatusPanel[] panels) { items.AddRange(panels); }
+        public void AddRange(UltraStatusPanel[] panels) { items.RemoveByKey(UltraStatusBar.TextKey); items.AddRange(panels); }
         public IEnumerator GetEnumerator() { return items.GetEnumerator(); }
     }
 
     public class UltraStatusBar : StatusStrip
     {
+        internal const string TextKey = "\0text";
         public UltraStatusBar() { SizingGrip = false; }
         public UltraStatusPanelsCollection Panels { get { return new UltraStatusPanelsCollection(Items); } }
+        /// <summary>A bar without panels shows its Text.</summary>
+        public override string Text
+        {
+            get { return base.Text; }
+            set
+            {
+                base.Text = value;
+                if (Items.Count > 0 && !Items.ContainsKey(TextKey)) return;
+                if (!Items.ContainsKey(TextKey)) Items.Add(new ToolStripStatusLabel { Name = TextKey, Spring = true, TextAlign = ContentAlignment.MiddleLeft });
+                Items[TextKey].Text = value;
+            }
+        }
     }
 }
 
@@ -73,9 +93,6 @@ namespace Infragistics.Win.UltraWinToolTip
 {
     public class UltraToolTipInfo
     {
-        public UltraToolTipInfo() { }
-        public UltraToolTipInfo(string toolTipText, ToolTipImage toolTipImage, string toolTipTitle, DefaultableBoolean enabled)
-        { ToolTipText = toolTipText; ToolTipImage = toolTipImage; ToolTipTitle = toolTipTitle; }
         public string ToolTipText { get; set; }
         public string ToolTipTitle { get; set; }
         public ToolTipImage ToolTipImage { get; set; }
@@ -187,7 +204,6 @@ namespace Infragistics.Win.UltraWinTabControl
         public UltraTab() { }
         public UltraTab(bool allocatePage) { }
         internal UltraTabControl Owner;
-        public string Key { get; set; }
         public string ForceApplyResources { get; set; }
         public UltraTabPageControl TabPage { get { return page; } set { page = value; if (page != null && text != null) page.Text = text; } }
         public string Text { get { return page != null ? page.Text : text; } set { text = value; if (page != null) page.Text = value; } }
@@ -203,7 +219,6 @@ namespace Infragistics.Win.UltraWinTabControl
         internal UltraTabsCollection(UltraTabControl owner) { this.owner = owner; }
         public int Count { get { return list.Count; } }
         public UltraTab this[int index] { get { return list[index]; } }
-        public UltraTab this[string key] { get { return list.Find(t => t.Key == key); } }
         public void AddRange(UltraTab[] tabs) { foreach (UltraTab t in tabs) { t.Owner = owner; list.Add(t); } }
         public int IndexOf(UltraTab tab) { return list.IndexOf(tab); }
         internal UltraTab ForPage(TabPage page) { return list.Find(t => t.TabPage == page); }
@@ -287,7 +302,6 @@ namespace Infragistics.Win.UltraWinExplorerBar
         internal readonly LinkLabel Link = new LinkLabel { AutoSize = true, LinkBehavior = LinkBehavior.HoverUnderline, ImageAlign = ContentAlignment.MiddleLeft, TextAlign = ContentAlignment.MiddleLeft };
         bool visible = true;
         public UltraExplorerBarItem() { settings.Owner = Link; }
-        public UltraExplorerBarItem(string key) : this() { Key = key; }
         internal UltraExplorerBarGroup Group;
         public string Key { get; set; }
         public string Text { get { return Link.Text; } set { Link.Text = value; } }
@@ -316,7 +330,6 @@ namespace Infragistics.Win.UltraWinExplorerBar
         internal readonly Label Caption = new Label { Dock = DockStyle.Top, Font = new Font(Control.DefaultFont, FontStyle.Bold), Height = 22, TextAlign = ContentAlignment.MiddleLeft, BackColor = SystemColors.ActiveCaption, ForeColor = SystemColors.ActiveCaptionText };
         internal readonly FlowLayoutPanel Panel = new FlowLayoutPanel { Dock = DockStyle.Top, FlowDirection = FlowDirection.TopDown, WrapContents = false, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, Padding = new Padding(6, 4, 4, 8) };
         public UltraExplorerBarGroup() { items = new UltraExplorerBarItemsCollection(this); }
-        public UltraExplorerBarGroup(string key) : this() { Key = key; }
         internal UltraExplorerBar Bar;
         public string Key { get; set; }
         public string Text { get { return Caption.Text; } set { Caption.Text = value; } }

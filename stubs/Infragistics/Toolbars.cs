@@ -18,8 +18,21 @@ namespace Infragistics.Win.UltraWinToolbars
 
     public class AppearanceHolder
     {
-        Appearance appearance = new Appearance();
-        public Appearance Appearance { get { return appearance; } set { appearance = value ?? new Appearance(); } }
+        Appearance appearance;
+        internal event EventHandler Changed;
+        public AppearanceHolder() { Appearance = new Appearance(); }
+        public Appearance Appearance
+        {
+            get { return appearance; }
+            set
+            {
+                if (appearance != null) appearance.ImageChanged -= OnChanged;
+                appearance = value ?? new Appearance();
+                appearance.ImageChanged += OnChanged;
+                OnChanged(this, EventArgs.Empty);
+            }
+        }
+        void OnChanged(object sender, EventArgs e) { if (Changed != null) Changed(this, e); }
     }
 
     /// <summary>What all instances of one tool (same key) share; each change shows on every item built for it.</summary>
@@ -27,6 +40,11 @@ namespace Infragistics.Win.UltraWinToolbars
     {
         internal readonly List<ToolStripItem> Items = new List<ToolStripItem>();
         readonly AppearanceHolder small = new AppearanceHolder(), large = new AppearanceHolder();
+        public SharedProps()
+        {
+            EventHandler showImage = delegate { foreach (ToolStripItem i in Items) i.Image = Image; };
+            small.Changed += showImage; large.Changed += showImage;
+        }
         string caption, toolTipText;
         bool enabled = true, visible = true;
         Shortcut shortcut;
@@ -74,7 +92,6 @@ namespace Infragistics.Win.UltraWinToolbars
     public class StateButtonTool : ToolBase
     {
         bool isChecked;
-        public StateButtonTool(string key) : this(key, "") { }
         public StateButtonTool(string key, string optionSetKey) : base(key) { OptionSetKey = optionSetKey; }
         public string OptionSetKey { get; set; }
         public StateButtonMenuDisplayStyle MenuDisplayStyle { get; set; }
@@ -113,9 +130,7 @@ namespace Infragistics.Win.UltraWinToolbars
         public int Count { get { return list.Count; } }
         public ToolBase this[int index] { get { return list[index]; } }
         public ToolBase this[string key] { get { ToolBase t = Find(key); if (t == null) throw new KeyNotFoundException(key); return t; } }
-        public void Add(ToolBase tool) { list.Add(tool); if (Added != null) Added(this, EventArgs.Empty); }
         public void AddRange(ToolBase[] tools) { list.AddRange(tools); if (Added != null) Added(this, EventArgs.Empty); }
-        public bool Exists(string key) { return Find(key) != null; }
         internal ToolBase Find(string key) { return list.Find(t => t.Key == key); }
         public IEnumerator GetEnumerator() { return list.GetEnumerator(); }
     }
@@ -317,7 +332,11 @@ namespace Infragistics.Win.UltraWinToolbars
                 ToolStripItem item;
                 if (tool is PopupMenuTool)
                 {
-                    ToolStripDropDownItem dd = onToolbar ? (ToolStripDropDownItem)new ToolStripDropDownButton() : new ToolStripMenuItem();
+                    DropDownArrowStyle arrow = ((PopupMenuTool)instance).DropDownArrowStyle != DropDownArrowStyle.Standard ? ((PopupMenuTool)instance).DropDownArrowStyle : ((PopupMenuTool)tool).DropDownArrowStyle;
+                    bool segmented = onToolbar && (arrow == DropDownArrowStyle.Segmented || arrow == DropDownArrowStyle.SegmentedStateButton);
+                    ToolStripDropDownItem dd = segmented ? new ToolStripSplitButton() : onToolbar ? (ToolStripDropDownItem)new ToolStripDropDownButton() : new ToolStripMenuItem();
+                    ToolBase popup = tool;
+                    if (segmented) ((ToolStripSplitButton)dd).ButtonClick += delegate { PerformClick(popup); };
                     AddItems(dd.DropDownItems, ((PopupMenuTool)tool).Tools, false, style);
                     item = dd;
                 }
@@ -337,8 +356,9 @@ namespace Infragistics.Win.UltraWinToolbars
                 }
                 sp.Items.Add(item);
                 ToolBase clicked = tool;
-                item.MouseDown += delegate { RaiseBeforeToolActivate(clicked); };
-                if (!(tool is PopupMenuTool)) item.Click += delegate { PerformClick(clicked); };
+                bool? allowed = null;
+                item.MouseDown += delegate { allowed = RaiseBeforeToolActivate(clicked); };
+                if (!(tool is PopupMenuTool)) item.Click += delegate { if (allowed ?? RaiseBeforeToolActivate(clicked)) PerformClick(clicked); allowed = null; };
                 items.Add(item);
             }
         }

@@ -73,7 +73,9 @@ namespace Infragistics.Win
         public FontData FontData { get { return fontData; } }
         public string ForceApplyResources { get; set; }
         public Color ForeColor { get; set; }
-        public object Image { get; set; }
+        object image;
+        public object Image { get { return image; } set { image = value; if (ImageChanged != null) ImageChanged(this, EventArgs.Empty); } }
+        internal event EventHandler ImageChanged;
         public Image ImageBackground { get; set; }
         public ImageBackgroundStyle ImageBackgroundStyle { get; set; }
         public HAlign ImageHAlign { get; set; }
@@ -112,7 +114,6 @@ namespace Infragistics.Win
     {
         readonly Appearance appearance = new Appearance();
         public ValueListItem() { }
-        public ValueListItem(object dataValue) { DataValue = dataValue; }
         public ValueListItem(object dataValue, string displayText) { DataValue = dataValue; DisplayText = displayText; }
         public object DataValue { get; set; }
         string displayText;
@@ -134,12 +135,11 @@ namespace Infragistics.Win
         public int Count { get { return items.Count; } }
         public ValueListItem this[int index] { get { return items[index]; } }
         public ValueListItem Add(ValueListItem item) { items.Add(item); item.Changed += ItemChanged; OnChanged(); return item; }
-        public ValueListItem Add(object dataValue) { return Add(new ValueListItem(dataValue)); }
+        public ValueListItem Add(object dataValue) { return Add(new ValueListItem { DataValue = dataValue }); }
         public ValueListItem Add(object dataValue, string displayText) { return Add(new ValueListItem(dataValue, displayText)); }
         public void AddRange(ValueListItem[] range) { foreach (ValueListItem i in range) i.Changed += ItemChanged; items.AddRange(range); OnChanged(); }
         public void Insert(int index, ValueListItem item) { items.Insert(index, item); item.Changed += ItemChanged; OnChanged(); }
         public void Remove(ValueListItem item) { if (items.Remove(item)) OnChanged(); }
-        public void Remove(int index) { items.RemoveAt(index); OnChanged(); }
         public void Clear() { items.Clear(); OnChanged(); }
         public bool Contains(ValueListItem item) { return item != null && items.Contains(item); }
         public int IndexOf(ValueListItem item) { return items.IndexOf(item); }

@@ -129,11 +129,13 @@ namespace Galtarix.Memphis.Forms
         public event MpsRotateEventHandler OnRotate;
         public event MpsGetRecogProfileByIDEventHandler OnGetRecogProfileByID;
 
+        /// <summary>Kept for the host; this stand-in recognizes the pages one after another.</summary>
         public int MaxRecognitionProcesses { get; set; } = 1;
 
         // Neither makes nor checks a key: this stand-in has no licence of its own.
         public void ActivateLicense(string Company, string Developer, string Expiry, int CheckSum) { }
 
+        // Holds no engine process to release.
         public void Deinit() { }
 
         /// <summary>PageNr -1 recognizes every page marked ExecuteOCR, else only that page.</summary>

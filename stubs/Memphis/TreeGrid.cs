@@ -104,7 +104,13 @@ namespace Galtarix.Memphis.TreeGrid
 
     public class AxMpsTreeGrid : UserControl, ISupportInitialize, MpsTreeGrid
     {
-        private readonly DataGridView g = new DataGridView
+        /// <summary>Leaves Enter outside an edit to the key events, as the original grid did, instead of moving a row down.</summary>
+        private sealed class Grid : DataGridView
+        {
+            protected override bool ProcessDialogKey(Keys keyData) => (keyData & Keys.KeyCode) == Keys.Enter && !IsCurrentCellInEditMode ? false : base.ProcessDialogKey(keyData);
+            protected override bool ProcessDataGridViewKey(KeyEventArgs e) => e.KeyCode == Keys.Enter && !IsCurrentCellInEditMode ? false : base.ProcessDataGridViewKey(e);
+        }
+        private readonly DataGridView g = new Grid
         {
             Dock = DockStyle.Fill, AllowUserToAddRows = false, AllowUserToDeleteRows = false, AllowUserToResizeRows = false,
             MultiSelect = false, EditMode = DataGridViewEditMode.EditProgrammatically, SelectionMode = DataGridViewSelectionMode.FullRowSelect,
@@ -259,6 +265,7 @@ namespace Galtarix.Memphis.TreeGrid
         public string RowColText { get => Convert.ToString(g.TopLeftHeaderCell.Value); set => g.TopLeftHeaderCell.Value = value; }
         public OLEDropModeConstants OLEDropMode { get => g.AllowDrop ? OLEDropModeConstants.mpsOLEDropManual : 0; set => g.AllowDrop = value == OLEDropModeConstants.mpsOLEDropManual; }
 
+        public new bool Focus() => g.Focus();
         public void Clear() => g.Rows.Clear();
         public int AddItem(string Text) => InsertItem(g.RowCount, Text);
         public int InsertItem(int Index, string Text)

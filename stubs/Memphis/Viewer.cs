@@ -138,7 +138,7 @@ namespace Galtarix.Memphis.Viewer
         public MpsDocProps DocProps { get; }
         public IMpsSelectionZones Zones => m_Zones;
 
-        /// <summary>An image, an image file name, or an engine object naming its image file (Filename).</summary>
+        /// <summary>An image, an image file name, or an engine object holding its image or naming its image file (Filename).</summary>
         public object Document
         {
             get => m_Document;
@@ -148,10 +148,12 @@ namespace Galtarix.Memphis.Viewer
 
         private void LoadImage()
         {
-            Image = m_Document as Image;
+            const System.Reflection.BindingFlags Flags = System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.IgnoreCase;
+            var props = m_Document?.GetType().GetProperties(Flags);
+            Image = m_Document as Image ?? props?.FirstOrDefault(p => typeof(Image).IsAssignableFrom(p.PropertyType) && p.GetIndexParameters().Length == 0)?.GetValue(m_Document) as Image;
             if (Image == null && m_Document != null)
             {
-                string file = m_Document as string ?? m_Document.GetType().GetProperty("Filename", System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.IgnoreCase)?.GetValue(m_Document) as string;
+                string file = m_Document as string ?? m_Document.GetType().GetProperty("Filename", Flags)?.GetValue(m_Document) as string;
                 // A document the viewer cannot draw (such as a PDF) shows an empty page.
                 try { if (File.Exists(file)) Image = Image.FromStream(new MemoryStream(File.ReadAllBytes(file))); } catch (ArgumentException) { }
             }

@@ -102,7 +102,7 @@ Public Class SharedTests
         For Each Caption As String In Captions
             Dim Tool As New Infragistics.Win.UltraWinToolbars.ButtonTool(Caption)
             Tool.SharedProps.Caption = Caption
-            Manager.Tools.Add(Tool)
+            Manager.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {Tool})
         Next
 
         Galtarix.Shared.DefineAcceleratorKeys(Manager, "SOFTWARE\Galtarix\Transformation\4.0\Languages")
