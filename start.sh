@@ -11,12 +11,17 @@ if [ -d "$root/registry" ]; then
 fi
 # The capture installation that the seed points at: programs, server and local folders of the capture host stand-in.
 mkdir -p "$root/bin/capture/Bin" "$root/bin/capture/Server/Config" "$root/bin/capture/Local"
+# The seed of the capture server (its users, a batch waiting for the mailroom and the batch class's project), copied once.
+cp -rn "$root/capture/." "$root/bin/capture/"
 [ -f "$root/bin/AscentCapture.dll" ] && cp "$root/bin/AscentCapture.dll" "$root/bin/capture/Bin/ACLicClnt.dll"
 case "$name" in
   PatchInstaller) exe=PatchInstaller.exe; window=no ;;
   ServerScheduler) exe=Galtarix.Server.SchedulerService.exe; window=no; service=yes ;;
   ExtractionService[1-4]) exe=Galtarix.Server.$name.exe; window=no; service=yes ;;
   ServiceConfiguration) exe=ServiceConfiguration.exe; window=yes ;;
+  MailroomService) exe=MailroomService.exe; window=no ;;
+  KBModuleService) exe=KBModuleService.exe; window=no ;;
+  ProjectBuilder) exe=ProjectBuilder.exe; window=yes ;;
   *) echo "unknown program: $name" >&2; exit 2 ;;
 esac
 run=(mono "$root/bin/$exe")

@@ -198,7 +198,7 @@ Public Class MailroomService
             ' keeps retrying with them. Any registry error is ignored the same way.
             If Not oKey Is Nothing Then
                 Username = oKey.GetValue("Username", "").ToString
-                Password = oKey.GetValue("Password", "").ToString
+                Password = oKey.GetValue("PasswordAC", "").ToString
 
                 Decrypt(Password, SECKEY, "Password decryption failed")
             End If

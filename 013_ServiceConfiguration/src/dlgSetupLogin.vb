@@ -231,7 +231,7 @@ Public Class dlgSetupLogin
         Try
             ' Written here as a DWORD and read back with implicit conversion. Only 1 means
             ' enabled; any other number leaves the box unchecked.
-            If Not m_ServerReg.GetValue("AutoStartBatchProcessing") Is Nothing And m_ServerReg.GetValue("AutoStartBatchProcessing") <> "" Then
+            If Not m_ServerReg.GetValue("AutoStartBatchProcessing") Is Nothing And CStr(m_ServerReg.GetValue("AutoStartBatchProcessing")) <> "" Then
                 nAutoStart = m_ServerReg.GetValue("AutoStartBatchProcessing")
             Else
                 m_ServerReg.SetValue("AutoStartBatchProcessing", 0)
@@ -253,7 +253,7 @@ Public Class dlgSetupLogin
     Private Sub InitBatchMode()
         Dim nBatchMode As Integer = 0
         Try
-            If Not m_ServerReg.GetValue("BatchMode") Is Nothing And m_ServerReg.GetValue("BatchMode") <> "" Then
+            If Not m_ServerReg.GetValue("BatchMode") Is Nothing And CStr(m_ServerReg.GetValue("BatchMode")) <> "" Then
                 nBatchMode = m_ServerReg.GetValue("BatchMode")
             Else
                 m_ServerReg.SetValue("BatchMode", 0)

@@ -1,7 +1,6 @@
 Imports Galtarix.OEM
 Imports Microsoft.Win32
 Imports Galtarix.AC7.Mailroom.Common
-Imports Galtarix.AC7.Mailroom.Common.[Global]
 Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Shared
 Imports Galtarix.Shared

@@ -21,7 +21,7 @@ Module modMain
 		Dim strLocation As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 		' Folder of the running executable without a trailing backslash, e.g. "C:\App\Svr.exe"
 		' gives "C:\App".
-		Dim strFolder As String = strLocation.Substring(0, strLocation.LastIndexOf("\"c))
+		Dim strFolder As String = strLocation.Substring(0, strLocation.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
 		Dim configFile As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
 		If Not configFile Is Nothing AndAlso configFile.Length > 0 Then

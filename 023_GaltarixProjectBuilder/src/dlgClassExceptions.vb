@@ -215,7 +215,7 @@ Partial Public Class dlgClassExceptions
         column.Width = 50
         ' The cell holds a class ID, and the row's ValueList maps it to a display name.
         column.DataType = GetType(Int32)
-        column.Style = ColumnStyle.DropDownList
+        column.Style = UltraWinGrid.ColumnStyle.DropDownList
         column.ButtonDisplayStyle = Infragistics.Win.UltraWinGrid.ButtonDisplayStyle.OnCellActivate
         column.CellClickAction = CellClickAction.Edit
 
@@ -229,7 +229,7 @@ Partial Public Class dlgClassExceptions
         column.Header.Appearance.TextTrimming = TextTrimming.EllipsisCharacter
         column.Width = 50
         column.DataType = GetType(Int32)
-        column.Style = ColumnStyle.DropDownList
+        column.Style = UltraWinGrid.ColumnStyle.DropDownList
         column.ButtonDisplayStyle = Infragistics.Win.UltraWinGrid.ButtonDisplayStyle.OnCellActivate
         column.CellClickAction = CellClickAction.Edit
 
@@ -243,7 +243,7 @@ Partial Public Class dlgClassExceptions
         column.Header.Appearance.TextTrimming = TextTrimming.EllipsisCharacter
         column.Width = 50
         column.DataType = GetType(Int32)
-        column.Style = ColumnStyle.DropDownList
+        column.Style = UltraWinGrid.ColumnStyle.DropDownList
         column.ButtonDisplayStyle = Infragistics.Win.UltraWinGrid.ButtonDisplayStyle.OnCellActivate
         column.CellClickAction = CellClickAction.Edit
 
@@ -259,7 +259,7 @@ Partial Public Class dlgClassExceptions
         column.DataType = GetType(String)
         column.DefaultCellValue = String.Empty
         column.CellActivation = Activation.AllowEdit
-        column.Style = ColumnStyle.Edit
+        column.Style = UltraWinGrid.ColumnStyle.Edit
         column.CellClickAction = CellClickAction.Edit
 
         m_bInitialized = True

@@ -213,4 +213,23 @@ Module modHelpers
         CopyClsResult(oProject, oDocNode, oXDocNode)
         Return oDocNode
     End Function
+    ''' <summary>
+    ''' The field of the class (or of a class above it) that holds the vendor name, "" when it has none.
+    ''' </summary>
+    Public Function GetVendorNameField(ByVal oClass As CscClass) As String
+        Do While oClass IsNot Nothing
+            For i As Integer = 0 To oClass.Fields.Count - 1
+                If oClass.Fields.Item(i).Name.Replace("_", "").ToLower().Contains("vendorname") Then Return oClass.Fields.Item(i).Name
+            Next
+            oClass = oClass.ParentClass
+        Loop
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' True when some part of the window is on a screen.
+    ''' </summary>
+    Public Function IsWindowVisible(ByVal oForm As Form) As Boolean
+        Return Screen.AllScreens.Any(Function(s) s.WorkingArea.IntersectsWith(oForm.Bounds))
+    End Function
 End Module

@@ -9,8 +9,8 @@ Public Module modMain
     Public Const ProjectFileFilter As String = "Project files (*.fpr)|*.fpr|All files (*.*)|*.*"
 
     ''' <summary>
-    ''' Validates every document of the batch with its extraction class, then the folder rules of the project.
-    ''' Documents without an extraction class are left as they are.
+    ''' Validates every document of the batch with its extraction class; documents without one are left as they
+    ''' are. The folder rules are validated by the project's RootFolder.ValidateRules.
     ''' </summary>
     Public Sub ValidateBatch(ByVal oProject As CscProject, ByVal oRootFolder As CscXFolder)
         Dim i As Integer
@@ -18,7 +18,6 @@ Public Module modMain
             Dim oXDoc As Galtarix.Cascade.XDoc.CscXDocument = HAFileOperations.HA_LoadXDocFromXDocInfo(oRootFolder.GetDocInfoByGlobalIndex(i))
             If Len(oXDoc.ExtractionClass) > 0 Then oProject.ClassByName(oXDoc.ExtractionClass).ValidateAll(oXDoc)
         Next
-        oProject.RootFolder.ValidateRules(oRootFolder)
     End Sub
 
     ''' <summary>

@@ -8,7 +8,7 @@ using Microsoft.Win32;
 
 namespace ACDB
 {
-    public class Batch
+    public partial class Batch
     {
         private readonly XmlDocument document = new XmlDocument();
         private readonly string fileName;
@@ -38,7 +38,7 @@ namespace ACDB
         public void Save() { document.Save(fileName); }
     }
 
-    public class Login2
+    public partial class Login2
     {
         private const string CaptureKey = @"SOFTWARE\Galtarix Image Products\Ascent Capture\3.0";
 

@@ -4,6 +4,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
+using System.Text;
 using System.Xml.Linq;
 using Galtarix.Cascade.XDoc;
 using CscXDocument = Galtarix.Cascade.Project.CscXDocTypes.CscXDocument;
@@ -80,7 +81,7 @@ namespace Galtarix.Cascade.Project
                     int si = Sources.L.FindIndex(s => s.FileName == file);
                     if (si < 0) { var sf = Source.Sources.L[sp.IndexOfSourceFile]; Sources.L.Add(new CscCDocSourceFile { Doc = this, FileName = sf.FileName, FileType = sf.FileType }); si = Sources.Count - 1; }
                     var np = new CscXDocPage { IndexOfSourceFile = si, PageIndexInSourceFile = sp.PageIndexInSourceFile, Rotation = sp.Rotation, LongTag = sp.LongTag,
-                        SplitPage = sp.SplitPage, PageClassificationResult = sp.PageClassificationResult, ClassificationResult = sp.ClassificationResult };
+                        SplitPage = sp.SplitPage, PageClassificationResult = sp.PageClassificationResult, ClassificationResult = sp.ClassificationResult, Paid = sp.Paid };
                     foreach (CscXDocWord w in sp.Words) np.Words.Append(new CscXDocWord { Text = w.Text, Left = w.Left, Top = w.Top, Width = w.Width, Height = w.Height });
                     AddPage(np, Index + i);
                 }
@@ -96,7 +97,7 @@ namespace Galtarix.Cascade.Project
                     Sources.L.Select(s => new XElement("SourceFile", new XAttribute("FileName", s.FileName), new XAttribute("FileType", s.FileType ?? ""))),
                     PageList.Select(p => new XElement("Page", new XAttribute("Source", p.IndexOfSourceFile), new XAttribute("PageInSource", p.PageIndexInSourceFile),
                         new XAttribute("Rotation", (int)p.Rotation), new XAttribute("LongTag", p.LongTag), new XAttribute("ExecuteOCR", p.ExecuteOCR),
-                        new XAttribute("SplitPage", p.SplitPage), new XAttribute("PageClass", p.PageClassificationResult ?? ""),
+                        new XAttribute("SplitPage", p.SplitPage), new XAttribute("PageClass", p.PageClassificationResult ?? ""), new XAttribute("Paid", p.Paid),
                         p.Words.L.Select(w => w.ToXml()), CscResult.ToXml(p.ClassificationResult))),
                     Representations.L.Select(r => new XElement("Representation", new XAttribute("Name", r.Name ?? ""), new XAttribute("Text", r.Text ?? ""))),
                     Fields.L.Select(f => f.ToXml()),
@@ -114,7 +115,7 @@ namespace Galtarix.Cascade.Project
                 foreach (var p in e.Elements("Page"))
                 {
                     var page = new CscXDocPage { IndexOfSourceFile = X.I(p, "Source"), PageIndexInSourceFile = X.I(p, "PageInSource"), Rotation = (Galtarix.Cascade.XDoc.CscXDocRotationTypeEnum)X.I(p, "Rotation"),
-                        LongTag = X.I(p, "LongTag"), ExecuteOCR = X.B(p, "ExecuteOCR"), SplitPage = X.B(p, "SplitPage"), PageClassificationResult = X.S(p, "PageClass"),
+                        LongTag = X.I(p, "LongTag"), ExecuteOCR = X.B(p, "ExecuteOCR"), SplitPage = X.B(p, "SplitPage"), PageClassificationResult = X.S(p, "PageClass"), Paid = X.B(p, "Paid"),
                         ClassificationResult = CscResult.FromXml(p.Element("Result")) };
                     foreach (var w in p.Elements("Word")) page.Words.Append(CscXDocWord.FromXml(w));
                     page.Doc = this; PageList.Add(page);
@@ -205,8 +206,8 @@ namespace Galtarix.Cascade.Project
         internal static string TypeOf(object r)
         {
             if (r is CscXDocNode) return "XDoc";
-            if (r is Galtarix.Cascade.Image.CscTextRepresentation) return "Asci";
-            if (r is Galtarix.Cascade.Image.CscTiffRepresentation) return "Tiff";
+            if (r is CscTextRepresentation) return "Asci";
+            if (r is CscTiffRepresentation) return "Tiff";
             var res = r as CscResult;
             return res == null ? "" : res.RepType;
         }
@@ -241,9 +242,9 @@ namespace Galtarix.Cascade.Project
         {
             var x = GetRepresentation("XDoc") as CscXDocNode;
             if (x != null && x.XDoc != null) return x.XDoc.Words.L.Select(w => w.Text).ToList();
-            var t = GetRepresentation("Asci") as Galtarix.Cascade.Image.CscTextRepresentation;
+            var t = GetRepresentation("Asci") as CscTextRepresentation;
             if (t != null) return Tokens(t.Text);
-            var i = GetRepresentation("Tiff") as Galtarix.Cascade.Image.CscTiffRepresentation;
+            var i = GetRepresentation("Tiff") as CscTiffRepresentation;
             if (i != null) { var f = Path.ChangeExtension(i.FileName, ".txt"); if (File.Exists(f)) return Tokens(File.ReadAllText(f)); }
             return new List<string>();
         }
@@ -270,12 +271,23 @@ namespace Galtarix.Cascade.Project
                 {
                     var doc = new CscDocNode { ClsClassID = node.ClsClassID };
                     if (DocType == "XDoc") { var x = new CscXDocNode(); x.SetFileName(f); doc.Representations.Append(x); }
-                    else if (DocType == "Tiff") doc.Representations.Append(new Galtarix.Cascade.Image.CscTiffRepresentation { FileName = f });
-                    else doc.Representations.Append(new Galtarix.Cascade.Image.CscTextRepresentation { FileName = f });
+                    else if (DocType == "Tiff") doc.Representations.Append(new CscTiffRepresentation { FileName = f });
+                    else doc.Representations.Append(new CscTextRepresentation { FileName = f });
                     node.Subnodes.Append(doc);
                 }
                 RootDoc.Subnodes.Append(node);
             }
         }
     }
+
+    /// <summary>A text file as a representation of a document.</summary>
+    public class CscTextRepresentation
+    {
+        public string FileName { get; set; } = "";
+        public CscTextEncoding TextEncoding { get; set; }
+        public string Text { get { return File.Exists(FileName) ? File.ReadAllText(FileName, TextEncoding == CscTextEncoding.CscTextEncodingUnicode ? Encoding.Unicode : Encoding.Default) : ""; } }
+    }
+
+    /// <summary>An image file as a representation of a document.</summary>
+    public class CscTiffRepresentation { public string FileName { get; set; } = ""; }
 }

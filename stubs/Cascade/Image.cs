@@ -1,11 +1,10 @@
 // Stand-in for the maker's document engine (Galtarix.Cascade.Image and .Image.PDFDocument): images loaded and
-// saved through System.Drawing, text and image representations of a document, and a PDF engine object that
+// saved through System.Drawing, and a PDF engine object that
 // starts and stops without a PDF library.
 using System;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
-using System.Text;
 
 namespace Galtarix.Cascade.Image
 {
@@ -107,17 +106,6 @@ namespace Galtarix.Cascade.Image
         }
     }
     public class CscImageClass : CscImage { }
-
-    /// <summary>A text file as a representation of a document.</summary>
-    public class CscTextRepresentation
-    {
-        public string FileName { get; set; } = "";
-        public Galtarix.Cascade.Project.CscTextEncoding TextEncoding { get; set; }
-        public string Text { get { return File.Exists(FileName) ? File.ReadAllText(FileName, TextEncoding == Galtarix.Cascade.Project.CscTextEncoding.CscTextEncodingUnicode ? Encoding.Unicode : Encoding.Default) : ""; } }
-    }
-
-    /// <summary>An image file as a representation of a document.</summary>
-    public class CscTiffRepresentation { public string FileName { get; set; } = ""; }
 }
 
 namespace Galtarix.Cascade.Image.PDFDocument

@@ -63,7 +63,7 @@ namespace Galtarix.Cascade.Project
         }
     }
     public class CscFieldDefs : CscNamedList<CscFieldDef> { public CscFieldDefs() { NameOf = f => f.Name; } }
-    public class CscLocatorDefs : CscNamedList<CscLocatorDef> { public CscLocatorDefs() { NameOf = f => f.Name; } }
+    public partial class CscLocatorDefs : CscNamedList<CscLocatorDef> { public CscLocatorDefs() { NameOf = f => f.Name; } }
 
     /// <summary>Classes: 1-based Item, as the engine's class collections.</summary>
     public class CscClasses : CscCollection<CscClass>
@@ -93,6 +93,7 @@ namespace Galtarix.Cascade.Project
         public void Extract(CscXDocument pXDoc)
         {
             pXDoc.ExtractionClass = Name;
+            foreach (CscXDocPage p in pXDoc.Pages) p.Paid = true;
             var words = pXDoc.Words.L;
             foreach (var def in Lineage().Reverse().SelectMany(c => c.Fields.L))
                 Fill(pXDoc.Fields.Create(def.Name), def, words);
@@ -269,7 +270,7 @@ namespace Galtarix.Cascade.Project
 
     /// <summary>The project: classes, folder definition, views and settings; classification, separation and
     /// foldering of documents by the rules the class names and views give.</summary>
-    public class CscProject : Galtarix.Cascade.Stat.ICscProject
+    public partial class CscProject : Galtarix.Cascade.Stat.ICscProject
     {
         public event _ICscProjectEvents_PerformOCROnDemandEventHandler PerformOCROnDemand;
         public event _ICscProjectEvents_XDocPageRotatedEventHandler XDocPageRotated;
@@ -381,10 +382,8 @@ namespace Galtarix.Cascade.Project
             Clear();
             var e = System.Xml.Linq.XDocument.Load(FileName).Root;
             this.FileName = Path.GetFullPath(FileName);
-            MinConfidence = X.D(e, "MinConfidence"); DefaultClassId = X.I(e, "DefaultClassId");
-            ValidateAfterBatchRestructuring = X.B(e, "ValidateAfterBatchRestructuring"); RotationOnDisk = X.B(e, "RotationOnDisk");
-            ADSEnabled = X.B(e, "ADSEnabled"); IsInvoiceProject = X.B(e, "IsInvoiceProject"); UseHierarchicalRules = X.B(e, "UseHierarchicalRules");
-            AutoXDocClassification = X.B(e, "AutoXDocClassification"); FolderByClass = X.B(e, "FolderByClass");
+            X.ReadSettings(this, e);
+            X.ReadSettings(CorrectionSettings, e.Element("CorrectionSettings"));
             ReadClass(RootClass, e);
             foreach (var f in e.Elements("FolderField")) RootFolder.FolderFields.L.Add(new CscFieldDef { Name = X.S(f, "Name") });
             foreach (var v in e.Elements("View")) { var view = Views.Add(X.S(v, "Name"), X.S(v, "Type")); view.FDSXmlPath = X.S(v, "FDSXmlPath"); view.Read(v); }
@@ -440,10 +439,8 @@ namespace Galtarix.Cascade.Project
         public void Save(string FileName)
         {
             this.FileName = Path.GetFullPath(FileName);
-            var e = new XElement("Project", new XAttribute("MinConfidence", X.F(MinConfidence)), new XAttribute("DefaultClassId", DefaultClassId),
-                new XAttribute("ValidateAfterBatchRestructuring", ValidateAfterBatchRestructuring), new XAttribute("RotationOnDisk", RotationOnDisk),
-                new XAttribute("ADSEnabled", ADSEnabled), new XAttribute("IsInvoiceProject", IsInvoiceProject), new XAttribute("UseHierarchicalRules", UseHierarchicalRules),
-                new XAttribute("AutoXDocClassification", AutoXDocClassification), new XAttribute("FolderByClass", FolderByClass));
+            var e = X.WriteSettings(this, new XElement("Project"));
+            e.Add(X.WriteSettings(CorrectionSettings, new XElement("CorrectionSettings")));
             WriteClass(RootClass, e);
             e.Add(RootFolder.FolderFields.L.Select(f => new XElement("FolderField", new XAttribute("Name", f.Name))));
             foreach (var v in Views.L)
@@ -487,18 +484,20 @@ namespace Galtarix.Cascade.Project
         }
 
         // ---- classification ----
-        /// <summary>Score of each class: how often its name occurs among the words, plus what the views find.</summary>
-        internal CscResultClass Classify(List<string> words)
+        /// <summary>Score of each class: how often its name occurs among the words, plus what the views find
+        /// (with View given: what that view alone finds).</summary>
+        internal CscResultClass Classify(List<string> words, CscView View = null)
         {
             var score = new Dictionary<int, double>();
-            foreach (var c in Classes)
-            {
-                int n = words.Count(w => string.Equals(w.TrimEnd(':', '.', ','), c.Name, StringComparison.OrdinalIgnoreCase));
-                if (n > 0) score[c.ClassID] = n;
-            }
-            foreach (var v in Views.L) v.Score(words, score);
+            if (View == null)
+                foreach (var c in Classes)
+                {
+                    int n = words.Count(w => string.Equals(w.TrimEnd(':', '.', ','), c.Name, StringComparison.OrdinalIgnoreCase));
+                    if (n > 0) score[c.ClassID] = n;
+                }
+            foreach (var v in Views.L.Where(v => View == null || v == View)) v.Score(words, score);
             double total = score.Values.Sum();
-            var r = new CscResultClass { RepType = ClsResultRepTag };
+            var r = new CscResultClass { RepType = View == null ? ClsResultRepTag : View.ClsResultRepTag };
             r.Initialize(MaxClassId + 1);
             foreach (var s in score.Where(s => s.Value > 0 && s.Key <= MaxClassId)) r.SetResultItem(s.Key, s.Value / total, CscResultType.cscResultTypeCandidate);
             if (r.NumberOfConfidences > 0 && r.BestConfidence(0) >= MinConfidence)
@@ -574,7 +573,7 @@ namespace Galtarix.Cascade.Project
             TrainingDone?.Invoke();
         }
 
-        /// <summary>Classifies every document of the set; each gets its result under ClsResultRepTag.</summary>
+        /// <summary>Classifies every document of the set; each gets its result under ClsResultRepTag, and the result of each view under the view's tag.</summary>
         public void ClassifyDocSet(CscFileDocSet DocSet)
         {
             ClassifyingStarted?.Invoke();
@@ -583,8 +582,12 @@ namespace Galtarix.Cascade.Project
             for (int i = 0; i < leaves.Count && !cancel; i++)
             {
                 ClassifyingDocument?.Invoke(i + 1, leaves.Count, "", ref cancel);
-                leaves[i].Representations.Remove(ClsResultRepTag);
-                leaves[i].Representations.Append(Classify(leaves[i].Words()));
+                var words = leaves[i].Words();
+                foreach (var r in new[] { Classify(words) }.Concat(Views.L.Select(v => Classify(words, v))))
+                {
+                    leaves[i].Representations.Remove(r.RepType);
+                    leaves[i].Representations.Append(r);
+                }
             }
             ClassifyingDone?.Invoke();
         }

@@ -30,6 +30,26 @@ namespace Galtarix.Cascade
         public static double D(XElement e, string n, double d = 0) { double v; return double.TryParse(S(e, n), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out v) ? v : d; }
         public static bool B(XElement e, string n, bool d = false) { bool v; return bool.TryParse(S(e, n), out v) ? v : d; }
         public static string F(double v) { return v.ToString("R", System.Globalization.CultureInfo.InvariantCulture); }
+        /// <summary>The settings of an object (its public read-write properties of plain value types) as attributes.</summary>
+        static IEnumerable<System.Reflection.PropertyInfo> Settings(object o)
+        {
+            return o.GetType().GetProperties().Where(p => p.CanRead && p.CanWrite && p.GetSetMethod() != null && p.GetIndexParameters().Length == 0
+                && (p.PropertyType.IsPrimitive || p.PropertyType.IsEnum));
+        }
+        public static XElement WriteSettings(object o, XElement e)
+        {
+            foreach (var p in Settings(o)) e.Add(new XAttribute(p.Name, Convert.ToString(p.GetValue(o, null), System.Globalization.CultureInfo.InvariantCulture)));
+            return e;
+        }
+        public static void ReadSettings(object o, XElement e)
+        {
+            if (e == null) return;
+            foreach (var p in Settings(o))
+            {
+                var a = e.Attribute(p.Name);
+                if (a != null) p.SetValue(o, p.PropertyType.IsEnum ? Enum.Parse(p.PropertyType, a.Value) : Convert.ChangeType(a.Value, p.PropertyType, System.Globalization.CultureInfo.InvariantCulture), null);
+            }
+        }
         public static string Full(string baseFile, string path)
         {
             if (string.IsNullOrEmpty(path) || Path.IsPathRooted(path) || string.IsNullOrEmpty(baseFile)) return path;
@@ -108,9 +128,9 @@ namespace Galtarix.Cascade.XDoc
         public bool HasDisplayImage() { return false; }
         public Galtarix.Cascade.Image.CscImage GetDisplayImage() { return GetImage(); }
         public void UnloadImage() { Img = null; }
-        /// <summary>Pages are counted once per licence id: the first call marks the page as paid.</summary>
-        public bool IsLicensePayed(int Id) { return !Paid.Add(Id); }
-        internal HashSet<int> Paid = new HashSet<int>();
+        /// <summary>A page is paid once extraction has worked on it (for every licence id); the mark is saved with the document.</summary>
+        public bool IsLicensePayed(int Id) { return Paid; }
+        internal bool Paid;
     }
 
     public class CscXDocPage : CscCDocPage { }
@@ -343,7 +363,8 @@ namespace Galtarix.Cascade.XDoc
         }
         internal void Set(CscXDocument d) { m_XDoc = d; }
         internal CscXDocument Loaded { get { return m_XDoc; } }
-        public void UnloadDocument() { if (m_XDoc != null) m_PageCount = m_XDoc.Pages.Count; m_XDoc = null; }
+        /// <summary>Drops the loaded document; one held only in memory (no file yet) stays.</summary>
+        public void UnloadDocument() { if (m_XDoc == null || string.IsNullOrEmpty(FileName)) return; m_PageCount = m_XDoc.Pages.Count; m_XDoc = null; }
     }
 
     public class CscXDocInfos : CscCollection<CscXDocInfo>
@@ -443,11 +464,8 @@ namespace Galtarix.Cascade.XDoc
             this.FileName = Path.GetFullPath(FileName);
             int n = 0;
             foreach (var i in AllDocInfos())
-            {
-                n++;
-                if (string.IsNullOrEmpty(i.FileName))
-                    i.FileName = Path.Combine(Path.GetDirectoryName(this.FileName), Path.GetFileNameWithoutExtension(this.FileName) + "_" + n + ".xdc");
-            }
+                while (string.IsNullOrEmpty(i.FileName) || AllDocInfos().Any(o => o != i && o.FileName == i.FileName))
+                    i.FileName = Path.Combine(Path.GetDirectoryName(this.FileName), Path.GetFileNameWithoutExtension(this.FileName) + "_" + (++n) + ".xdc");
             foreach (var i in AllDocInfos()) if (i.Loaded != null) i.Loaded.Save(i.FileName);
             new XDocument(ToXml()).Save(this.FileName);
         }

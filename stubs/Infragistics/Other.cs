@@ -395,7 +395,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
                     item.Link.LinkArea = separator ? new LinkArea(0, 0) : new LinkArea(0, int.MaxValue);
                     item.Link.Enabled = item.Settings.Enabled != DefaultableBoolean.False;
                     item.Link.Visible = item.Visible;
-                    item.Link.Links[0].Enabled = !separator;
+                    if (item.Link.Links.Count > 0) item.Link.Links[0].Enabled = !separator;
                     item.Link.Click -= LinkClick;
                     item.Link.Click += LinkClick;
                     g.Panel.Controls.Add(item.Link);

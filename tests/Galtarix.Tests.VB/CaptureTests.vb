@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Galtarix.AC7.BatchDef
+Imports Galtarix.AC7.Mailroom.Common
 Imports Microsoft.Win32
 Imports Xunit
 
@@ -9,6 +10,10 @@ Imports Xunit
 Public Class CaptureTests
 
     Private Shared ReadOnly ServerPath As String = Path.Combine(Path.GetTempPath(), "GaltarixCaptureTests")
+    Private Const D211 As Char = ACBatchMapping.CSSDelimiter211
+    Private Const D212 As Char = ACBatchMapping.CSSDelimiter212
+    Private Const D213 As Char = ACBatchMapping.CSSDelimiter213
+    Private Const D214 As Char = ACBatchMapping.CSSDelimiter214
 
     Shared Sub New()
         ' The capture installation: AscentInfo reads its version once per process.
@@ -130,6 +135,70 @@ Public Class CaptureTests
         Dim sBad = Path.Combine(ServerPath, "Bad.aex")
         File.WriteAllText(sBad, "[Modules]" & vbCrLf & "Mailroom" & vbCrLf & "RuntimeProgram MailroomSvr.exe" & vbCrLf)
         Assert.Throws(Of ArgumentOutOfRangeException)(Function() New AEXFile(sBad))
+    End Sub
+
+    <Fact>
+    Public Sub DocumentClassFieldsMapToExtractionFields()
+        Using oSetup = MakeSetup()
+            Dim oDocClass = oSetup.DocClasses(1)
+            modXML.SetCSSValue(oDocClass, modXML.CSSType.cssDocumentClass, CSS_DC_EXTRACTIONFIELDS, "Number" & D212 & "InvoiceNumber" & D211 & "Total" & D212 & "Amount" & D211 & "Gone" & D212 & "Date")
+            modXML.SetCSSValue(oDocClass, modXML.CSSType.cssDocumentClass, CSS_DC_DISPLAYFIELDS, "total")
+            Dim oBatchMapping As New ACBatchMapping(oSetup)
+            Dim oResult As New ACResultMapping(oBatchMapping) With {.DocumentClassName = "Invoice", .ExtractionClass = "Invoice"}
+
+            Assert.Equal("Number", oResult("InvoiceNumber").ACFieldName)
+            Assert.Equal("Total", oResult("Amount").ACFieldName)
+            Assert.Null(oResult("Date"))
+            Assert.Equal(New String() {"Total"}, oResult.GetDisplayFields())
+            Dim oMapping = oBatchMapping.GetDocClassFieldMapping("Invoice")
+            Assert.True(oMapping.FieldMappings("items").IsTable)
+            Assert.Equal("Number" & D212 & "InvoiceNumber" & D211 & "Total" & D212 & "Amount", oMapping.CSS_Fields)
+            Assert.Null(oBatchMapping.GetDocClassFieldMapping("Receipt"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FolderClassFieldsMapToFolderFields()
+        Using oSetup = MakeSetup()
+            Dim oMapping As New ACFolderMapping(oSetup.GetACFolderClassByName("Supplier"))
+            oMapping.CSS_FC_FOLDERFIELDS = "City" & D212 & "Town" & D211 & "Gone" & D212 & "Street"
+            Assert.Equal("City", oMapping("Town").ACFolderFieldName)
+            Assert.Null(oMapping("Street"))
+            Assert.Equal("City" & D212 & "Town", oMapping.CSS_FC_FOLDERFIELDS)
+            Assert.Equal("", oMapping.CSS_FC_DISPLAYFIELDS)
+            oMapping.CSS_FC_DISPLAYFIELDS = "CITY"
+            Assert.Equal("City", oMapping.CSS_FC_DISPLAYFIELDS)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TableColumnsMapToTheGlobalColumnsOfTheProject()
+        Dim sProject = Path.Combine(ServerPath, "Invoices.fpr")
+        File.WriteAllText(sProject, "<Project><GlobalColumn ID=""3"" Name=""Quantity""/><GlobalColumn ID=""7"" Name=""UnitPrice""/></Project>")
+        Dim oColumns = [Global].LoadProject(sProject).GlobalColumns
+        Using oSetup = MakeSetup()
+            Dim oMapping As New ACDocClassFieldMapping(New AscentCaptureAdminMod.DocumentClass(oSetup.DocClasses(1)))
+            Assert.Equal(New String() {"items", "number", "total"}, oMapping.FieldMappings.Keys)
+            Dim oTable = oMapping.FieldMappings("items")
+            oTable.XDocFieldName = "LineItems"
+            oTable.InitTableMappingForSetup("Qty" & D214 & "3" & D211 & "Price" & D214 & "7" & D211 & "Gone" & D214 & "7", oColumns)
+            Assert.Equal("Qty", oTable.GetTableMapping().GetAscentColName("Quantity"))
+            Assert.Equal("Items" & D212 & "LineItems" & D212 & "Price" & D214 & "7" & D211 & "Qty" & D214 & "3", oMapping.CSS_Tables)
+        End Using
+        Dim oRuntime As New ACTableMapping()
+        oRuntime.InitTableMappingForRuntime("Qty" & D214 & "3" & D211 & "Price" & D214 & "7" & D211 & "Gone" & D214 & "9", oColumns)
+        Assert.Equal("Price", oRuntime.GetColumnByExtractionColumnName("UnitPrice").ACColName)
+        Assert.Equal(2, oRuntime.GetColumnCount())
+        Dim sError As String = ""
+        Assert.Null([Global].LoadProject(Path.Combine(ServerPath, "None.fpr"), sError))
+        Assert.NotEqual("", sError)
+    End Sub
+
+    <Fact>
+    Public Sub GlobalPathsLieInTheCaptureInstallation()
+        Assert.Equal(ServerPath & "\TransformationDB\Projects", [Global].PublishPath())
+        Assert.Equal(ServerPath & "\Mailroom.aex", [Global].AexPath())
+        Assert.Matches("^\{[0-9A-F]{8}(-[0-9A-F]{4}){3}-[0-9A-F]{12}\}$", [Global].CreateGUIDStr())
     End Sub
 
 End Class

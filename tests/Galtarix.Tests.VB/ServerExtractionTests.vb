@@ -119,7 +119,50 @@ Public Class ServerExtractionTests
         Assert.Equal(2, oFolder.Folders.Count)
         Assert.Equal("Invoice", oFolder.Folders.ItemByIndex(0).Fields.ItemByName("Class").Text)
         Assert.Equal("Miller", oFolder.Folders.ItemByIndex(0).Fields.ItemByName("Customer").Text)
-        Assert.True(oFolder.Folders.ItemByIndex(0).Fields.ItemByName("Customer").Valid)
+    End Sub
+
+    <Fact>
+    Public Sub SeparateDocument_StartsADocumentWhereThePageClassChanges()
+        Dim oXDoc As New CscXDocument
+        For Each sText As String In {"Invoice 1", "Invoice 2", "Letter 3"}
+            Dim sPage As String = Path.Combine(m_Dir, "Part" & oXDoc.Pages.Count & ".txt")
+            File.WriteAllText(sPage, sText)
+            oXDoc.CDoc.SourceFiles.AppendFile(sPage, "")
+        Next
+        oXDoc.Save(Path.Combine(m_Dir, "Stack.xdc"))
+        Dim oFolder As New CscXFolder
+        oFolder.DocInfos.AddByFilename(oXDoc.FileName)
+        oFolder.Save(Path.Combine(m_Dir, "Stack.xfd"))
+
+        Dim oServer As New clsExtractionServer
+        oServer.SeparateDocument(m_Project, oFolder.FileName, 0)
+        oXDoc.Load(oXDoc.FileName)
+        Assert.Equal({True, False, True}, {oXDoc.Pages.ItemByIndex(0).SplitPage, oXDoc.Pages.ItemByIndex(1).SplitPage, oXDoc.Pages.ItemByIndex(2).SplitPage})
+        Assert.Equal("Letter", oXDoc.Pages.ItemByIndex(2).PageClassificationResult)
+    End Sub
+
+    <Fact>
+    Public Sub FireBatchClose_ValidatesTheFolderRulesOnlyWhenTheModeValidates()
+        Dim oFolder As New CscXFolder
+        oFolder.Load(m_Batch)
+        oFolder.Fields.Create("Customer").Text = "Miller"
+        oFolder.Save(m_Batch)
+        Dim oServer As New clsExtractionServer
+        Dim oInfo As ModifiedInfo = Nothing
+
+        oServer.FireBatchOpen(m_Project, m_Batch, oInfo)
+        Assert.False(oInfo.IsSomethingModified)
+        oServer.FireBatchClose(m_Project, m_Batch, Galtarix.Cascade.Project.CscBatchCloseMode.cscBatchCompleteNormally, oInfo)
+        Assert.False(oInfo.IsSomethingModified)
+        oServer.FireBatchClose(m_Project, m_Batch, Galtarix.Cascade.Project.CscBatchCloseMode.cscBatchCloseValidateBatch, oInfo)
+        Assert.True(oInfo.FolderFieldsModified)
+        oFolder.Load(m_Batch)
+        Assert.True(oFolder.Fields.ItemByName("Customer").Valid)
+    End Sub
+
+    <Fact>
+    Public Sub ActivateLicense_RefusesWithoutTheActivationKey()
+        Assert.ThrowsAny(Of FormatException)(Function() New clsExtractionServer().ActivateLicense("", "", "", ""))
     End Sub
 
     <Fact>
@@ -141,6 +184,21 @@ Public Class ServerExtractionTests
         oSnapshot.Initialize(oFolder, True, True, True, False)
         oXDoc.Fields.ItemByName("Subject").Text = "Order"
         Assert.False(oSnapshot.ModifiedInfo.IsSomethingModified)
+    End Sub
+
+    <Fact>
+    Public Sub LicenseHelper_FindsTheLargestClassAndTheClassUsingALocator()
+        File.WriteAllText(m_Project, "<Project><Class ID=""1"" Name=""Letter""><Field Name=""A"" /><Field Name=""B"" />" &
+            "<Class ID=""2"" Name=""Order""><Field Name=""C"" /><Field Name=""D"" /><Field Name=""E"" /><Locator Name=""Anchor"" FeatureLicenseId=""103"" /></Class></Class></Project>")
+        Dim oProject As New Galtarix.Cascade.Project.CscProjectClass
+        oProject.Load(m_Project)
+        Dim sName As String = ""
+        Assert.Equal(3, LicenseHelper.GetMaximumFieldCount(oProject, sName))
+        Assert.Equal("Order", sName)
+        sName = ""
+        Assert.True(LicenseHelper.UsesLocatorByLicenseID(oProject, 103, sName))
+        Assert.Equal("Order", sName)
+        Assert.False(LicenseHelper.UsesLocatorByLicenseID(oProject, 104, sName))
     End Sub
 
     <Fact>

@@ -1,0 +1,138 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Galtarix.Cascade.Project
+Imports Galtarix.ProjectBuilder
+Imports Xunit
+
+''' <summary>
+''' The Project Builder (023) behind its licence check: the tests create the main window directly
+''' with the branding object, as clsAppStarter does once the licence is accepted.
+''' </summary>
+Public Class ProjectBuilderTests
+    Implements IDisposable
+
+    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "pb" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(m_sFolder)
+        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
+        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(m_sFolder, True)
+    End Sub
+
+    ''' <summary>
+    ''' A project with the classes Invoice (field Total) and Letter, and two text documents.
+    ''' </summary>
+    Private Function MakeProject(ByVal sName As String) As String
+        Dim sFile As String = Path.Combine(m_sFolder, sName & ".fpr")
+        File.WriteAllText(sFile, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""Total"" /></Class><Class ID=""2"" Name=""Letter"" /></Project>")
+        File.WriteAllText(Path.Combine(m_sFolder, "a.txt"), "Invoice number 7" & vbLf & "Total 120 EUR")
+        File.WriteAllText(Path.Combine(m_sFolder, "b.txt"), "Letter" & vbLf & "Dear Sir, this letter")
+        Return sFile
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal Parent As Control) As T
+        For Each oChild As Control In Parent.Controls
+            If TypeOf oChild Is T Then Return CType(oChild, T)
+            Dim oFound As T = Find(Of T)(oChild)
+            If oFound IsNot Nothing Then Return oFound
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function XDocOf(ByVal Node As CscDocNode) As Galtarix.Cascade.XDoc.CscXDocument
+        Return CType(Node.GetRepresentation("XDoc"), CscXDocNode).XDoc
+    End Function
+
+    <Fact>
+    Public Sub LoadProject_ListsItsClassesAndDocuments()
+        Dim sProject As String = MakeProject("p")
+        Using oOCR As New frmMain
+            oOCR.ProjectFilename = sProject
+            oOCR.DoAction(modHelpers.eAction.ActionOCRFolder)
+        End Using
+        Using oMain As New frmMain
+            oMain.ProjectFilename = sProject
+            Dim tvClasses As TreeView = Find(Of TreeView)(oMain)
+            Assert.Equal({"Invoice", "Letter"}, tvClasses.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
+            Assert.Equal({"a.xdc", "b.xdc"}, oDocs.Select(Function(n) Path.GetFileName(CType(n.GetRepresentation("XDoc"), CscXDocNode).FileName)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OCRFolder_WritesTheWordsOfEachDocument()
+        Dim sProject As String = MakeProject("p")
+        Using oMain As New frmMain
+            oMain.ProjectFilename = sProject
+            oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
+            Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
+            Assert.Equal(2, oDocs.Count)
+            Assert.Equal("Invoice number 7 Total 120 EUR", String.Join(" ", XDocOf(oDocs(0)).Words.Cast(Of Galtarix.Cascade.XDoc.CscXDocWord).Select(Function(w) w.Text)))
+            Assert.Equal("Invoice number 7" & vbCrLf & "Total 120 EUR", File.ReadAllText(Path.Combine(m_sFolder, "a.txt"), System.Text.Encoding.Unicode))
+            Assert.StartsWith("Letter", File.ReadAllText(Path.Combine(m_sFolder, "b.txt"), System.Text.Encoding.Unicode))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProcessSelection_ClassifiesAndExtractsEachDocument()
+        Dim sProject As String = MakeProject("p")
+        Using oMain As New frmMain
+            oMain.ProjectFilename = sProject
+            oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
+            Dim oList As ctlFileLists = Find(Of ctlFileLists)(oMain)
+            oList.CopySelNodesFromExtraction(oList.AllDocNodes().ToArray(), False)
+            oMain.DoAction(modHelpers.eAction.ActionProcessSelection)
+            Dim oDocs As List(Of CscDocNode) = oList.AllDocNodes()
+            Assert.Equal({1, 2}, oDocs.Select(Function(n) n.ClsClassID))
+            Assert.Equal("120", XDocOf(oDocs(0)).Fields.ItemByName("Total").Text)
+            Dim oSaved As New Galtarix.Cascade.XDoc.CscXDocument
+            oSaved.Load(Path.Combine(m_sFolder, "b.xdc"))
+            Assert.Equal("Letter", oSaved.ExtractionClass)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecentProject_Reopens()
+        Dim sFirst As String = MakeProject("first")
+        Dim sSecond As String = MakeProject("second")
+        Using oMain As New frmMain
+            oMain.ProjectFilename = sFirst
+            oMain.ProjectFilename = sSecond
+            Dim oLink As LinkLabel = Find(Of ctlProjectExBar)(oMain).Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).SelectMany(Function(c) c.Controls.Cast(Of Control)) _
+                .OfType(Of LinkLabel).First(Function(l) l.Text = "first.fpr")
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oLink, {EventArgs.Empty})
+            Assert.Equal(Path.GetFullPath(sFirst), oMain.ProjectFilename)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithoutLicence_StopsAtTheLicenceMessage()
+        Dim oTexts As New List(Of String)
+        Dim oCloser As New Timer With {.Interval = 100}
+        AddHandler oCloser.Tick, Sub()
+                                     For Each oBox As Form In Application.OpenForms
+                                         Dim oText = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                         If oText Is Nothing Then Continue For
+                                         oTexts.Add(CStr(oText.GetValue(oBox)))
+                                         oBox.Close()
+                                         Exit For
+                                     Next
+                                 End Sub
+        oCloser.Start()
+        m_IOEM = Nothing
+        Try
+            clsAppStarter.Main()
+        Finally
+            oCloser.Dispose()
+            RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf clsAppStarter.CurrentDomain_AssemblyResolve
+        End Try
+        Assert.Single(oTexts)
+        Assert.StartsWith("No license file (*.llc) was found", oTexts(0))
+        Assert.Null(m_IOEM)
+        Assert.Null(pfrmMain)
+    End Sub
+End Class
