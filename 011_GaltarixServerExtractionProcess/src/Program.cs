@@ -18,7 +18,7 @@ namespace Galtarix.Server.ExtractionProcess
             ServiceHost host = new ServiceHost(typeof(ExtractionProcessImpl));
             try
             {
-                NetNamedPipeBinding binding = new NetNamedPipeBinding();
+                NetTcpBinding binding = new NetTcpBinding();
                 // A 24-hour receive timeout keeps an idle pipe session from being dropped between
                 // scheduler calls.
                 binding.ReceiveTimeout = new TimeSpan(24, 0, 0);

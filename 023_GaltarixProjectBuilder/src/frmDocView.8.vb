@@ -58,16 +58,14 @@ Partial Public Class frmDocView
     End Sub
 
     ''' <summary>
-    ''' Shows the first page of the document, or nothing.
+    ''' Shows the first page of the document, or nothing; a document of a text file has no image.
     ''' </summary>
     Public Sub DisplayXDoc(ByVal oXDoc As CscXDocument)
         m_CurrentXDoc = oXDoc
         m_CurrentDisplayPage = 0
-        If oXDoc Is Nothing OrElse oXDoc.CDoc.Pages.Count = 0 Then
-            MpsViewer1.Document = Nothing
-        Else
-            DisplayXDocPage(0, True)
-        End If
+        MpsViewer1.Document = Nothing
+        If oXDoc Is Nothing OrElse oXDoc.CDoc.Pages.Count = 0 Then Exit Sub
+        DisplayXDocPage(0, oXDoc.CDoc.SourceFiles.ItemByIndex(0).FileType.ToUpper() <> "TXT")
     End Sub
 
     Private Sub InitToolbar()
