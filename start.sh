@@ -17,8 +17,10 @@ cp -rn "$root/capture/." "$root/bin/capture/"
 case "$name" in
   PatchInstaller) exe=PatchInstaller.exe; window=no ;;
   ServerScheduler) exe=Galtarix.Server.SchedulerService.exe; window=no; service=yes ;;
+  ExtractionProcess) exe=ExtractionProcess.exe; window=no ;;
   ExtractionService[1-4]) exe=Galtarix.Server.$name.exe; window=no; service=yes ;;
   ServiceConfiguration) exe=ServiceConfiguration.exe; window=yes ;;
+  MailroomSvr) exe=MailroomSvr.exe; window=yes ;;
   MailroomService) exe=MailroomService.exe; window=no ;;
   KBModuleService) exe=KBModuleService.exe; window=no ;;
   ProjectBuilder) exe=ProjectBuilder.exe; window=yes ;;

@@ -1,11 +1,9 @@
 Option Explicit On
-Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' Colours, pens and grid switches of a PerformanceChartControl.
 ''' </summary>
-<TypeConverter(GetType(System.ComponentModel.ExpandableObjectConverter))> _
 Public Class PerformanceChartStyle
 	Public AntiAliasing As Boolean
 	Public BackgroundColorTop As Color = Color.Black
@@ -47,7 +45,6 @@ Public Class PerformanceChartControl
 		SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
 	End Sub
 
-	<DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
 	Public ReadOnly Property ChartStyle() As PerformanceChartStyle
 		Get
 			Return m_Style

@@ -30,19 +30,3 @@ Namespace Global.Galtarix.Validation
     End Class
 
 End Namespace
-
-Namespace Global.Galtarix.ProjectExtension
-
-    ''' <summary>
-    ''' The application as the project extension's dialogs see it.
-    ''' </summary>
-    Public Interface IApplication
-        ReadOnly Property MsgBoxTitle() As String
-        ReadOnly Property PrivateFolder() As String
-    End Interface
-
-    Public Module modMain
-        Public oIApplication As IApplication
-    End Module
-
-End Namespace

@@ -27,10 +27,10 @@ Public Class clsLicHASP
 
         'check if the HaspDongleSRV Service is running as it is automatically started with HASL Licensing template
         LicenceData.DongleType = Galtarix.OEM.clsLicenceData45.eDongleType.HASP
-        HaspDongleSRV.ServiceName = "GaltarixLicenseService"
 
         Dim haspdstatus As ServiceControllerStatus
         Try
+            HaspDongleSRV.ServiceName = "GaltarixLicenseService"
             ' Refresh is needed so Status reports the service's current state. Status throws when
             ' the service is not installed, and the Catch turns that into a message.
             HaspDongleSRV.Refresh()

@@ -43,14 +43,21 @@ Friend Class clsRegLic
         If m_OEM Is Nothing Then Return False
         ReadKeyFile()
         GetDongleInfo(m_Data)
-        If Not m_Data.Valid OrElse Len(m_Data.Name) = 0 Then
-            If Not bShowDialog Then Return False
-            Dim dlg As New dlgLicenseChange
-            dlg.Init(m_Data, True, m_OEM.MsgBoxTitle)
-            If dlg.ShowDialog() <> DialogResult.OK Then Return False
-            m_Data = dlg.RegLicDataNew
-            WriteKeyFile()
-        End If
+        If Not m_Data.Valid OrElse Len(m_Data.Name) = 0 Then Return bShowDialog AndAlso ChangeLic(True)
+        m_OEM.License.SetLicense(m_Data.LD, m_Data.Name, m_Data.Company)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The licence dialog, in the taskbar at start-up and without it from the main window. Only a
+    ''' licence that it accepts is kept and set.
+    ''' </summary>
+    Public Function ChangeLic(ByVal bShowInTaskbar As Boolean) As Boolean
+        Dim dlg As New dlgLicenseChange
+        dlg.Init(m_Data, bShowInTaskbar, m_OEM.MsgBoxTitle)
+        If dlg.ShowDialog() <> DialogResult.OK Then Return False
+        m_Data = dlg.RegLicDataNew
+        WriteKeyFile()
         m_OEM.License.SetLicense(m_Data.LD, m_Data.Name, m_Data.Company)
         Return True
     End Function

@@ -81,21 +81,21 @@ Partial Friend Class dlgExtractionBenchmark
     ''' <summary>
     ''' This only sets the cancel flag and does not wait for the run to stop.
     ''' </summary>
-    Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         m_clsBenchmarkExt.CancelPerformBenchmark = True
     End Sub
 
-    Private Sub dlgExtractionBenchmark_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub dlgExtractionBenchmark_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         SetDialogOnLoad()
     End Sub
 
-    Private Sub dlgExtractionBenchmark_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dlgExtractionBenchmark_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             InternalShowHelp()
         End If
     End Sub
 
-    Private Sub btnHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub btnHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnHelp.Click
         InternalShowHelp()
     End Sub
 
@@ -103,14 +103,14 @@ Partial Friend Class dlgExtractionBenchmark
     ''' The form is hidden, not disposed. Any running benchmark is flagged to cancel before the
     ''' settings are saved.
     ''' </summary>
-    Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click
         Me.Hide()
         m_clsBenchmarkExt.CancelPerformBenchmark = True
         SaveDialogRegSettings()
         RaiseEvent Hidden()
     End Sub
 
-    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         ExportBenchmark()
     End Sub
 
@@ -123,7 +123,7 @@ Partial Friend Class dlgExtractionBenchmark
     ''' stay in place for the next time it is shown. The running benchmark is asked to stop, in the
     ''' same way as the Close button.
     ''' </summary>
-    Private Sub dlgExtractionBenchmark_Closing(ByVal sender As System.Object, ByVal e As CancelEventArgs)
+    Private Sub dlgExtractionBenchmark_Closing(ByVal sender As System.Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
         m_clsBenchmarkExt.CancelPerformBenchmark = True 'stop benchmark on event 'closing selected
         e.Cancel = True
@@ -200,33 +200,33 @@ Partial Friend Class dlgExtractionBenchmark
     ''' <summary>
     ''' Cells cannot be activated while a benchmark is running.
     ''' </summary>
-    Private Sub GridSum_BeforeCellActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CancelableCellEventArgs)
+    Private Sub GridSum_BeforeCellActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CancelableCellEventArgs) Handles GridSum.BeforeCellActivate
         If m_IsBenchmarkRunning Then
             DeactivateSelectedCell(e)
         End If
     End Sub
 
-    Private Sub GridSum_InitializeLayout(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs)
+    Private Sub GridSum_InitializeLayout(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles GridSum.InitializeLayout
         InitSumGrid(e)
     End Sub
 
-    Private Sub GridSum_InitializeRow(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeRowEventArgs)
+    Private Sub GridSum_InitializeRow(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeRowEventArgs) Handles GridSum.InitializeRow
         InitSumRow(e)
     End Sub
 
-    Private Sub GridSum_MouseEnterElement(ByVal sender As Object, ByVal e As Infragistics.Win.UIElementEventArgs)
+    Private Sub GridSum_MouseEnterElement(ByVal sender As Object, ByVal e As Infragistics.Win.UIElementEventArgs) Handles GridSum.MouseEnterElement
         DisplayGridTooltip(sender, e)
     End Sub
 
-    Private Sub GridSum_MouseLeaveElement(ByVal sender As Object, ByVal e As Infragistics.Win.UIElementEventArgs)
+    Private Sub GridSum_MouseLeaveElement(ByVal sender As Object, ByVal e As Infragistics.Win.UIElementEventArgs) Handles GridSum.MouseLeaveElement
         HideGridTooltip(sender, e)
     End Sub
 
-    Private Sub GridSum_ClickCellButton(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CellEventArgs)
+    Private Sub GridSum_ClickCellButton(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles GridSum.ClickCellButton
         SetSummarySortMode(e)
     End Sub
 
-    Private Sub GridSum_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub GridSum_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridSum.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Left Then
             FillSelectionList(CType(sender, UltraGrid))
         End If

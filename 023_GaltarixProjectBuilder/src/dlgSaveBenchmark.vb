@@ -7,6 +7,7 @@ Public Class dlgSaveBenchmark
     Private Const nCONTEXTID As Int32 = 97  '<-- should be unique for the form
     Private m_oResMgr As Resources.ResourceManager = New Resources.ResourceManager("Galtarix.ProjectBuilder.dlgSaveBenchmark_lng", GetType(dlgSaveBenchmark).Module.Assembly)
     Private m_classificationBenchmark As clsBenchmarkClassification = Nothing
+    Private m_oResultMatrix As AxCscErrorMatrix = Nothing
     Private m_extractionBenchmark As clsBenchmarkExtraction = Nothing
     Private m_oProject As CscProject = Nothing
     Private m_oRootDoc As CscDocNode = Nothing
@@ -30,6 +31,7 @@ Public Class dlgSaveBenchmark
     Public Function Start(ByVal oProj As CscProject, ByVal oRootDoc As CscDocNode, ByVal sBenchmarksPath As String, ByVal eBenchType As clsBenchmarkCommon.BenchmarkType, ByVal oResultMatrix As AxCscErrorMatrix) As System.Windows.Forms.DialogResult
         Dim retVal As DialogResult = DialogResult.Cancel
         m_classificationBenchmark = New clsBenchmarkClassification(oResultMatrix)
+        m_oResultMatrix = oResultMatrix
         m_oProject = oProj
         m_oRootDoc = oRootDoc
         m_path = sBenchmarksPath
@@ -87,6 +89,11 @@ Public Class dlgSaveBenchmark
                         m_classificationBenchmark.SetProjectLevelCustomValues(m_fileName, txtComment.Text, chkIsMaster.Checked, txtDate.Text)
                         m_classificationBenchmark.SetClassLevelValues(m_oProject, m_oRootDoc)
                         m_classificationBenchmark.SaveXML(IO.Path.Combine(m_path, m_fileName))
+                        ' The picture of the result matrix that the benchmark comparison shows.
+                        Using oImage As New Bitmap(m_oResultMatrix.Width, m_oResultMatrix.Height)
+                            m_oResultMatrix.DrawToBitmap(oImage, New Rectangle(Point.Empty, oImage.Size))
+                            oImage.Save(IO.Path.Combine(m_path, IO.Path.ChangeExtension(m_fileName, ".jpg")), Imaging.ImageFormat.Jpeg)
+                        End Using
                     Case clsBenchmarkCommon.BenchmarkType.ExtractionOnlySelectedClass, _
                          clsBenchmarkCommon.BenchmarkType.ExtractionClassAndSubclasses, _
                          clsBenchmarkCommon.BenchmarkType.ExtractionAllClasses

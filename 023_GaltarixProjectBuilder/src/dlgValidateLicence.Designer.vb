@@ -184,7 +184,7 @@ Partial Class dlgValidateLicence
         '
         'ServiceController1
         '
-        Me.ServiceController1.ServiceName = "GaltarixLicenseService"
+        ' No ServiceName "GaltarixLicenseService": setting it throws on Mono, and nothing uses this controller.
         '
         'UltraLabel1
         '

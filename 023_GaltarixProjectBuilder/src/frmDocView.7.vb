@@ -164,6 +164,7 @@ Partial Public Class frmDocView
         End Get
         Set(ByVal Value As Galtarix.Locator.eLocatorHighlightMode)
             m_LocatorHighlightMode = Value
+            m_HighlightMode = eHighlightMode.cscHighlightOneLocatorField
         End Set
     End Property
     Public Property ZoneInformation() As Galtarix.Locator.IDocumentViewer.eZoneInformation Implements Galtarix.Locator.IDocumentViewer.ZoneInformation

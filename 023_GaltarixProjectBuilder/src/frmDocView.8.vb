@@ -6,6 +6,8 @@ Imports Galtarix.Cascade.Project
 ''' </summary>
 Partial Public Class frmDocView
 
+    Friend Const DOCVIEWER_SECTION As String = "ProjectBuilder\DocViewer"
+
     Private Enum TOPIC
         MANUALINDEX = 1
     End Enum
@@ -68,9 +70,20 @@ Partial Public Class frmDocView
         DisplayXDocPage(0, oXDoc.CDoc.SourceFiles.ItemByIndex(0).FileType.ToUpper() <> "TXT")
     End Sub
 
+    ''' <summary>
+    ''' Also takes the window position and size that the main window stored, the current ones by default.
+    ''' The current document can be processed when the host handles OnProcessCurrentDocument, and
+    ''' the fields are highlighted as the Highlight Fields button shows.
+    ''' </summary>
     Private Sub InitToolbar()
+        m_Left = CInt(Galtarix.Shared.Registry.GetUserSettings(frmMain.RegRoot, DOCVIEWER_SECTION, "Left", CStr(Left)))
+        m_Top = CInt(Galtarix.Shared.Registry.GetUserSettings(frmMain.RegRoot, DOCVIEWER_SECTION, "Top", CStr(Top)))
+        m_Width = CInt(Galtarix.Shared.Registry.GetUserSettings(frmMain.RegRoot, DOCVIEWER_SECTION, "Width", CStr(Width)))
+        m_Height = CInt(Galtarix.Shared.Registry.GetUserSettings(frmMain.RegRoot, DOCVIEWER_SECTION, "Height", CStr(Height)))
         m_bEnableSave = True
         TextModified = False
+        m_bCanProcess = OnProcessCurrentDocumentEvent IsNot Nothing
+        If CType(UltraToolbarsManager1.Tools("Highlight Fields"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked Then m_HighlightMode = eHighlightMode.KeepHighlighting
         InternalActivateButtons(m_bCanProcess)
     End Sub
 
@@ -78,7 +91,6 @@ Partial Public Class frmDocView
     ''' Classify, extract and process the current document are offered only with a document.
     ''' </summary>
     Private Sub InternalActivateButtons(ByVal bActivate As Boolean)
-        m_bCanProcess = bActivate
         For Each sKey As String In New String() {"ClassifyCurrentDocument", "ExtractCurrentDocument", "ProcessCurrentDocument"}
             UltraToolbarsManager1.Tools(sKey).SharedProps.Enabled = bActivate
         Next

@@ -124,7 +124,7 @@ Partial Public Class frmDocView
     Public Event ViewerVisible As ViewerVisibleEventHandler
 
     Private m_KeywordString As String = ""
-    Private m_SpecialRects As String
+    Private m_SpecialRects As String = ""
     Private m_bOriginalImageIsColor As Boolean = False
     Private m_CurrentImageMode As ImageMode = ImageMode.Color
     Private m_TextModeSelected As Boolean = False

@@ -15,7 +15,7 @@ Public Class frmMain
     Private Const FILE_FILTER As String = "Project files (*.fpr)|*.fpr"
     Private Shared ReadOnly DOCUMENT_TYPES() As String = {".tif", ".tiff", ".png", ".jpg", ".bmp", ".pdf", ".txt"}
 
-    Private WithEvents m_Menu As New MenuStrip
+    Private m_Menu As New MenuStrip
     Private WithEvents ctlProjectExBar1 As New ctlProjectExBar With {.Dock = DockStyle.Top}
     Private WithEvents ctlInvoiceExBar1 As New ctlInvoiceExBar With {.Dock = DockStyle.Top}
     Private WithEvents tvClasses As New TreeView With {.Dock = DockStyle.Fill, .HideSelection = False}
@@ -29,9 +29,9 @@ Public Class frmMain
     Private m_ViewOptions As New Collection
     Private m_TestSet As CscFileDocSet
     Private m_CurrentDocNode As CscDocNode
+    Private m_sStartProject As String
 
     Public Sub New()
-        Text = m_IOEM.MsgBoxTitle
         Icon = m_IOEM.Icon
         Size = New Size(1260, 760)
         Galtarix.ProjectExtension.oIApplication = Me
@@ -60,14 +60,14 @@ Public Class frmMain
     End Property
 
     ''' <summary>
-    ''' Setting it loads the project.
+    ''' The project's file; one set before the window opens is loaded when it opens.
     ''' </summary>
     Public Property ProjectFilename() As String
         Get
-            Return m_Project.FileName
+            Return If(Len(m_Project.FileName) > 0, m_Project.FileName, m_sStartProject)
         End Get
         Set(ByVal Value As String)
-            LoadProject(Value)
+            m_sStartProject = Value
         End Set
     End Property
 
@@ -210,6 +210,8 @@ Public Class frmMain
         If bLoaded Then
             ctlFileLists1.LoadFolder(m_Project, Galtarix.Shared.Registry.GetUserSettings(RegRoot, REG_SEC_PROJECT_BUILDER, "TestFolder " & m_Project.FileName, ProjectFolder()))
         End If
+        ctlInvoiceExBar1.SetKnowledgeBaseDetails(m_Project.Views.Count)
+        ctlInvoiceExBar1.SetSampleDocDetails(ctlFileLists1.DocNodeCount)
     End Sub
 
     Private Sub AddClassNodes(ByVal Nodes As TreeNodeCollection, ByVal Classes As CscClasses)
@@ -270,17 +272,21 @@ Public Class frmMain
         Dim oCorrection As New ctlCorrectionGeneral
         oView.InitializeControlItems(m_Project, m_ViewOptions)
         oCorrection.InitializeControlItems(m_Project)
-        If ShowSettings(oView, oCorrection) Then oCorrection.SaveChanges()
+        If Not ShowSettings(oView, oCorrection) Then Exit Sub
+        oCorrection.SaveChanges()
+        SaveProject()
     End Sub
 
     Private Sub ctlProjectExBar1_OnShowKnowledgeBaseSettings() Handles ctlProjectExBar1.OnShowKnowledgeBaseSettings
         Dim oOptions As New ctlXDocClsOptions
         oOptions.InitializeControlItems(m_Project)
-        If ShowSettings(oOptions) Then oOptions.SaveChanges()
+        If Not ShowSettings(oOptions) Then Exit Sub
+        oOptions.SaveChanges()
+        SaveProject()
     End Sub
 
     ''' <summary>
-    ''' The settings pages on tabs; OK saves the project.
+    ''' The settings pages on tabs; True for OK.
     ''' </summary>
     Private Function ShowSettings(ByVal ParamArray Pages() As UserControl) As Boolean
         Dim dlg As New Form With {.Text = m_IOEM.MsgBoxTitle, .Size = New Size(560, 480)}
@@ -293,9 +299,7 @@ Public Class frmMain
         Dim btnOK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Dock = DockStyle.Bottom}
         dlg.Controls.AddRange(New Control() {oTabs, btnOK})
         dlg.AcceptButton = btnOK
-        If dlg.ShowDialog(Me) <> DialogResult.OK Then Return False
-        SaveProject()
-        Return True
+        Return dlg.ShowDialog(Me) = DialogResult.OK
     End Function
 
     ''' <summary>
@@ -326,6 +330,7 @@ Public Class frmMain
         AddMenu(mnuProject.DropDownItems, "&Test folder...", AddressOf SelectTestFolder)
         AddMenu(mnuProject.DropDownItems, "Add &view...", Sub() If InternalAddView(Me, Nothing, True) Then UpdateProject())
         AddMenu(mnuProject.DropDownItems, "&Licence report", Sub() Call New dlgValidateLicence().Start(Me, m_Project))
+        AddMenu(mnuProject.DropDownItems, "Licence &change", AddressOf ChangeLicence)
         AddMenu(mnuProject.DropDownItems, "E&xit", AddressOf Close)
 
         Dim mnuDocuments As ToolStripMenuItem = AddMenu(m_Menu.Items, "&Documents")
@@ -339,7 +344,7 @@ Public Class frmMain
         AddAction(mnuDocuments, "Classify selected documents", eAction.ActionClassifySelectedDocNodes)
         AddAction(mnuDocuments, "Extract selected documents", eAction.ActionExtractSelectedDocNodes)
         AddAction(mnuDocuments, "Process selected documents", eAction.ActionProcessSelectedDocNodes)
-        AddMenu(mnuDocuments.DropDownItems, "Classification &result", Sub() If m_CurrentDocNode IsNot Nothing Then Call New frmResult().DisplayResult(m_CurrentDocNode, m_Project))
+        AddMenu(mnuDocuments.DropDownItems, "Classification &result", AddressOf ShowResult)
         AddMenu(mnuDocuments.DropDownItems, "&Table wizard", AddressOf StartTableWizard)
 
         Dim mnuClassification As ToolStripMenuItem = AddMenu(m_Menu.Items, "&Classification")
@@ -384,6 +389,26 @@ Public Class frmMain
         Finally
             Cursor = Cursors.Default
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The current licence, then the licence dialog to change it.
+    ''' </summary>
+    Private Sub ChangeLicence()
+        Dim oRegLic As New clsRegLic
+        oRegLic.Init(m_IOEM)
+        oRegLic.LoadLic(False)
+        oRegLic.ChangeLic(False)
+    End Sub
+
+    ''' <summary>
+    ''' The result window starts with an empty grid when it is shown, then takes the document.
+    ''' </summary>
+    Private Sub ShowResult()
+        If m_CurrentDocNode Is Nothing Then Exit Sub
+        Dim oResult As New frmResult
+        oResult.Show(Me)
+        oResult.DisplayResult(m_CurrentDocNode, m_Project)
     End Sub
 
     Private Sub SelectTestFolder()
@@ -590,6 +615,39 @@ Public Class frmMain
         ctlClassificationResults1.ShowDocNode(m_CurrentDocNode, m_Project)
     End Sub
 
+    Private Sub m_DocView_ViewerVisible(ByVal bVisible As Boolean) Handles m_DocView.ViewerVisible
+        m_DocView.Visible = bVisible
+    End Sub
+
+    Private Sub m_DocView_OnClassifySelection(ByVal RichTextBox As RichTextBox) Handles m_DocView.OnClassifySelection
+        ctlClassificationResults1.CscResultsGraph1.CscProject = m_Project
+        ctlClassificationResults1.CscResultsGraph1.ShowCscResult(ClassifyText(RichTextBox.SelectedText), False)
+    End Sub
+
+    Private Sub m_DocView_OnClassifyLines(ByVal RichTextBox As RichTextBox, ByRef ClassIds() As Integer) Handles m_DocView.OnClassifyLines
+        ClassIds = RichTextBox.Lines.Select(Function(s) ClassifyText(s)).Select(Function(r) If(r.FinalClassCount > 0, r.FinalClassId(0), 0)).ToArray()
+    End Sub
+
+    ''' <summary>
+    ''' The class result of a text: the project classifies a document read from a text file that holds it.
+    ''' </summary>
+    Private Function ClassifyText(ByVal sText As String) As CscResult
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(sFile, sText)
+        Dim oXDoc As New Galtarix.Cascade.XDoc.CscXDocument
+        oXDoc.CDoc.SourceFiles.AppendFile(sFile, "")
+        oXDoc.Save(sFile & ".xdc")
+        Try
+            OCRXdoc(oXDoc, CType(m_Project.RecogProfiles.ItemById(m_Project.RecogProfiles.DefaultProfileIdPr), IMpsPageRecogProfile), m_Project.RecogProfiles)
+            m_Project.ClassifyXDoc(oXDoc)
+            Return oXDoc.ClassificationResult
+        Finally
+            For Each sTemp As String In {sFile, sFile & ".xdc", sFile & ".txt"}
+                File.Delete(sTemp)
+            Next
+        End Try
+    End Function
+
     Private Sub ctlResultMatrix1_BoxClicked(ByVal e As ctlResultMatrix.BoxClickArgs) Handles ctlResultMatrix1.BoxClicked
         Dim oNodes As New List(Of CscDocNode)
         For Each oClassNode As CscDocNode In m_TestSet.RootDoc.Subnodes
@@ -602,12 +660,21 @@ Public Class frmMain
         ctlFileLists1.CopySelNodesFromExtraction(oNodes.ToArray(), False)
     End Sub
 
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If Len(m_sStartProject) > 0 Then RunCommand(Sub() LoadProject(m_sStartProject))
+    End Sub
+
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         If m_IOEM IsNot Nothing Then ResumeStartUp()
     End Sub
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         g_ClosingApplication = True
+        If m_DocView Is Nothing Then Exit Sub
+        Galtarix.Shared.Registry.SaveUserSettings(RegRoot, frmDocView.DOCVIEWER_SECTION, "Left", CStr(m_DocView.GetWindowLeft()))
+        Galtarix.Shared.Registry.SaveUserSettings(RegRoot, frmDocView.DOCVIEWER_SECTION, "Top", CStr(m_DocView.GetWindowTop()))
+        Galtarix.Shared.Registry.SaveUserSettings(RegRoot, frmDocView.DOCVIEWER_SECTION, "Width", CStr(m_DocView.GetWindowWidth()))
+        Galtarix.Shared.Registry.SaveUserSettings(RegRoot, frmDocView.DOCVIEWER_SECTION, "Height", CStr(m_DocView.GetWindowHeight()))
     End Sub
 
 #End Region

@@ -63,11 +63,15 @@ Module modRegLicTools
       Dim MyNCVal As String
 
 
-      MyNC = New ManagementClass("Win32_NetworkAdapterConfiguration")
-      MyNCCol = MyNC.GetInstances
-
       ' Returns an empty string when no adapter reports an address.
       GetMacAddresses = ""
+
+      Try
+        MyNC = New ManagementClass("Win32_NetworkAdapterConfiguration")
+        MyNCCol = MyNC.GetInstances
+      Catch ex As NotImplementedException
+        Exit Function ' no WMI on this platform: no MAC address
+      End Try
 
       Dim o As ManagementObject
       For Each o In MyNCCol

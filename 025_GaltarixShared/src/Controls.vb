@@ -51,4 +51,9 @@ End Class
 ''' </summary>
 Public Class TrackBar
     Inherits System.Windows.Forms.TrackBar
+
+    ' The designers give it the transparent back colour of the page it sits on.
+    Public Sub New()
+        SetStyle(ControlStyles.SupportsTransparentBackColor, True)
+    End Sub
 End Class

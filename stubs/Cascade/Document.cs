@@ -231,10 +231,10 @@ namespace Galtarix.Cascade.Project
         public object GetRepresentation(string RepType) { return Representations.ItemByType(RepType); }
         public CscResult GetResult(string RepType) { return Representations.ItemByType(RepType) as CscResult; }
 
-        /// <summary>The documents below this node (the node itself when it has none).</summary>
+        /// <summary>The documents below this node (the node itself when it is a document: no sub-nodes, a representation).</summary>
         internal IEnumerable<CscDocNode> Leaves()
         {
-            if (Subnodes.Count == 0) return new[] { this };
+            if (Subnodes.Count == 0) return Representations.Count > 0 ? new[] { this } : new CscDocNode[0];
             return Subnodes.L.SelectMany(n => n.Leaves());
         }
         /// <summary>The words of the document: of its XDocument, its text file, or the text beside its image.</summary>

@@ -26,7 +26,7 @@ namespace Galtarix.Cascade.Project
     public enum CscLoadOptions { cscLoadNormal = 0, cscLoadFast = 1 }
     public enum CscScriptExecutionMode { cscScriptExecutionModeDefault = 0, cscScriptExecutionModeNoFrameworkActionsAtFolderLevel = 1 }
     public enum CscTextEncoding { CscTextEncodingAnsi = 0, CscTextEncodingUnicode = 1 }
-    public enum CscResultMatrixExceptionStatus { tmxExceptionStatusNotException = 0, tmxExceptionStatusException = 1 }
+    public enum CscResultMatrixExceptionStatus { tmxExceptionStatusNotException = 1, tmxExceptionStatusUnclassified = 2 }
     public enum CscQueryEvalMode { cscQueryEvalModeAnd = 0, cscQueryEvalModeOr = 1 }
 
     public delegate void _ICscProjectEvents_PerformOCROnDemandEventHandler(CscXDocument pXDoc, int PageNr);
@@ -202,9 +202,16 @@ namespace Galtarix.Cascade.Project
     public class CscResultMatrixExceptions : CscCollection<CscResultMatrixException>
     {
         public void Add(CscResultMatrixException Exception) { L.Add(Exception); }
-        public CscResultMatrixException this[int SourceClassID, int DestinationClassID]
+        /// <summary>The exception for documents of SourceClassID that got DestinationClassID (source -2: any class derived from the destination).</summary>
+        public CscResultMatrixException this[int DestinationClassID, int SourceClassID]
         {
-            get { return L.FirstOrDefault(e => e.SourceClassID == SourceClassID && e.DestinationClassID == DestinationClassID); }
+            get { return L.FirstOrDefault(e => e.DestinationClassID == DestinationClassID && (e.SourceClassID == SourceClassID || e.SourceClassID == -2 && Derived(SourceClassID, DestinationClassID))); }
+        }
+        internal CscProject Project;
+        bool Derived(int Id, int BaseId)
+        {
+            for (var c = Project.ClassByID(Id).ParentClass; c != null; c = c.ParentClass) if (c.ClassID == BaseId) return true;
+            return false;
         }
     }
 
@@ -350,7 +357,7 @@ namespace Galtarix.Cascade.Project
             CorrectionSettings = new CscCorrectionSettings();
             GlobalColumns = new CscGlobalColumns();
             TableModels = new CscTableModels();
-            ResultMatrixExceptions = new CscResultMatrixExceptions();
+            ResultMatrixExceptions = new CscResultMatrixExceptions { Project = this };
             m_ProtectedLicenses = new List<int>();
             // A new project recognizes pages with the engine's first page profile.
             RecogProfiles = new MpsRecogProfiles();

@@ -383,6 +383,7 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridRow this[int index] { get { return grid.RowOf(grid.BaseRows[index]); } }
         public void Refresh(RefreshRow action)
         {
+            grid.SyncRows();
             if (action == RefreshRow.FireInitializeRow) for (int i = 0; i < Count; i++) grid.FireInitializeRow(this[i]);
             grid.Invalidate();
         }

@@ -98,19 +98,23 @@ namespace Infragistics.Win.UltraWinToolbars
         public bool Checked
         {
             get { return Root != null && Root != this ? ((StateButtonTool)Root).Checked : isChecked; }
-            set
+            set { SetChecked(value, true); }
+        }
+        void SetChecked(bool value, bool click)
+        {
+            if (Root != null && Root != this) { ((StateButtonTool)Root).SetChecked(value, click); return; }
+            bool changed = isChecked != value;
+            isChecked = value;
+            foreach (ToolStripItem i in SharedProps.Items)
             {
-                if (Root != null && Root != this) { ((StateButtonTool)Root).Checked = value; return; }
-                isChecked = value;
-                foreach (ToolStripItem i in SharedProps.Items)
-                {
-                    if (i is ToolStripMenuItem) ((ToolStripMenuItem)i).Checked = value;
-                    else if (i is ToolStripButton) ((ToolStripButton)i).Checked = value;
-                }
-                if (value && !string.IsNullOrEmpty(OptionSetKey) && Manager != null)
-                    foreach (ToolBase t in Manager.Tools)
-                        if (t != this && t is StateButtonTool && ((StateButtonTool)t).OptionSetKey == OptionSetKey) ((StateButtonTool)t).Checked = false;
+                if (i is ToolStripMenuItem) ((ToolStripMenuItem)i).Checked = value;
+                else if (i is ToolStripButton) ((ToolStripButton)i).Checked = value;
             }
+            if (value && !string.IsNullOrEmpty(OptionSetKey) && Manager != null)
+                foreach (ToolBase t in Manager.Tools)
+                    if (t != this && t is StateButtonTool && ((StateButtonTool)t).OptionSetKey == OptionSetKey) ((StateButtonTool)t).SetChecked(false, false);
+            // As with the control, a change of the tool's state, by the user or in code, is a click on it.
+            if (click && changed && Manager != null) Manager.OnToolClick(this);
         }
     }
 
@@ -119,7 +123,18 @@ namespace Infragistics.Win.UltraWinToolbars
         readonly ToolsCollection tools = new ToolsCollection();
         public PopupMenuTool(string key) : base(key) { }
         public ToolsCollection Tools { get { return Root != null && Root != this ? ((PopupMenuTool)Root).Tools : tools; } }
-        public bool Checked { get; set; }
+        bool isChecked;
+        public bool Checked
+        {
+            get { return Root != null && Root != this ? ((PopupMenuTool)Root).Checked : isChecked; }
+            set
+            {
+                if (Root != null && Root != this) { ((PopupMenuTool)Root).Checked = value; return; }
+                bool changed = isChecked != value;
+                isChecked = value;
+                if (changed && Manager != null) Manager.OnToolClick(this);
+            }
+        }
         public DropDownArrowStyle DropDownArrowStyle { get; set; }
     }
 
@@ -378,10 +393,12 @@ namespace Infragistics.Win.UltraWinToolbars
             if (state != null)
             {
                 OptionSet set = string.IsNullOrEmpty(state.OptionSetKey) ? null : optionSets.Find(state.OptionSetKey);
-                if (!(state.Checked && set != null && !set.AllowAllUp)) state.Checked = !state.Checked;
+                if (!(state.Checked && set != null && !set.AllowAllUp)) { state.Checked = !state.Checked; return; }
             }
-            if (ToolClick != null) ToolClick(this, new ToolClickEventArgs(tool));
+            OnToolClick(tool);
         }
+
+        internal void OnToolClick(ToolBase tool) { if (ToolClick != null) ToolClick(this, new ToolClickEventArgs(tool)); }
 
         void ContainerKeyDown(object sender, KeyEventArgs e)
         {

@@ -159,9 +159,11 @@ namespace Infragistics.Win
         public bool IsDroppedDown { get; internal set; }
         public ValueListItem FindByDataValue(object dataValue)
         {
-            foreach (ValueListItem i in items) if (Equals(i.DataValue, dataValue) || (i.DataValue != null && dataValue != null && i.DataValue.ToString() == dataValue.ToString())) return i;
+            foreach (ValueListItem i in items) if (Equals(i.DataValue, dataValue) || (i.DataValue != null && dataValue != null && (i.DataValue.ToString() == dataValue.ToString() || Number(i.DataValue) == Number(dataValue)))) return i;
             return null;
         }
+        /// <summary>An enum value also matches its number (a cell of an integer column).</summary>
+        static string Number(object v) { return v is Enum ? Convert.ToInt64(v).ToString() : v.ToString(); }
         /// <summary>The data value of the item that shows the text; index is set to that item's position (-1 when none).</summary>
         public object GetValue(string text, ref int index)
         {

@@ -3,6 +3,7 @@ using System.IO;
 using System.Net;
 using System.Net.Sockets;
 using System.ServiceModel;
+using Galtarix.Cascade.XDoc;
 using Galtarix.Server.Scheduler;
 using Galtarix.Server.Scheduler.Interface;
 using Microsoft.Win32;
@@ -76,5 +77,41 @@ public class SchedulerTests : IDisposable
         Assert.Equal(eReturnCode.SchedulerReturnError, done.ErrorCode);
         Assert.Contains("ExtractionProcess could not be started", done.ErrorMessage);
         Assert.Null(m_Client.WaitForTaskCompletion(session));
+    }
+
+    [Fact]
+    public void FolderAndDocumentTasksRunThroughTheExtractionProcessAndStopAtItsLicenceActivation()
+    {
+        m_Scheduler.SetExtractionProcessPath(Path.Combine(SchedulerHelperClass.GetAssemblyPath(), "ExtractionProcess.exe"));
+        string dir = Path.Combine(Path.GetTempPath(), "Scheduler" + Guid.NewGuid().ToString("N"));
+        string project = Path.Combine(dir, "Mail.fpr"), batch = Path.Combine(dir, "Batch.xfd"), page = Path.Combine(dir, "Page0.txt");
+        Directory.CreateDirectory(dir);
+        File.WriteAllText(project, "<Project><Class ID=\"1\" Name=\"Invoice\"><Field Name=\"Total\" /></Class></Project>");
+        File.WriteAllText(page, "Invoice 4711\nTotal 99.50");
+        var xdoc = new CscXDocument();
+        xdoc.CDoc.SourceFiles.AppendFile(page, "");
+        xdoc.Save(Path.ChangeExtension(page, ".xdc"));
+        var folder = new CscXFolder();
+        folder.DocInfos.AddByFilename(xdoc.FileName);
+        folder.Save(batch);
+
+        m_Client.Initialize(new InitSchedulerObject(), 1);
+        int session = m_Client.CreateSession("Mail", 1, 1);
+        m_Client.SetBatchInfo(new BatchStructureInfo(), session);
+        m_Client.ProcessTask(new SchedulerTask { TaskState = eTask.SchedulerTaskFolder, ProjectPath = project, XFolderPath = batch, Extraction = true }, session);
+        m_Client.ProcessTask(new SchedulerTask { TaskState = eTask.SchedulerTaskDocument, ProjectPath = project, XFolderPath = batch, Classify = true, Extraction = true, PageCount = 1 }, session);
+
+        // The engines' activation key is not shipped, so the extraction process refuses each task before it loads the project.
+        for (int i = 0; i < 2; i++)
+        {
+            SchedulerTask done = m_Client.WaitForTaskCompletion(session);
+            Assert.Equal(eReturnCode.SchedulerReturnError, done.ErrorCode);
+            Assert.Contains("not a valid Base-64 string", done.ErrorMessage);
+            Assert.Null(done.ProcessedInfo);
+        }
+        xdoc.Load(xdoc.FileName);
+        Assert.Equal("", xdoc.ExtractionClass);
+        m_Client.CloseSession(session);
+        Directory.Delete(dir, true);
     }
 }

@@ -51,11 +51,12 @@ Public Class ProjectBuilderTests
     Public Sub LoadProject_ListsItsClassesAndDocuments()
         Dim sProject As String = MakeProject("p")
         Using oOCR As New frmMain
-            oOCR.ProjectFilename = sProject
+            oOCR.LoadProject(sProject)
             oOCR.DoAction(modHelpers.eAction.ActionOCRFolder)
         End Using
         Using oMain As New frmMain
             oMain.ProjectFilename = sProject
+            oMain.Show()
             Dim tvClasses As TreeView = Find(Of TreeView)(oMain)
             Assert.Equal({"Invoice", "Letter"}, tvClasses.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
@@ -67,7 +68,7 @@ Public Class ProjectBuilderTests
     Public Sub OCRFolder_WritesTheWordsOfEachDocument()
         Dim sProject As String = MakeProject("p")
         Using oMain As New frmMain
-            oMain.ProjectFilename = sProject
+            oMain.LoadProject(sProject)
             oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
             Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
             Assert.Equal(2, oDocs.Count)
@@ -81,7 +82,7 @@ Public Class ProjectBuilderTests
     Public Sub ProcessSelection_ClassifiesAndExtractsEachDocument()
         Dim sProject As String = MakeProject("p")
         Using oMain As New frmMain
-            oMain.ProjectFilename = sProject
+            oMain.LoadProject(sProject)
             oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
             Dim oList As ctlFileLists = Find(Of ctlFileLists)(oMain)
             oList.CopySelNodesFromExtraction(oList.AllDocNodes().ToArray(), False)
@@ -100,8 +101,8 @@ Public Class ProjectBuilderTests
         Dim sFirst As String = MakeProject("first")
         Dim sSecond As String = MakeProject("second")
         Using oMain As New frmMain
-            oMain.ProjectFilename = sFirst
-            oMain.ProjectFilename = sSecond
+            oMain.LoadProject(sFirst)
+            oMain.LoadProject(sSecond)
             Dim oLink As LinkLabel = Find(Of ctlProjectExBar)(oMain).Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).SelectMany(Function(c) c.Controls.Cast(Of Control)) _
                 .OfType(Of LinkLabel).First(Function(l) l.Text = "first.fpr")
             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oLink, {EventArgs.Empty})
