@@ -30,7 +30,7 @@ Friend Class dlgAddView
 	Private Sub CancelButton_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CancelButton_Renamed.Click
 		
 		' m_bOKPressed stays False, so DisplayDialog returns False.
-		Me.Hide()
+		Me.Close()
 	End Sub
 	'Handles when the checkbox "use exiting Learnset" has been clicked.
 	Private Sub chkUseExLearnset_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUseExLearnset.CheckStateChanged
@@ -158,8 +158,8 @@ Friend Class dlgAddView
         ' Reset here so that Cancel or closing the window returns False.
         m_bOKPressed = False
         Call InitDialog()
-        ' OK and Cancel only hide the form, so ShowDialog returns with the controls intact and the
-        ' path can still be read below.
+        ' OK and Cancel close the modal form without disposing it (on Mono only a close enables the
+        ' windows again), so ShowDialog returns with the controls intact and the path can still be read.
         Me.ShowDialog()
         bRetVal = m_bOKPressed
         If m_bOKPressed Then
@@ -288,7 +288,7 @@ Friend Class dlgAddView
 			End If
 			
 			m_bOKPressed = True
-			Me.Hide()
+			Me.Close()
 		Catch ex As Exception
 			' Resets the cursor before the error dialog is shown.
 			Me.Cursor = System.Windows.Forms.Cursors.Default

@@ -646,7 +646,7 @@ ExitButtonClick:
 		End Try
 	End Sub
 	
-	Private Sub m_Project_ClassifyingDocument(ByVal DocCount As Integer, ByVal MaxCount As Integer, ByVal StateMsg As String, ByRef bCancel As Boolean)
+	Private Sub m_Project_ClassifyingDocument(ByVal DocCount As Integer, ByVal MaxCount As Integer, ByVal StateMsg As String, ByRef bCancel As Boolean) Handles m_Project.ClassifyingDocument
 		' Progress display errors are ignored so they cannot abort classification.
 		On Error Resume Next
 		
@@ -671,15 +671,15 @@ ExitButtonClick:
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
-	Private Sub m_Project_ClassifyingDone()
+	Private Sub m_Project_ClassifyingDone() Handles m_Project.ClassifyingDone
 		StatusBar1.Panels(2).Text = ""
 	End Sub
 	
-	Private Sub m_Project_ClassifyingStarted()
+	Private Sub m_Project_ClassifyingStarted() Handles m_Project.ClassifyingStarted
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
-	Private Sub m_Project_TrainingDocument(ByVal DocCount As Integer, ByVal MaxCount As Integer, ByVal StateMsg As String, ByRef bCancel As Boolean)
+	Private Sub m_Project_TrainingDocument(ByVal DocCount As Integer, ByVal MaxCount As Integer, ByVal StateMsg As String, ByRef bCancel As Boolean) Handles m_Project.TrainingDocument
 		If MaxCount = 0 Then
 			MaxCount = 1
 			ProgressBar1.Value = 0
@@ -695,11 +695,11 @@ ExitButtonClick:
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
-	Private Sub m_Project_TrainingDone()
+	Private Sub m_Project_TrainingDone() Handles m_Project.TrainingDone
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
-	Private Sub m_Project_TrainingStarted()
+	Private Sub m_Project_TrainingStarted() Handles m_Project.TrainingStarted
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	

@@ -446,7 +446,14 @@ Public Class frmMain
         Dim sClass As String = "", sParent As String = "", sLocator As String = "", sTableModel As String = ""
         Dim oXDoc As Galtarix.Cascade.XDoc.CscXDocument = CType(m_CurrentDocNode.GetRepresentation("XDoc"), CscXDocNode).XDoc
         If New dlgTableCreationWizard().Start(Me, m_Project, oXDoc, sClass, sParent, sLocator, sTableModel) <> DialogResult.OK Then Exit Sub
-        m_Project.AddClass(sClass, If(Len(sParent) > 0, m_Project.ClassByName(sParent), Nothing)).Locators.Add(sLocator)
+        Dim oParent As CscClass = If(Len(sParent) > 0, m_Project.ClassByName(sParent), m_Project.RootClass)
+        Dim oClass As CscClass = m_Project.AddClass(sClass, If(Len(sParent) > 0, oParent, Nothing))
+        ' An inherited locator stays with the parent; a new one reads the table by the chosen model.
+        If Not oParent.Locators.ItemExists(sLocator) Then
+            Dim oLocator As CscLocatorDef = oClass.Locators.Add(sLocator)
+            oLocator.LocatorMethod.Name = "Tables"
+            oLocator.TableModel = sTableModel
+        End If
         SaveProject()
     End Sub
 

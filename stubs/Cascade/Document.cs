@@ -267,7 +267,9 @@ namespace Galtarix.Cascade.Project
             {
                 var cls = Project.FindClass(System.IO.Path.GetFileName(dir));
                 var node = new CscDocNode { ClsClassID = cls == null ? 0 : cls.ClassID };
-                foreach (var f in m_Mask.Split(';').SelectMany(m => Directory.GetFiles(dir, m.Trim())).Distinct().OrderBy(f => f, StringComparer.Ordinal))
+                // A mask without wildcard or dot is an extension ("txt").
+                foreach (var f in m_Mask.Split(';').Select(m => m.Trim()).Select(m => m.IndexOfAny(new[] { '*', '?', '.' }) < 0 ? "*." + m : m)
+                    .SelectMany(m => Directory.GetFiles(dir, m)).Distinct().OrderBy(f => f, StringComparer.Ordinal))
                 {
                     var doc = new CscDocNode { ClsClassID = node.ClsClassID };
                     if (DocType == "XDoc") { var x = new CscXDocNode(); x.SetFileName(f); doc.Representations.Append(x); }

@@ -48,6 +48,8 @@ namespace Galtarix.Cascade.Project
         public string Name { get; set; }
         public int FeatureLicenseId { get; set; }
         public CscLocatorMethod LocatorMethod { get; } = new CscLocatorMethod();
+        /// <summary>The table model a table locator reads its table by.</summary>
+        public string TableModel { get; set; } = "";
     }
 
     /// <summary>Named items: 0-based Item(index) and Item(name).</summary>
@@ -376,12 +378,8 @@ namespace Galtarix.Cascade.Project
         public CscClass ClassByIndex(int Index) { return Classes[Index]; }
         public CscClass ClassByID(int ClassId) { return ClassId == 0 ? RootClass : Classes.First(c => c.ClassID == ClassId); }
         internal CscClass FindClass(string Name) { return Classes.FirstOrDefault(c => string.Equals(c.Name, Name, StringComparison.OrdinalIgnoreCase)); }
-        public CscClass ClassByName(string Name)
-        {
-            var c = FindClass(Name);
-            if (c == null) throw new ArgumentException("Class does not exist: " + Name);
-            return c;
-        }
+        /// <summary>The class of that name, null for none.</summary>
+        public CscClass ClassByName(string Name) { return FindClass(Name); }
 
         // ---- load and save ----
         public void Load(string FileName)
@@ -431,7 +429,7 @@ namespace Galtarix.Cascade.Project
             }
             foreach (var l in e.Elements("Locator"))
             {
-                var d = new CscLocatorDef { Name = X.S(l, "Name"), FeatureLicenseId = X.I(l, "FeatureLicenseId") };
+                var d = new CscLocatorDef { Name = X.S(l, "Name"), FeatureLicenseId = X.I(l, "FeatureLicenseId"), TableModel = X.S(l, "TableModel") };
                 d.LocatorMethod.Name = X.S(l, "Method");
                 c.Locators.L.Add(d);
             }
@@ -469,7 +467,7 @@ namespace Galtarix.Cascade.Project
         void WriteClass(CscClass c, XElement e)
         {
             e.Add(c.Fields.L.Select(f => new XElement("Field", new XAttribute("Name", f.Name), new XAttribute("LocatorThreshold", X.F(f.LocatorThreshold)), f.Columns.Select(n => new XElement("Column", new XAttribute("Name", n))))));
-            e.Add(c.Locators.L.Select(l => new XElement("Locator", new XAttribute("Name", l.Name), new XAttribute("FeatureLicenseId", l.FeatureLicenseId), new XAttribute("Method", l.LocatorMethod.Name ?? ""))));
+            e.Add(c.Locators.L.Select(l => new XElement("Locator", new XAttribute("Name", l.Name), new XAttribute("FeatureLicenseId", l.FeatureLicenseId), new XAttribute("Method", l.LocatorMethod.Name ?? ""), new XAttribute("TableModel", l.TableModel ?? ""))));
             foreach (var s in c.SubClasses.L)
             {
                 var x = new XElement("Class", new XAttribute("ID", s.ClassID), new XAttribute("Name", s.Name), new XAttribute("PageRecogProfileId", s.PageRecogProfileId));

@@ -116,7 +116,7 @@ namespace Galtarix.Memphis.TreeGrid
             MultiSelect = false, EditMode = DataGridViewEditMode.EditProgrammatically, SelectionMode = DataGridViewSelectionMode.FullRowSelect,
             RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
         };
-        private bool m_CurrentChanged, m_Editing;
+        private bool m_CurrentChanged, m_Editing, m_Clearing;
         private int m_EditStart, m_EditEnd = -1;
 
         public event EventHandler<_IMpsTreeGridEvents_ItemClickEvent> ItemClick;
@@ -149,7 +149,7 @@ namespace Galtarix.Memphis.TreeGrid
             CellForeColor = new MpsCellIndexed<int>(g, c => ColorTranslator.ToOle(c.Style.ForeColor), (c, v) => c.Style.ForeColor = ColorTranslator.FromOle(v));
             CellPicture = new MpsCellIndexed<Image>(g, c => c.Tag as Image, (c, v) => { c.Tag = v; g.InvalidateCell(c); });
 
-            g.CurrentCellChanged += (s, e) => { m_CurrentChanged = true; CaretChange?.Invoke(this, new _IMpsTreeGridEvents_CaretChangeEvent(ListIndex)); };
+            g.CurrentCellChanged += (s, e) => { m_CurrentChanged = true; if (!m_Clearing && ListIndex >= 0) CaretChange?.Invoke(this, new _IMpsTreeGridEvents_CaretChangeEvent(ListIndex)); };
             g.SelectionChanged += (s, e) => SelectionChanged?.Invoke(this, e);
             g.ColumnWidthChanged += (s, e) => ColumnSize?.Invoke(this, EventArgs.Empty);
             g.CellMouseClick += (s, e) =>
@@ -266,7 +266,8 @@ namespace Galtarix.Memphis.TreeGrid
         public OLEDropModeConstants OLEDropMode { get => g.AllowDrop ? OLEDropModeConstants.mpsOLEDropManual : 0; set => g.AllowDrop = value == OLEDropModeConstants.mpsOLEDropManual; }
 
         public new bool Focus() => g.Focus();
-        public void Clear() => g.Rows.Clear();
+        /// <summary>Empties the grid; the caret leaves the rows without a CaretChange.</summary>
+        public void Clear() { m_Clearing = true; try { g.Rows.Clear(); } finally { m_Clearing = false; } }
         public int AddItem(string Text) => InsertItem(g.RowCount, Text);
         public int InsertItem(int Index, string Text)
         {

@@ -123,6 +123,14 @@ Public Class ProjectBuilderTests
                                          Exit For
                                      Next
                                  End Sub
+        ' Windows that earlier tests left behind would answer the timer or keep pfrmMain set.
+        For Each oForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            oForm.Dispose()
+        Next
+        pfrmMain = Nothing
+        ' A culture that an earlier test left would send the start looking for satellite assemblies.
+        Globalization.CultureInfo.DefaultThreadCurrentUICulture = Nothing
+        Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.InvariantCulture
         oCloser.Start()
         m_IOEM = Nothing
         Try
