@@ -12,15 +12,13 @@ Imports Xunit
 Public Class BenchmarkTests
     Implements IDisposable
 
-    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "bm" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_sFolder As String = MakeTempFolder("bm")
     Private ReadOnly m_sProject As String = Path.Combine(m_sFolder, "p.fpr")
     Private ReadOnly m_Boxes As New List(Of String)
     Private ReadOnly m_BoxCloser As New Timer With {.Interval = 100}
 
     Public Sub New()
-        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
-        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
-        Directory.CreateDirectory(m_sFolder)
+        StartProjectBuilder()
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""Total"" /></Class><Class ID=""2"" Name=""Letter"" /></Project>")
         ' Message boxes are answered Yes (or OK) and their texts kept.
         AddHandler m_BoxCloser.Tick, Sub()
@@ -30,9 +28,9 @@ Public Class BenchmarkTests
                                                  oBox.Close()
                                                  Exit For
                                              End If
-                                             Dim oText = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                             If oText Is Nothing Then Continue For
-                                             m_Boxes.Add(CStr(oText.GetValue(oBox)))
+                                             Dim sText As String = MessageText(oBox)
+                                             If sText Is Nothing Then Continue For
+                                             m_Boxes.Add(sText)
                                              Dim oYes As Button = oBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"Yes", "OK"}.Contains(b.Text.Replace("&", "")))
                                              If oYes IsNot Nothing Then oYes.PerformClick() Else oBox.Close()
                                              Exit For
@@ -48,15 +46,6 @@ Public Class BenchmarkTests
         Next
         Directory.Delete(m_sFolder, True)
     End Sub
-
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control) As T
-        For Each oChild As Control In Parent.Controls
-            If TypeOf oChild Is T Then Return CType(oChild, T)
-            Dim oFound As T = Find(Of T)(oChild)
-            If oFound IsNot Nothing Then Return oFound
-        Next
-        Return Nothing
-    End Function
 
     Private Shared Sub Menu(ByVal oMain As frmMain, ByVal sText As String)
         oMain.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)).First(Function(i) i.Text = sText).PerformClick()

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports Galtarix.AC7.BatchDef
 Imports Galtarix.AC7.Mailroom.Common
-Imports Microsoft.Win32
 Imports Xunit
 
 ''' <summary>
@@ -17,13 +16,7 @@ Public Class CaptureTests
 
     Shared Sub New()
         ' The capture installation: AscentInfo reads its version once per process.
-        Using key = Registry.LocalMachine.CreateSubKey(AscentInfo.HKLM_REG_ROOT_ASCENT)
-            key.SetValue("CurrentVersion", "10.0")
-            key.SetValue("AppTitle", "Capture 10.0")
-            key.SetValue("ServerPath", ServerPath)
-            key.SetValue("ExePath", ServerPath)
-            key.SetValue("LocalPath", ServerPath)
-        End Using
+        RegisterCapture(ServerPath)
         Directory.CreateDirectory(Path.Combine(ServerPath, "Config"))
     End Sub
 

@@ -12,30 +12,20 @@ Imports Xunit
 Public Class DocViewTests
     Implements IDisposable
 
-    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "dv" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_sFolder As String = MakeTempFolder("dv")
     Private ReadOnly m_sProject As String = Path.Combine(m_sFolder, "p.fpr")
     Private ReadOnly m_Main As frmMain
-    Private ReadOnly m_Messages As New List(Of String)
-    Private ReadOnly m_Closer As New Timer With {.Interval = 100}
+    Private ReadOnly m_Messages As New List(Of (Title As String, Text As String))
+    Private ReadOnly m_Closer As Timer
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(m_sFolder, "pages"))
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""Total"" /><Locator Name=""Total"" /></Class><Class ID=""2"" Name=""Letter"" /></Project>")
-        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
-        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        StartProjectBuilder()
         m_Main = New frmMain
         pfrmMain = m_Main
         ' A message box of the program is closed and fails the test.
-        AddHandler m_Closer.Tick, Sub()
-                                      For Each oBox As Form In Application.OpenForms
-                                          Dim oText = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                          If oText Is Nothing Then Continue For
-                                          m_Messages.Add(CStr(oText.GetValue(oBox)))
-                                          oBox.Close()
-                                          Exit For
-                                      Next
-                                  End Sub
-        m_Closer.Start()
+        m_Closer = StartMessageBoxCloser(m_Messages)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -79,15 +69,6 @@ Public Class DocViewTests
         Find(Of ListView)(oList).Items(0).Selected = True
         oList.SelectNext(0)
         Return Application.OpenForms.OfType(Of frmDocView).Single()
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control) As T
-        For Each oChild As Control In Parent.Controls
-            If TypeOf oChild Is T Then Return CType(oChild, T)
-            Dim oFound As T = Find(Of T)(oChild)
-            If oFound IsNot Nothing Then Return oFound
-        Next
-        Return Nothing
     End Function
 
     ''' <summary>

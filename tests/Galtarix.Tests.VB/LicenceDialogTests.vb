@@ -13,12 +13,10 @@ Imports Xunit
 Public Class LicenceDialogTests
     Implements IDisposable
 
-    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "lic" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_sFolder As String = MakeTempFolder("lic")
 
     Public Sub New()
-        Directory.CreateDirectory(m_sFolder)
-        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
-        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        StartProjectBuilder()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -46,8 +44,7 @@ Public Class LicenceDialogTests
         AddHandler oCloser.Tick, Sub()
                                      Dim oForm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso Not TypeOf f Is frmMain)
                                      If oForm Is Nothing Then Exit Sub
-                                     Dim oText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                     Handle(oForm, If(oText Is Nothing, Nothing, CStr(oText.GetValue(oForm))))
+                                     Handle(oForm, MessageText(oForm))
                                  End Sub
         oCloser.Start()
         Try

@@ -1,10 +1,7 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.ServiceModel
 Imports System.Windows.Forms
 Imports Galtarix.AC7.BatchDef
-Imports Galtarix.Licensing
 Imports Galtarix.Server.Extraction
 Imports Galtarix.Server.Scheduler.Interface
 Imports Microsoft.Win32
@@ -21,22 +18,6 @@ Public Class MailroomSvrTests
     Private Shared ReadOnly ServerPath As String = Path.Combine(Path.GetTempPath(), "GaltarixMailroomSvrTests")
     Private m_Host As ServiceHost
     Private m_Window As MailroomSvr.frmMain
-
-    ''' <summary>A volume licence for every id.</summary>
-    Private Class TestLicenseProvider
-        Implements ILicenseProvider
-        Public ReadOnly Property IsEvaluationMode As Boolean Implements ILicenseProvider.IsEvaluationMode
-            Get
-                Return False
-            End Get
-        End Property
-        Public Function VolumeLicenseExists(ByVal Id As Integer) As Boolean Implements ILicenseProvider.VolumeLicenseExists
-            Return True
-        End Function
-        Public Function UseVolumeLicense(ByVal Id As Integer, ByVal Count As Integer) As Integer Implements ILicenseProvider.UseVolumeLicense
-            Return 100
-        End Function
-    End Class
 
     ''' <summary>
     ''' A scheduler that runs each task at once on an extraction server behind its test licence. It answers off the window's
@@ -79,13 +60,7 @@ Public Class MailroomSvrTests
     ''' the project Mail with the class Invoice and its field Total, and the scheduler on a free port of this machine.
     ''' </summary>
     Public Sub New()
-        Using Key = Registry.LocalMachine.CreateSubKey(AscentInfo.HKLM_REG_ROOT_ASCENT)
-            Key.SetValue("CurrentVersion", "10.0")
-            Key.SetValue("AppTitle", "Capture 10.0")
-            Key.SetValue("ServerPath", ServerPath)
-            Key.SetValue("ExePath", ServerPath)
-            Key.SetValue("LocalPath", ServerPath)
-        End Using
+        RegisterCapture(ServerPath)
         Directory.CreateDirectory(Path.Combine(ServerPath, "Batches"))
         Directory.CreateDirectory(Path.Combine(ServerPath, "TransformationDB", "Projects"))
         File.WriteAllText(Path.Combine(ServerPath, "Users.xml"), "<Users><User Name="""" Password=""""/></Users>")
@@ -95,23 +70,14 @@ Public Class MailroomSvrTests
         End Using
         File.WriteAllText(Path.Combine(ServerPath, "Invoice.txt"), "Invoice 4711" & vbLf & "Total 99.50")
 
-        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
-        Listener.Start()
-        Dim Port As Integer = CType(Listener.LocalEndpoint, IPEndPoint).Port
-        Listener.Stop()
-        Using Key = Registry.LocalMachine.CreateSubKey("SOFTWARE\Galtarix\Transformation\4.0\Server")
-            Key.SetValue("SchedulerPort", Port.ToString)
-        End Using
-        m_Host = New ServiceHost(New ExtractingScheduler)
-        m_Host.AddServiceEndpoint(GetType(IScheduler), New NetTcpBinding, "net.tcp://localhost:" & Port & "/ServerScheduler")
-        m_Host.Open()
+        m_Host = ServeScheduler(New ExtractingScheduler)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_Window IsNot Nothing Then m_Window.Dispose()
         m_Host.Abort()
         Directory.Delete(ServerPath, True)
-        Using Key = Registry.LocalMachine.CreateSubKey("SOFTWARE\Galtarix\Transformation\4.0\Server")
+        Using Key = Registry.LocalMachine.CreateSubKey(ServerKey)
             Key.DeleteValue("SchedulerPort", False)
         End Using
         Using Settings = Registry.CurrentUser.CreateSubKey("SOFTWARE\Galtarix\Transformation\4.0")
@@ -237,23 +203,7 @@ Public Class MailroomSvrTests
 
     <Fact>
     Public Sub Main_WithoutCaptureHardwareKey_EndsAtTheLicenceCheck()
-        Dim Texts As New List(Of String)
-        Dim Closer As New Timer With {.Interval = 100}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Box As Form In Application.OpenForms
-                                        Dim Text = Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                        If Text Is Nothing Then Continue For
-                                        Texts.Add(CStr(Text.GetValue(Box)))
-                                        Box.Close()
-                                        Exit For
-                                    Next
-                                End Sub
-        Closer.Start()
-        Try
-            MailroomSvr.modMain.Main()
-        Finally
-            Closer.Dispose()
-        End Try
+        Dim Texts = CloseMessageBoxes(Sub() MailroomSvr.modMain.Main())
 
         Assert.Equal({"No hardware key was found."}, Texts)
         Assert.Empty(Application.OpenForms.OfType(Of MailroomSvr.frmMain)())

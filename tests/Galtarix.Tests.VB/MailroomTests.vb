@@ -1,12 +1,9 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.ServiceModel
 Imports Galtarix.AC7.BatchDef
 Imports Galtarix.AC7.KBModule
 Imports Galtarix.AC7.Server.Mailroom
 Imports Galtarix.Cascade.Project
-Imports Galtarix.Licensing
 Imports Galtarix.Server.Extraction
 Imports Galtarix.Server.Scheduler
 Imports Galtarix.Server.Scheduler.Interface
@@ -20,29 +17,12 @@ Imports Xunit
 Public Class MailroomTests
     Implements IDisposable
 
-    Private Const ServerKey As String = "SOFTWARE\Galtarix\Transformation\4.0\Server"
     Private Shared ReadOnly ServerPath As String = Path.Combine(Path.GetTempPath(), "GaltarixCaptureTests")
     Private ReadOnly m_Batches As String = Path.Combine(ServerPath, "Batches")
     Private ReadOnly m_Project As String = Path.Combine(ServerPath, "TransformationDB", "Projects", "Mail.fpr")
     Private ReadOnly m_Events As New List(Of String)
     Private m_Host As ServiceHost
     Private WithEvents m_Mailroom As clsMailroom
-
-    ''' <summary>A volume licence for every id, with enough left.</summary>
-    Private Class TestLicenseProvider
-        Implements ILicenseProvider
-        Public ReadOnly Property IsEvaluationMode As Boolean Implements ILicenseProvider.IsEvaluationMode
-            Get
-                Return False
-            End Get
-        End Property
-        Public Function VolumeLicenseExists(ByVal Id As Integer) As Boolean Implements ILicenseProvider.VolumeLicenseExists
-            Return True
-        End Function
-        Public Function UseVolumeLicense(ByVal Id As Integer, ByVal Count As Integer) As Integer Implements ILicenseProvider.UseVolumeLicense
-            Return 100
-        End Function
-    End Class
 
     ''' <summary>
     ''' A scheduler that runs each task at once on an extraction server behind its test licence, as an extraction
@@ -86,13 +66,7 @@ Public Class MailroomTests
     End Class
 
     Public Sub New()
-        Using key = Registry.LocalMachine.CreateSubKey(AscentInfo.HKLM_REG_ROOT_ASCENT)
-            key.SetValue("CurrentVersion", "10.0")
-            key.SetValue("AppTitle", "Capture 10.0")
-            key.SetValue("ServerPath", ServerPath)
-            key.SetValue("ExePath", ServerPath)
-            key.SetValue("LocalPath", ServerPath)
-        End Using
+        RegisterCapture(ServerPath)
         Directory.CreateDirectory(m_Batches)
         Directory.CreateDirectory(Path.GetDirectoryName(m_Project))
         File.WriteAllText(Path.Combine(ServerPath, "Users.xml"), "<Users><User Name=""Operator"" Password=""secret""/></Users>")
@@ -140,22 +114,6 @@ Public Class MailroomTests
         Return sFile
     End Function
 
-    ''' <summary>
-    ''' Serves the scheduler on a free port of this machine and points the SchedulerPort setting at it.
-    ''' </summary>
-    Private Sub Serve(ByVal oScheduler As IScheduler)
-        Dim oListener As New TcpListener(IPAddress.Loopback, 0)
-        oListener.Start()
-        Dim nPort As Integer = CType(oListener.LocalEndpoint, IPEndPoint).Port
-        oListener.Stop()
-        Using key = Registry.LocalMachine.CreateSubKey(ServerKey)
-            key.SetValue("SchedulerPort", nPort.ToString)
-        End Using
-        m_Host = New ServiceHost(oScheduler)
-        m_Host.AddServiceEndpoint(GetType(IScheduler), New NetTcpBinding, "net.tcp://localhost:" & nPort & "/ServerScheduler")
-        m_Host.Open()
-    End Sub
-
     Private Function IndexFieldValue(ByVal sBatchFile As String, ByVal nDocument As Integer, ByVal sField As String) As String
         Return XElement.Load(sBatchFile).<Documents>.<Document>(nDocument).<IndexFields>.<IndexField>.Single(Function(f) f.@Name = sField).@Value
     End Function
@@ -185,7 +143,7 @@ Public Class MailroomTests
     <Fact>
     Public Sub ProcessBatch_ExtractsEachDocumentThroughTheSchedulerWritesTheFieldsAndPassesTheBatchOn()
         Dim sBatch As String = MakeBatch("MELTEMEX.Mailroom")
-        Serve(New ExtractingScheduler)
+        m_Host = ServeScheduler(New ExtractingScheduler)
         LoginMailroom()
 
         m_Mailroom.ProcessBatch(0, False)
@@ -212,7 +170,7 @@ Public Class MailroomTests
         Dim sBatch As String = MakeBatch("MELTEMEX.Mailroom")
         Dim oScheduler As New SchedulerImpl
         Try
-            Serve(oScheduler)
+            m_Host = ServeScheduler(oScheduler)
             LoginMailroom()
             m_Mailroom.ProcessBatch(7, False)
         Finally

@@ -8,28 +8,6 @@ Public Class OEMLicensingTests
     ' The programs' folder: the branding assembly lies there, and no licence file.
     Private ReadOnly m_sBinPath As String = IO.Path.GetDirectoryName(GetType(OEMLicensingTests).Assembly.Location)
 
-    ''' <summary>
-    ''' Runs Action while a timer closes each message box it shows; gives the titles shown.
-    ''' </summary>
-    Private Shared Function CloseMessageBoxes(ByVal Action As Action) As List(Of String)
-        Dim Titles As New List(Of String)
-        Dim Closer As New Timer With {.Interval = 100}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Box As Form In Application.OpenForms
-                                        Titles.Add(Box.Text)
-                                        Box.Close()
-                                        Exit For
-                                    Next
-                                End Sub
-        Closer.Start()
-        Try
-            Action()
-        Finally
-            Closer.Dispose()
-        End Try
-        Return Titles
-    End Function
-
     <Fact>
     Public Sub InitServerResources_TheCaptureLicenceClientRefusesTheHardwareKey()
         Dim Refused = Assert.Throws(Of InvalidOperationException)(Sub() Call New OEMInfo().InitServerResources(m_sBinPath))
@@ -40,7 +18,7 @@ Public Class OEMLicensingTests
     Public Sub InitProjectBuilderResources_WithoutLicenceFile_GivesNothing()
         Dim Info As New OEMInfo
         Dim Builder As IOEM_ProjectBuilder = Nothing
-        Dim Titles = CloseMessageBoxes(Sub() Builder = Info.InitProjectBuilderResources(m_sBinPath))
+        Dim Titles = RunClosingMessageBoxes(Sub() Builder = Info.InitProjectBuilderResources(m_sBinPath)).Select(Function(Box) Box.Title)
         Assert.Null(Builder)
         Assert.Equal({"Galtarix Transformation Project Builder"}, Titles)
         Assert.False(Info.License.Exists())
@@ -64,7 +42,7 @@ Public Class OEMLicensingTests
     <Fact>
     Public Sub GetLicDataAC_TheCaptureLicenceClientRefuses_GivesNoLicence()
         Dim Data As clsLicenceData50 = New clsLicenceData50
-        Dim Titles = CloseMessageBoxes(Sub() Data = New clsLicenseProvider().GetLicDataAC("Test"))
+        Dim Titles = RunClosingMessageBoxes(Sub() Data = New clsLicenseProvider().GetLicDataAC("Test")).Select(Function(Box) Box.Title)
         Assert.Equal({"Test"}, Titles)
         Assert.Null(Data)
     End Sub

@@ -11,12 +11,10 @@ Imports Xunit
 Public Class ProjectBuilderTests
     Implements IDisposable
 
-    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "pb" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_sFolder As String = MakeTempFolder("pb")
 
     Public Sub New()
-        Directory.CreateDirectory(m_sFolder)
-        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
-        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        StartProjectBuilder()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -32,15 +30,6 @@ Public Class ProjectBuilderTests
         File.WriteAllText(Path.Combine(m_sFolder, "a.txt"), "Invoice number 7" & vbLf & "Total 120 EUR")
         File.WriteAllText(Path.Combine(m_sFolder, "b.txt"), "Letter" & vbLf & "Dear Sir, this letter")
         Return sFile
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control) As T
-        For Each oChild As Control In Parent.Controls
-            If TypeOf oChild Is T Then Return CType(oChild, T)
-            Dim oFound As T = Find(Of T)(oChild)
-            If oFound IsNot Nothing Then Return oFound
-        Next
-        Return Nothing
     End Function
 
     Private Shared Function XDocOf(ByVal Node As CscDocNode) As Galtarix.Cascade.XDoc.CscXDocument
@@ -112,17 +101,6 @@ Public Class ProjectBuilderTests
 
     <Fact>
     Public Sub Start_WithoutLicence_StopsAtTheLicenceMessage()
-        Dim oTexts As New List(Of String)
-        Dim oCloser As New Timer With {.Interval = 100}
-        AddHandler oCloser.Tick, Sub()
-                                     For Each oBox As Form In Application.OpenForms
-                                         Dim oText = oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                         If oText Is Nothing Then Continue For
-                                         oTexts.Add(CStr(oText.GetValue(oBox)))
-                                         oBox.Close()
-                                         Exit For
-                                     Next
-                                 End Sub
         ' Windows that earlier tests left behind would answer the timer or keep pfrmMain set.
         For Each oForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             oForm.Dispose()
@@ -131,12 +109,11 @@ Public Class ProjectBuilderTests
         ' A culture that an earlier test left would send the start looking for satellite assemblies.
         Globalization.CultureInfo.DefaultThreadCurrentUICulture = Nothing
         Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.InvariantCulture
-        oCloser.Start()
         m_IOEM = Nothing
+        Dim oTexts As List(Of String) = Nothing
         Try
-            clsAppStarter.Main()
+            oTexts = CloseMessageBoxes(Sub() clsAppStarter.Main())
         Finally
-            oCloser.Dispose()
             RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf clsAppStarter.CurrentDomain_AssemblyResolve
         End Try
         Assert.Single(oTexts)

@@ -11,12 +11,10 @@ Imports Xunit
 Public Class ProjectSettingsTests
     Implements IDisposable
 
-    Private ReadOnly m_sFolder As String = Path.Combine(Path.GetTempPath(), "ps" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_sFolder As String = MakeTempFolder("ps")
 
     Public Sub New()
-        Directory.CreateDirectory(m_sFolder)
-        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
-        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        StartProjectBuilder()
         Galtarix.Locator.modInfo.REG_SEC_SETTINGS = "Settings"
     End Sub
 
@@ -37,14 +35,6 @@ Public Class ProjectSettingsTests
         pfrmMain = New frmMain
         pfrmMain.LoadProject(sFile)
         Return pfrmMain
-    End Function
-
-    ''' <summary>
-    ''' The text of a message box, Nothing for another window.
-    ''' </summary>
-    Private Shared Function MessageText(ByVal oForm As Form) As String
-        Dim oField = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return If(oField Is Nothing, Nothing, CStr(oField.GetValue(oForm)))
     End Function
 
     ''' <summary>
@@ -96,15 +86,6 @@ Public Class ProjectSettingsTests
         Dim oItems = oMain.MainMenuStrip.Items.Cast(Of ToolStripItem).OfType(Of ToolStripMenuItem).SelectMany(Function(m) m.DropDownItems.Cast(Of ToolStripItem))
         oItems.First(Function(i) i.Text = sText).PerformClick()
     End Sub
-
-    Private Shared Function Find(Of T As Control)(ByVal Parent As Control) As T
-        For Each oChild As Control In Parent.Controls
-            If TypeOf oChild Is T Then Return CType(oChild, T)
-            Dim oFound As T = Find(Of T)(oChild)
-            If oFound IsNot Nothing Then Return oFound
-        Next
-        Return Nothing
-    End Function
 
     Private Shared Function AllTexts(ByVal c As Control) As IEnumerable(Of String)
         Return {c.Text}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllTexts(x)))

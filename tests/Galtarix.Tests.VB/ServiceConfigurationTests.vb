@@ -9,32 +9,7 @@ Imports Xunit
 ''' </summary>
 Public Class ServiceConfigurationTests
 
-    Private Const ServerKey As String = "SOFTWARE\Galtarix\Transformation\4.0\Server"
     Private Const SecKey As String = "<ENCRYPTION_KEY>"
-
-    ''' <summary>
-    ''' Runs Action while a timer closes each message box it shows; gives the texts shown.
-    ''' </summary>
-    Private Shared Function CloseMessageBoxes(ByVal Action As Action) As List(Of String)
-        Dim Texts As New List(Of String)
-        Dim Closer As New Timer With {.Interval = 100}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Box As Form In Application.OpenForms
-                                        Dim Text = Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                        If Text Is Nothing Then Continue For
-                                        Texts.Add(CStr(Text.GetValue(Box)))
-                                        Box.Close()
-                                        Exit For
-                                    Next
-                                End Sub
-        Closer.Start()
-        Try
-            Action()
-        Finally
-            Closer.Dispose()
-        End Try
-        Return Texts
-    End Function
 
     ''' <summary>
     ''' Seeds the settings of a configured server and opens the dialog on them.

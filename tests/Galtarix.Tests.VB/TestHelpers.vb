@@ -1,0 +1,140 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.ServiceModel
+Imports System.Windows.Forms
+Imports Galtarix.AC7.BatchDef
+Imports Galtarix.Licensing
+Imports Galtarix.Server.Scheduler.Interface
+Imports Microsoft.Win32
+
+''' <summary>A volume licence for every id, with enough left.</summary>
+Friend Class TestLicenseProvider
+    Implements ILicenseProvider
+    Public ReadOnly Property IsEvaluationMode As Boolean Implements ILicenseProvider.IsEvaluationMode
+        Get
+            Return False
+        End Get
+    End Property
+    Public Function VolumeLicenseExists(ByVal Id As Integer) As Boolean Implements ILicenseProvider.VolumeLicenseExists
+        Return True
+    End Function
+    Public Function UseVolumeLicense(ByVal Id As Integer, ByVal Count As Integer) As Integer Implements ILicenseProvider.UseVolumeLicense
+        Return 100
+    End Function
+End Class
+
+''' <summary>
+''' What several test classes set up and look for in the same way.
+''' </summary>
+Friend Module TestHelpers
+
+    Friend Const ServerKey As String = "SOFTWARE\Galtarix\Transformation\4.0\Server"
+
+    ''' <summary>
+    ''' The capture installation at ServerPath, version 10.0.
+    ''' </summary>
+    Friend Sub RegisterCapture(ByVal ServerPath As String)
+        Using Key = Registry.LocalMachine.CreateSubKey(AscentInfo.HKLM_REG_ROOT_ASCENT)
+            Key.SetValue("CurrentVersion", "10.0")
+            Key.SetValue("AppTitle", "Capture 10.0")
+            Key.SetValue("ServerPath", ServerPath)
+            Key.SetValue("ExePath", ServerPath)
+            Key.SetValue("LocalPath", ServerPath)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Serves the scheduler on a free port of this machine and points the SchedulerPort setting at it.
+    ''' </summary>
+    Friend Function ServeScheduler(ByVal Scheduler As IScheduler) As ServiceHost
+        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        Dim Port As Integer = CType(Listener.LocalEndpoint, IPEndPoint).Port
+        Listener.Stop()
+        Using Key = Registry.LocalMachine.CreateSubKey(ServerKey)
+            Key.SetValue("SchedulerPort", Port.ToString)
+        End Using
+        Dim Host As New ServiceHost(Scheduler)
+        Host.AddServiceEndpoint(GetType(IScheduler), New NetTcpBinding, "net.tcp://localhost:" & Port & "/ServerScheduler")
+        Host.Open()
+        Return Host
+    End Function
+
+    ''' <summary>
+    ''' The Project Builder's branding object and settings root, as clsAppStarter sets them once the licence is accepted.
+    ''' </summary>
+    Friend Sub StartProjectBuilder()
+        Galtarix.ProjectBuilder.m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
+        Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+    End Sub
+
+    ''' <summary>
+    ''' A new empty folder in the temporary folder, its name starting with Prefix.
+    ''' </summary>
+    Friend Function MakeTempFolder(ByVal Prefix As String) As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), Prefix & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Return Folder
+    End Function
+
+    ''' <summary>
+    ''' The first control of type T below Parent, depth first.
+    ''' </summary>
+    Friend Function Find(Of T As Control)(ByVal Parent As Control) As T
+        For Each oChild As Control In Parent.Controls
+            If TypeOf oChild Is T Then Return CType(oChild, T)
+            Dim oFound As T = Find(Of T)(oChild)
+            If oFound IsNot Nothing Then Return oFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The text of a message box, Nothing for another window.
+    ''' </summary>
+    Friend Function MessageText(ByVal oForm As Form) As String
+        Dim oField = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(oField Is Nothing, Nothing, CStr(oField.GetValue(oForm)))
+    End Function
+
+    ''' <summary>
+    ''' A started timer that closes each message box that opens, one a tick, and adds its title and text to Shown.
+    ''' </summary>
+    Friend Function StartMessageBoxCloser(ByVal Shown As List(Of (Title As String, Text As String))) As Timer
+        Dim Closer As New Timer With {.Interval = 100}
+        AddHandler Closer.Tick, Sub()
+                                    For Each Box As Form In Application.OpenForms
+                                        Dim Text As String = MessageText(Box)
+                                        If Text Is Nothing Then Continue For
+                                        Shown.Add((Box.Text, Text))
+                                        Box.Close()
+                                        Exit For
+                                    Next
+                                End Sub
+        Closer.Start()
+        Return Closer
+    End Function
+
+    ''' <summary>
+    ''' Runs Action while a timer closes each message box it shows; gives the texts shown.
+    ''' </summary>
+    Friend Function CloseMessageBoxes(ByVal Action As Action) As List(Of String)
+        Return RunClosingMessageBoxes(Action).Select(Function(Box) Box.Text).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Runs Action while a timer closes each message box it shows; gives the titles and texts shown.
+    ''' </summary>
+    Friend Function RunClosingMessageBoxes(ByVal Action As Action) As List(Of (Title As String, Text As String))
+        Dim Shown As New List(Of (Title As String, Text As String))
+        Dim Closer As Timer = StartMessageBoxCloser(Shown)
+        Try
+            Action()
+        Finally
+            Closer.Dispose()
+        End Try
+        Return Shown
+    End Function
+
+End Module
