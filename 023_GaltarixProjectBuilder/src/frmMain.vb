@@ -161,8 +161,10 @@ Public Class frmMain
         m_ViewOptions = New Collection
         For i As Integer = 1 To m_Project.Views.Count
             Dim oView As CscView = m_Project.Views.Item(i)
+            ' ctlView renames only views without a learn set, and gives them the path name & ".xml".
             AddViewOptions(New clsViewOptions With {.ViewName = oView.Name, .ClassifierType = oView.TypeName, _
-                .ClassifierDocType = "XDoc", .ExistingLearnsetFilemask = "*.xdc", .bSupportLearnset = Len(oView.FDSXmlPath) > 0})
+                .ClassifierDocType = "XDoc", .ExistingLearnsetFilemask = "*.xdc", _
+                .bSupportLearnset = Len(oView.FDSXmlPath) > 0 AndAlso oView.FDSXmlPath <> oView.Name & ".xml"})
         Next
         AddRecentProject(m_Project.FileName)
         UpdateProject()

@@ -376,7 +376,7 @@ namespace Galtarix.Cascade.Project
         public int ClassCount { get { return Classes.Count; } }
         public int MaxClassId { get { return Classes.Select(c => c.ClassID).DefaultIfEmpty(0).Max(); } }
         public CscClass ClassByIndex(int Index) { return Classes[Index]; }
-        public CscClass ClassByID(int ClassId) { return ClassId == 0 ? RootClass : Classes.First(c => c.ClassID == ClassId); }
+        public CscClass ClassByID(int ClassId) { return ClassId == 0 ? RootClass : Classes.FirstOrDefault(c => c.ClassID == ClassId); }
         internal CscClass FindClass(string Name) { return Classes.FirstOrDefault(c => string.Equals(c.Name, Name, StringComparison.OrdinalIgnoreCase)); }
         /// <summary>The class of that name, null for none.</summary>
         public CscClass ClassByName(string Name) { return FindClass(Name); }

@@ -336,6 +336,7 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance ButtonAppearance { get { return buttonAppearance; } }
         public object Tag { get; set; }
         public string ToolTipText { get { return Inner.ToolTipText; } set { Inner.ToolTipText = value; } }
+        internal string ListText;
         ValueList valueList;
         public ValueList ValueList { get { return valueList ?? Column.ValueList; } set { valueList = value; grid.InvalidateCell(Inner); } }
         public object Value
@@ -347,6 +348,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             get
             {
+                if (ListText != null) return ListText;
                 if (IsInEditMode && grid.EditingControl != null) return grid.EditingControl.Text;
                 object v = Inner.Value;
                 if (v == null || v == DBNull.Value) return "";

@@ -202,6 +202,83 @@ Public Class BenchmarkTests
     End Sub
 
     ''' <summary>
+    ''' Picks the item with the text (Nothing: the first) in the value list of a cell of the last row.
+    ''' </summary>
+    Private Shared Sub Pick(ByVal oGrid As Infragistics.Win.UltraWinGrid.UltraGrid, ByVal sColumn As String, ByVal sText As String)
+        oGrid.Rows(oGrid.Rows.Count - 1).Cells(sColumn).DroppedDown = True
+        Dim oList As ToolStripDropDown = CType(oGrid.GetType().GetField("listMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(oGrid), ToolStripDropDown)
+        oList.Items.OfType(Of ToolStripMenuItem).First(Function(i) sText Is Nothing OrElse i.Text = sText).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ClassExceptions_AnAddedPairIsRefusedTwice_AndSavedByClose()
+        File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice"" /><Class ID=""2"" Name=""Letter"" /><ResultMatrixException Source=""2"" Destination=""1"" Status=""1"" /></Project>")
+        Dim oRows As New List(Of String)
+        Using oMain As New frmMain
+            oMain.LoadProject(m_sProject)
+            Using OnForm(Of dlgClassExceptions)(Sub(f)
+                                                    f.AddExceptionToolStripMenuItem.PerformClick()
+                                                    Pick(f.grid, "C1", "Invoice")
+                                                    ' Invoice and Letter is the pair of the first row.
+                                                    For Each sSource As String In {"Letter", "Invoice"}
+                                                        Pick(f.grid, "C2", sSource)
+                                                        oRows.Add(String.Join("|", Enumerable.Range(0, 2).Select(Function(c) f.grid.Rows(1).Cells(c).Text)))
+                                                    Next
+                                                    Pick(f.grid, "C3", Nothing)
+                                                    f.btnClose.PerformClick()
+                                                End Sub)
+                Menu(oMain, "Result matrix e&xceptions")
+            End Using
+            Assert.Equal({"Invoice|", "Invoice|Invoice"}, oRows)
+            Assert.Equal(1, m_Boxes.Count)
+            Dim oAdded As CscResultMatrixException = oMain.Project.ResultMatrixExceptions.ItemByIndex(1)
+            Assert.Equal({1, 1, 2}, {oAdded.DestinationClassID, oAdded.SourceClassID, CInt(oAdded.ExceptionStatus)})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Saves through the file dialog that the menu item opens, with the file type of the index.
+    ''' </summary>
+    Private Shared Sub SaveAs(ByVal oDialog As FileDialog, ByVal oItem As MenuItem, ByVal sFile As String, ByVal nType As Integer)
+        Using OnForm(Of Form)(Sub(f)
+                                  Dim oFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                  CType(GetType(FileDialog).GetField("fileTypeComboBox", oFlags).GetValue(oDialog), ComboBox).SelectedIndex = nType
+                                  CType(GetType(FileDialog).GetField("fileNameComboBox", oFlags).GetValue(oDialog), ComboBox).Text = sFile
+                                  CType(GetType(FileDialog).GetField("openSaveButton", oFlags).GetValue(oDialog), Button).PerformClick()
+                              End Sub, Function(f) f.GetType().Namespace = "System.Windows.Forms")
+            oItem.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrecisionRecall_SavesTabsSemicolonsAndDetails_AndKeepsItsPlace()
+        Using oMain As frmMain = ClassifiedTestSet()
+            Dim oPlaces As New List(Of Drawing.Point)
+            For nTurn As Integer = 0 To 1
+                Using OnForm(Of frmPrecisionRecall)(Sub(f)
+                                                        oPlaces.Add(f.Location)
+                                                        If oPlaces.Count = 1 Then
+                                                            SaveAs(f.SaveFileDialog1, f.mnSave, Path.Combine(m_sFolder, "s.txt"), 0)
+                                                            SaveAs(f.SaveFileDialog1, f.mnSave, Path.Combine(m_sFolder, "s.csv"), 1)
+                                                            SaveAs(f.SaveFileDialog1, f.mnSaveDetails, Path.Combine(m_sFolder, "d.csv"), 1)
+                                                            f.Location = New Drawing.Point(91, 73)
+                                                        End If
+                                                        f.Close()
+                                                    End Sub)
+                    Menu(oMain, "&Precision and recall")
+                End Using
+            Next
+            Assert.Equal(New Drawing.Point(91, 73), oPlaces(1))
+            Assert.Equal("Invoice" & vbTab & "2" & vbTab & "2" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbTab & "66.67 %" & vbTab & "100.00 %", File.ReadAllLines(Path.Combine(m_sFolder, "s.txt"))(1))
+            Assert.Equal("Project;4;3;1;1;0;75.00 %;75.00 %", File.ReadAllLines(Path.Combine(m_sFolder, "s.csv")).Last())
+            Dim oDetails As String() = File.ReadAllLines(Path.Combine(m_sFolder, "d.csv"))
+            Assert.Equal("Filename;Classname;Confidence;Classname;Confidence;Classname;Confidence", oDetails(0))
+            Assert.Contains(oDetails, Function(l) l.EndsWith("d.xdc;Invoice;66.67 %;Letter;33.33 %;;0.00 %"))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Two invoices whose field Total was extracted and saved; in b the saved value (the reference)
     ''' is 90 where the document reads 80. The extraction benchmark window runs for Invoice.
     ''' </summary>

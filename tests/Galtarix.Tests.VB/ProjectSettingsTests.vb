@@ -125,6 +125,25 @@ Public Class ProjectSettingsTests
     End Sub
 
     <Fact>
+    Public Sub RenameView_KeepsTheProjectTrainableAfterReload()
+        Using oMain As frmMain = OpenMain()
+            WorkWindows(Sub() ClickProjectTask(oMain, "Project Settings"),
+                        Sub(oForm)
+                            Dim oPage As ctlView = Find(Of ctlView)(oForm)
+                            If oPage Is Nothing Then Exit Sub
+                            Field(Of Button)(oPage, "btnRename").PerformClick()
+                            Dim oGrid As DataGridView = CType(Field(Of Control)(oPage, "mpsView").Controls(0), DataGridView)
+                            oGrid.EditingControl.Text = "Checks"
+                            oGrid.EndEdit()
+                            oForm.Controls.OfType(Of Button).First().PerformClick()
+                        End Sub)
+            oMain.LoadProject(oMain.ProjectFilename)
+            oMain.DoAction(modHelpers.eAction.ActionTrain)
+            Assert.Equal("Checks", oMain.Project.Views.Item(1).Name)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KnowledgeBaseSettings_SaveTheMinimumConfidenceIntoTheProject()
         Using oMain As frmMain = OpenMain()
             WorkWindows(Sub() ClickProjectTask(oMain, "Knowledge Base"),

@@ -67,6 +67,7 @@ Friend Module TestHelpers
     Friend Sub StartProjectBuilder()
         Galtarix.ProjectBuilder.m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
         Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        Galtarix.Locator.modInfo.REG_SEC_SETTINGS = "Settings"
     End Sub
 
     ''' <summary>
