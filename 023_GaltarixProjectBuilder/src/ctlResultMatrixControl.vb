@@ -50,6 +50,7 @@ Public Class ctlResultMatrixControl
 
     Public Sub RefreshRM()
         If m_Matrix Is Nothing OrElse m_RootDoc Is Nothing Then Exit Sub
+        m_Matrix.ViewIndex = GetSelectedViewIndex()
         m_Matrix.Display(m_Project, m_RootDoc)
         ShowFigures()
     End Sub
@@ -63,7 +64,7 @@ Public Class ctlResultMatrixControl
         lblFigures.Text = String.Format("Precision {0:0.0}%, recall {1:0.0}%, {2:0.00} s per document", m_Matrix.Precision * 100, m_Matrix.Recall * 100, m_SpeedPerDoc)
     End Sub
 
-    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRefresh.Click
+    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRefresh.Click, cmbViews.SelectedIndexChanged
         RefreshRM()
     End Sub
 End Class

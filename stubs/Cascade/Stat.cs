@@ -28,8 +28,8 @@ namespace Galtarix.Cascade.Stat
     public delegate void _ICscErrorMatrixEvents_BoxDblClickedEventHandler(object sender, _ICscErrorMatrixEvents_BoxDblClickedEvent e);
 
     /// <summary>Rows: reference class (the class a document is filed under); columns: result class (its first final
-    /// class, 0 for none). Precision = correct / documents with a result, Recall = correct / all documents,
-    /// BetaValue = their harmonic mean.</summary>
+    /// class, 0 for none) in the project's result, or with ViewIndex 1 to n in that view's result. Precision = correct /
+    /// documents with a result, Recall = correct / all documents, BetaValue = their harmonic mean.</summary>
     public class AxCscErrorMatrix : UserControl, ISupportInitialize
     {
         public event _ICscErrorMatrixEvents_BoxClickedEventHandler BoxClicked;
@@ -44,6 +44,7 @@ namespace Galtarix.Cascade.Stat
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public AxHost.State OcxState { get; set; }
         public bool UseHierarchicalClassification { get; set; }
+        public int ViewIndex { get; set; }
         public double RelativeThreshold { get; set; }
         public double AbsoluteThreshold { get; set; }
         public double Precision { get; private set; }
@@ -57,9 +58,10 @@ namespace Galtarix.Cascade.Stat
         {
             m_Count.Clear();
             int total = 0, classified = 0, correct = 0;
+            string tag = ViewIndex == 0 ? Project.ClsResultRepTag : Project.Views.ItemByIndex(ViewIndex).ClsResultRepTag;
             foreach (var doc in RootDoc.Leaves().Where(n => n != RootDoc))
             {
-                var r = doc.GetResult(Project.ClsResultRepTag);
+                var r = doc.GetResult(tag);
                 int src = Top(Project, doc.ClsClassID), cls = Top(Project, r != null && r.FinalClassCount > 0 ? r.FinalClassId(0) : 0);
                 var k = Tuple.Create(src, cls);
                 int n; m_Count.TryGetValue(k, out n); m_Count[k] = n + 1;

@@ -99,6 +99,22 @@ Public Class BenchmarkTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ResultMatrix_RefreshRecountsAndAViewShowsItsOwnResults()
+        ' The view Rules has no instructions, so it gives no document a class.
+        File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice"" /><Class ID=""2"" Name=""Letter"" /><View Name=""Rules"" Type=""InstructionClassifier"" /></Project>")
+        Using oMain As frmMain = ClassifiedTestSet()
+            Dim oMatrix As Galtarix.Cascade.Stat.AxCscErrorMatrix = Find(Of ctlResultMatrix)(oMain).CscErrorMatrix1
+            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMatrix, {New MouseEventArgs(MouseButtons.Left, 1, 61, 61 + Math.Max(16, (oMatrix.Height - 60) \ 2), 0)})
+            ' Document d loses its result.
+            Find(Of ctlFileLists)(oMain).AllDocNodes().Single().Representations.Remove(oMain.Project.ClsResultRepTag)
+            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of Button)(Find(Of ctlResultMatrixControl)(oMain)), {EventArgs.Empty})
+            Assert.Equal({2, 0, 1, 1}, {oMatrix.GetDocumentCount(1, 1), oMatrix.GetDocumentCount(1, 2), oMatrix.GetDocumentCount(0, 2), oMatrix.GetDocumentCount(2, 2)})
+            Find(Of ComboBox)(Find(Of ctlResultMatrixControl)(oMain)).SelectedIndex = 1
+            Assert.Equal({0, 2, 2}, {oMatrix.GetDocumentCount(1, 1), oMatrix.GetDocumentCount(0, 1), oMatrix.GetDocumentCount(0, 2)})
+        End Using
+    End Sub
+
     Private Shared Function PrecisionRecall(ByVal oMain As frmMain) As String()
         Dim oRows As New List(Of String)
         Using OnForm(Of frmPrecisionRecall)(Sub(f)
