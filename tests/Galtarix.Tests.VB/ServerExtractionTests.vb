@@ -64,14 +64,22 @@ Public Class ServerExtractionTests
         Return oXDoc
     End Function
 
-    <Fact>
-    Public Sub ProcessFolderDocument_ClassifiesReadsExtractsValidatesSavesAndBooksEachPage()
+    ''' <summary>
+    ''' Both documents of the batch through a server with volume for both licence ids.
+    ''' </summary>
+    Private Function ProcessBothDocuments() As clsExtractionServer
         m_Provider.Volume(208) = 10
         m_Provider.Volume(209) = 10
         Dim oServer As New clsExtractionServer
         oServer.UnitTestLicenseProvider = m_Provider
         oServer.ProcessFolderDocument(m_Project, m_Batch, 0, True, True, True, True)
         oServer.ProcessFolderDocument(m_Project, m_Batch, 1, True, True, True, True)
+        Return oServer
+    End Function
+
+    <Fact>
+    Public Sub ProcessFolderDocument_ClassifiesReadsExtractsValidatesSavesAndBooksEachPage()
+        Dim oServer As clsExtractionServer = ProcessBothDocuments()
 
         Dim oInvoice As CscXDocument = SavedXDoc(0)
         Assert.Equal("Invoice", oInvoice.ExtractionClass)
@@ -99,12 +107,7 @@ Public Class ServerExtractionTests
 
     <Fact>
     Public Sub ProcessFolder_FoldersByClassExtractsFolderFieldsAndReportsTheMove()
-        m_Provider.Volume(208) = 10
-        m_Provider.Volume(209) = 10
-        Dim oServer As New clsExtractionServer
-        oServer.UnitTestLicenseProvider = m_Provider
-        oServer.ProcessFolderDocument(m_Project, m_Batch, 0, True, True, True, True)
-        oServer.ProcessFolderDocument(m_Project, m_Batch, 1, True, True, True, True)
+        Dim oServer As clsExtractionServer = ProcessBothDocuments()
 
         Dim oInfo As ModifiedInfo = Nothing
         oServer.ProcessFolder(m_Project, m_Batch, oInfo, 1, True)
