@@ -20,42 +20,6 @@ Public Class MailroomSvrTests
     Private m_Window As MailroomSvr.frmMain
 
     ''' <summary>
-    ''' A scheduler that runs each task at once on an extraction server behind its test licence. It answers off the window's
-    ''' thread, which waits for it.
-    ''' </summary>
-    <ServiceBehavior(InstanceContextMode:=InstanceContextMode.Single, UseSynchronizationContext:=False)>
-    Private Class ExtractingScheduler
-        Implements IScheduler
-        Private ReadOnly m_Server As New clsExtractionServer With {.UnitTestLicenseProvider = New TestLicenseProvider}
-        Private ReadOnly m_Done As New Queue(Of SchedulerTask)
-
-        Public Sub Initialize(ByVal o As InitSchedulerObject, ByVal ClientId As Integer) Implements IScheduler.Initialize
-        End Sub
-        Public Sub Deinitialize(ByVal ClientId As Integer) Implements IScheduler.Deinitialize
-        End Sub
-        Public Sub SetBatchInfo(ByVal o As BatchStructureInfo, ByVal SessionID As Integer) Implements IScheduler.SetBatchInfo
-        End Sub
-        Public Function CreateSession(ByVal ProjectName As String, ByVal ProcessId As Integer, ByVal ClientId As Integer) As Integer Implements IScheduler.CreateSession
-            Return 1
-        End Function
-        Public Sub CancelSession(ByVal SessionID As Integer) Implements IScheduler.CancelSession
-        End Sub
-        Public Sub CloseSession(ByVal SessionID As Integer) Implements IScheduler.CloseSession
-        End Sub
-        Public Sub ProcessTask(ByVal oTask As SchedulerTask, ByVal SessionID As Integer) Implements IScheduler.ProcessTask
-            If oTask.TaskState = eTask.SchedulerTaskDocument Then
-                m_Server.ProcessFolderDocument(oTask.ProjectPath, oTask.XFolderPath, oTask.GlobalDocumentID, True, True, True, True, oTask.ServerInstance)
-            Else
-                m_Server.ProcessFolder(oTask.ProjectPath, oTask.XFolderPath, Nothing, oTask.ServerInstance, True)
-            End If
-            m_Done.Enqueue(oTask)
-        End Sub
-        Public Function WaitForTaskCompletion(ByVal SessionID As Integer) As SchedulerTask Implements IScheduler.WaitForTaskCompletion
-            Return m_Done.Dequeue()
-        End Function
-    End Class
-
-    ''' <summary>
     ''' The capture installation with its anonymous user (the window logs in with the user of its command line, none here),
     ''' the project Mail with the class Invoice and its field Total, and the scheduler on a free port of this machine.
     ''' </summary>
@@ -75,7 +39,7 @@ Public Class MailroomSvrTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_Window IsNot Nothing Then m_Window.Dispose()
-        m_Host.Abort()
+        m_Host.Close()
         Directory.Delete(ServerPath, True)
         Using Key = Registry.LocalMachine.CreateSubKey(ServerKey)
             Key.DeleteValue("SchedulerPort", False)

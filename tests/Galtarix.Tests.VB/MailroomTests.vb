@@ -24,47 +24,6 @@ Public Class MailroomTests
     Private m_Host As ServiceHost
     Private WithEvents m_Mailroom As clsMailroom
 
-    ''' <summary>
-    ''' A scheduler that runs each task at once on an extraction server behind its test licence, as an extraction
-    ''' process runs it; the scheduler's own processes stop at the licence activation.
-    ''' </summary>
-    <ServiceBehavior(InstanceContextMode:=InstanceContextMode.Single, IncludeExceptionDetailInFaults:=True)>
-    Private Class ExtractingScheduler
-        Implements IScheduler
-        Private ReadOnly m_Server As New clsExtractionServer With {.UnitTestLicenseProvider = New TestLicenseProvider}
-        Private ReadOnly m_Done As New Queue(Of SchedulerTask)
-
-        Public Sub Initialize(ByVal o As InitSchedulerObject, ByVal ClientId As Integer) Implements IScheduler.Initialize
-        End Sub
-        Public Sub Deinitialize(ByVal ClientId As Integer) Implements IScheduler.Deinitialize
-        End Sub
-        Public Sub SetBatchInfo(ByVal o As BatchStructureInfo, ByVal SessionID As Integer) Implements IScheduler.SetBatchInfo
-        End Sub
-        Public Function CreateSession(ByVal ProjectName As String, ByVal ProcessId As Integer, ByVal ClientId As Integer) As Integer Implements IScheduler.CreateSession
-            Return 1
-        End Function
-        Public Sub CancelSession(ByVal SessionID As Integer) Implements IScheduler.CancelSession
-        End Sub
-        Public Sub CloseSession(ByVal SessionID As Integer) Implements IScheduler.CloseSession
-        End Sub
-        Public Sub ProcessTask(ByVal oTask As SchedulerTask, ByVal SessionID As Integer) Implements IScheduler.ProcessTask
-            Try
-                If oTask.TaskState = eTask.SchedulerTaskDocument Then
-                    m_Server.ProcessFolderDocument(oTask.ProjectPath, oTask.XFolderPath, oTask.GlobalDocumentID, oTask.Classify, oTask.Extraction, oTask.Validate, True, oTask.ServerInstance)
-                Else
-                    m_Server.ProcessFolder(oTask.ProjectPath, oTask.XFolderPath, Nothing, oTask.ServerInstance, oTask.Extraction)
-                End If
-            Catch ex As Exception
-                oTask.ErrorCode = eReturnCode.SchedulerReturnError
-                oTask.ErrorMessage = ex.Message
-            End Try
-            m_Done.Enqueue(oTask)
-        End Sub
-        Public Function WaitForTaskCompletion(ByVal SessionID As Integer) As SchedulerTask Implements IScheduler.WaitForTaskCompletion
-            Return If(m_Done.Count > 0, m_Done.Dequeue(), Nothing)
-        End Function
-    End Class
-
     Public Sub New()
         RegisterCapture(ServerPath)
         Directory.CreateDirectory(m_Batches)
@@ -77,7 +36,7 @@ Public Class MailroomTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_Mailroom IsNot Nothing Then m_Mailroom.Logout()
-        If m_Host IsNot Nothing Then m_Host.Abort()
+        If m_Host IsNot Nothing Then m_Host.Close()
         Using key = Registry.LocalMachine.CreateSubKey(ServerKey)
             For Each sName As String In {"SchedulerPort", "ExtractionProcessFilePath", "MaxUsedCores"}
                 key.DeleteValue(sName, False)

@@ -5,8 +5,50 @@ Imports System.ServiceModel
 Imports System.Windows.Forms
 Imports Galtarix.AC7.BatchDef
 Imports Galtarix.Licensing
+Imports Galtarix.Server.Extraction
 Imports Galtarix.Server.Scheduler.Interface
 Imports Microsoft.Win32
+
+''' <summary>
+''' A scheduler that runs each task at once on an extraction server behind its test licence, as an extraction
+''' process runs it; the scheduler's own processes stop at the licence activation. It answers off the calling window's thread.
+''' </summary>
+<ServiceBehavior(InstanceContextMode:=InstanceContextMode.Single, IncludeExceptionDetailInFaults:=True, UseSynchronizationContext:=False)>
+Friend Class ExtractingScheduler
+    Implements IScheduler
+    Private ReadOnly m_Server As New clsExtractionServer With {.UnitTestLicenseProvider = New TestLicenseProvider}
+    Private ReadOnly m_Done As New Queue(Of SchedulerTask)
+
+    Public Sub Initialize(ByVal o As InitSchedulerObject, ByVal ClientId As Integer) Implements IScheduler.Initialize
+    End Sub
+    Public Sub Deinitialize(ByVal ClientId As Integer) Implements IScheduler.Deinitialize
+    End Sub
+    Public Sub SetBatchInfo(ByVal o As BatchStructureInfo, ByVal SessionID As Integer) Implements IScheduler.SetBatchInfo
+    End Sub
+    Public Function CreateSession(ByVal ProjectName As String, ByVal ProcessId As Integer, ByVal ClientId As Integer) As Integer Implements IScheduler.CreateSession
+        Return 1
+    End Function
+    Public Sub CancelSession(ByVal SessionID As Integer) Implements IScheduler.CancelSession
+    End Sub
+    Public Sub CloseSession(ByVal SessionID As Integer) Implements IScheduler.CloseSession
+    End Sub
+    Public Sub ProcessTask(ByVal oTask As SchedulerTask, ByVal SessionID As Integer) Implements IScheduler.ProcessTask
+        Try
+            If oTask.TaskState = eTask.SchedulerTaskDocument Then
+                m_Server.ProcessFolderDocument(oTask.ProjectPath, oTask.XFolderPath, oTask.GlobalDocumentID, oTask.Classify, oTask.Extraction, oTask.Validate, True, oTask.ServerInstance)
+            Else
+                m_Server.ProcessFolder(oTask.ProjectPath, oTask.XFolderPath, Nothing, oTask.ServerInstance, oTask.Extraction)
+            End If
+        Catch ex As Exception
+            oTask.ErrorCode = eReturnCode.SchedulerReturnError
+            oTask.ErrorMessage = ex.Message
+        End Try
+        m_Done.Enqueue(oTask)
+    End Sub
+    Public Function WaitForTaskCompletion(ByVal SessionID As Integer) As SchedulerTask Implements IScheduler.WaitForTaskCompletion
+        Return If(m_Done.Count > 0, m_Done.Dequeue(), Nothing)
+    End Function
+End Class
 
 ''' <summary>A volume licence for every id, with enough left.</summary>
 Friend Class TestLicenseProvider
