@@ -106,9 +106,6 @@ Public Class ProjectBuilderTests
             oForm.Dispose()
         Next
         pfrmMain = Nothing
-        ' A culture that an earlier test left would send the start looking for satellite assemblies.
-        Globalization.CultureInfo.DefaultThreadCurrentUICulture = Nothing
-        Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.InvariantCulture
         m_IOEM = Nothing
         Dim oTexts As List(Of String) = Nothing
         Try

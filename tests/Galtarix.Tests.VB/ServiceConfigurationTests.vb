@@ -8,8 +8,18 @@ Imports Xunit
 ''' ServiceConfiguration.modMain.Main hands the dialog (server key, branding, capture title) and create it directly.
 ''' </summary>
 Public Class ServiceConfigurationTests
+    Implements IDisposable
 
     Private Const SecKey As String = "<ENCRYPTION_KEY>"
+
+    ''' <summary>
+    ''' Takes the service language back out: every extraction server that a later test creates would take it.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using Server = Registry.LocalMachine.CreateSubKey(ServerKey)
+            Server.DeleteValue("ServiceLanguage", False)
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Seeds the settings of a configured server and opens the dialog on them.
