@@ -42,7 +42,6 @@ Public Class frmMain
         Controls.AddRange(New Control() {ctlFileLists1, pnlRight, pnlLeft, m_Menu})
         MainMenuStrip = m_Menu
         BuildMenu()
-        UpdateProject()
     End Sub
 
 #Region " Members other windows call "
@@ -257,11 +256,11 @@ Public Class frmMain
 
     Private Sub ctlProjectExBar1_OnLoadProject() Handles ctlProjectExBar1.OnLoadProject
         Dim dlg As New OpenFileDialog With {.Filter = FILE_FILTER}
-        If dlg.ShowDialog(Me) = DialogResult.OK Then LoadProject(dlg.FileName)
+        If dlg.ShowDialog(Me) = DialogResult.OK Then RunCommand(Sub() LoadProject(dlg.FileName))
     End Sub
 
     Private Sub ctlProjectExBar1_OnRecentProject(ByVal index As Integer) Handles ctlProjectExBar1.OnRecentProject
-        LoadProject(Galtarix.Shared.Registry.GetUserSettings(RegRoot, REG_SEC_PROJECT_BUILDER, "Project" & index, ""))
+        RunCommand(Sub() LoadProject(Galtarix.Shared.Registry.GetUserSettings(RegRoot, REG_SEC_PROJECT_BUILDER, "Project" & index, "")))
     End Sub
 
     Private Sub OnShowScript() Handles ctlProjectExBar1.OnShowProjectScript, ctlInvoiceExBar1.OnShowScript
@@ -353,7 +352,6 @@ Public Class frmMain
         AddAction(mnuClassification, "&Classify test set", eAction.ActionClassify)
         AddAction(mnuClassification, "&Train", eAction.ActionTrain)
         AddAction(mnuClassification, "C&opy test set to learn set", eAction.ActionCopyLearnSet)
-        AddAction(mnuClassification, "Train &extraction", eAction.ActionTrainExtraction)
         AddMenu(mnuClassification.DropDownItems, "&Precision and recall", Sub() If m_TestSet IsNot Nothing Then Call New frmPrecisionRecall().DisplayPrecision(ctlResultMatrix1.CscErrorMatrix1, m_Project, m_TestSet.RootDoc))
         AddMenu(mnuClassification.DropDownItems, "Result matrix e&xceptions", Sub() Call New dlgClassExceptions(m_Project).ShowDialog(Me))
         AddMenu(mnuClassification.DropDownItems, "&Save benchmark", Sub() If m_TestSet IsNot Nothing Then Call New dlgSaveBenchmark().Start(m_Project, m_TestSet.RootDoc, BenchmarkFolder(), clsBenchmarkCommon.BenchmarkType.Classification, ctlResultMatrix1.CscErrorMatrix1))
@@ -494,7 +492,7 @@ Public Class frmMain
                 OCRFolder(ctlFileLists1.GetCurrentTestFolder().Path, Action = eAction.ActionOCRFolderOverwrite)
             Case eAction.ActionClassifyXDocs
                 ProcessDocNodes(ctlFileLists1.AllDocNodes(), True, False)
-            Case eAction.ActionExtractFolderRecursive, eAction.ActionTrainExtraction
+            Case eAction.ActionExtractFolderRecursive
                 ProcessDocNodes(ctlFileLists1.AllDocNodes(), False, True)
             Case eAction.ActionClassifySelection, eAction.ActionExtractSelection, eAction.ActionProcessSelection
                 ctlFileLists1.FileListSource = DocViewerSource.DocViewerFromSelection
@@ -669,7 +667,11 @@ Public Class frmMain
         ctlFileLists1.CopySelNodesFromExtraction(oNodes.ToArray(), False)
     End Sub
 
+    ''' <summary>
+    ''' The start sets the settings roots after it creates the window, so they are read from here on.
+    ''' </summary>
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        UpdateProject()
         If Len(m_sStartProject) > 0 Then RunCommand(Sub() LoadProject(m_sStartProject))
     End Sub
 

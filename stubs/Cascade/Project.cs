@@ -384,8 +384,8 @@ namespace Galtarix.Cascade.Project
         // ---- load and save ----
         public void Load(string FileName)
         {
-            Clear();
             var e = System.Xml.Linq.XDocument.Load(FileName).Root;
+            Clear();
             this.FileName = Path.GetFullPath(FileName);
             X.ReadSettings(this, e);
             X.ReadSettings(CorrectionSettings, e.Element("CorrectionSettings"));

@@ -18,7 +18,6 @@ Public Class BenchmarkTests
     Private ReadOnly m_BoxCloser As New Timer With {.Interval = 100}
 
     Public Sub New()
-        StartProjectBuilder()
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""Total"" /></Class><Class ID=""2"" Name=""Letter"" /></Project>")
         ' Message boxes are answered Yes (or OK) and their texts kept.
         AddHandler m_BoxCloser.Tick, Sub()
@@ -79,7 +78,7 @@ Public Class BenchmarkTests
             Directory.CreateDirectory(Path.Combine(m_sFolder, sDoc(0)))
             File.WriteAllText(Path.Combine(m_sFolder, sDoc(0), sDoc(1) & ".txt"), sDoc(2))
         Next
-        Dim oMain As New frmMain
+        Dim oMain As frmMain = StartProjectBuilder()
         For Each sFolder As String In {"Invoice", "Letter", ""}
             Galtarix.Shared.Registry.SaveUserSettings(frmMain.RegRoot, REG_SEC_PROJECT_BUILDER, "TestFolder " & Path.GetFullPath(m_sProject), Path.Combine(m_sFolder, sFolder))
             oMain.LoadProject(m_sProject)
@@ -200,7 +199,7 @@ Public Class BenchmarkTests
     Public Sub ClassExceptions_ADeletionIsSavedByClose_NotByCancel()
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice"" /><Class ID=""2"" Name=""Letter"" /><ResultMatrixException Source=""2"" Destination=""1"" Status=""1"" Comment=""reminders"" /></Project>")
         Dim oRows As New List(Of String)
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(m_sProject)
             For Each sButton As String In {"btnCancel", "btnClose"}
                 Using OnForm(Of dlgClassExceptions)(Sub(f)
@@ -231,7 +230,7 @@ Public Class BenchmarkTests
     Public Sub ClassExceptions_AnAddedPairIsRefusedTwice_AndSavedByClose()
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice"" /><Class ID=""2"" Name=""Letter"" /><ResultMatrixException Source=""2"" Destination=""1"" Status=""1"" /></Project>")
         Dim oRows As New List(Of String)
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(m_sProject)
             Using OnForm(Of dlgClassExceptions)(Sub(f)
                                                     f.AddExceptionToolStripMenuItem.PerformClick()
@@ -325,7 +324,7 @@ Public Class BenchmarkTests
 
     <Fact>
     Public Sub ExtractionBenchmark_CountsTheWrongField()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = ExtractionBenchmark(oMain)
             ' Rows A to D: true positives, true negatives, false negatives, false positives (all fields, Total).
             Assert.Equal({"A|50.00%|50.00%", "B|0.00%|0.00%", "C|0.00%|0.00%", "D|50.00%|50.00%"}, GridText(dlg.GridSum).Take(4))
@@ -335,7 +334,7 @@ Public Class BenchmarkTests
 
     <Fact>
     Public Sub ExtractionBenchmark_SavedTwice_ComparesEqual()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = ExtractionBenchmark(oMain)
             For Each sName As String In {"one", "two"}
                 Using OnForm(Of dlgSaveBenchmark)(Sub(f)
@@ -353,7 +352,7 @@ Public Class BenchmarkTests
 
     <Fact>
     Public Sub ExtractionBenchmark_ExportHoldsItsRows()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = ExtractionBenchmark(oMain)
             Dim sFile As String = Path.Combine(m_sFolder, "export.csv")
             Using OnForm(Of Form)(Sub(f)
@@ -377,7 +376,7 @@ Public Class BenchmarkTests
         For Each sDoc As String() In {({"x1", "Invoice 1"}), ({"x2", "Invoice 2"}), ({"x3", "Letter 3"})}
             File.WriteAllText(Path.Combine(m_sFolder, sDoc(0) & ".txt"), sDoc(1))
         Next
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(m_sProject)
             oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
             oMain.DoAction(modHelpers.eAction.ActionClassifyXDocs)

@@ -21,8 +21,7 @@ Public Class DocViewTests
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(m_sFolder, "pages"))
         File.WriteAllText(m_sProject, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""Total"" /><Locator Name=""Total"" /></Class><Class ID=""2"" Name=""Letter"" /></Project>")
-        StartProjectBuilder()
-        m_Main = New frmMain
+        m_Main = StartProjectBuilder()
         pfrmMain = m_Main
         ' A message box of the program is closed and fails the test.
         m_Closer = StartMessageBoxCloser(m_Messages)

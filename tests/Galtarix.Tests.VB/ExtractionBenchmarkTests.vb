@@ -18,7 +18,6 @@ Public Class ExtractionBenchmarkTests
     Private ReadOnly m_BoxCloser As New Timer With {.Interval = 100}
 
     Public Sub New()
-        StartProjectBuilder()
         ' Message boxes are answered Yes (or OK) and their texts kept.
         AddHandler m_BoxCloser.Tick, Sub()
                                          Dim oBox As Form = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) MessageText(f) IsNot Nothing)
@@ -65,7 +64,7 @@ Public Class ExtractionBenchmarkTests
     <Fact>
     Public Sub Start_TheThreeModesBenchmarkTheirOwnDocuments()
         Dim oSets As New List(Of String())
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             For Each sMenu As String In {"Extraction: selected &class", "Extraction: class and &subclasses", "Extraction: &all classes"}
                 Dim dlg As dlgExtractionBenchmark = Benchmark(oMain, sMenu)
                 dlg.btnStart.PerformClick()
@@ -96,7 +95,7 @@ Public Class ExtractionBenchmarkTests
 
     <Fact>
     Public Sub Sorting_SummaryByPercentage_DetailsByTextOrStatus()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = WrongTotal(oMain)
             Dim oOrders As New List(Of String)
             ' The sort button of row D (false positives: Total 33 %, Date 0 %), clicked twice.
@@ -118,7 +117,7 @@ Public Class ExtractionBenchmarkTests
 
     <Fact>
     Public Sub SummaryCell_ListsItsDocumentsInTheMainWindow()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = WrongTotal(oMain)
             ' The mouse is released over the false positives of Total.
             Dim nTotal As Integer = dlg.GridSum.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "Total").Index
@@ -132,7 +131,7 @@ Public Class ExtractionBenchmarkTests
 
     <Fact>
     Public Sub Cancel_StopsTheRunAndOffersNoSave()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = Benchmark(oMain, "Extraction: &all classes")
             ' Cancel is pressed while the first document is processed.
             AddHandler dlg.lblProgress.TextChanged, Sub() If dlg.lblProgress.Text <> "" Then dlg.btnCancel.PerformClick()
@@ -145,7 +144,7 @@ Public Class ExtractionBenchmarkTests
 
     <Fact>
     Public Sub DoubleClickOnADocument_OpensItInTheViewer()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = Benchmark(oMain, "Extraction: &all classes")
             dlg.btnStart.PerformClick()
             dlg.GridFields.Rows(1).Activate()
@@ -158,7 +157,7 @@ Public Class ExtractionBenchmarkTests
 
     <Fact>
     Public Sub Comparison_SetsTheMasterAndDeletesABenchmark()
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             Dim dlg As dlgExtractionBenchmark = Benchmark(oMain, "Extraction: &all classes")
             dlg.btnStart.PerformClick()
             For Each sName As String In {"one", "two"}

@@ -15,10 +15,6 @@ Public Class LicenceDialogTests
 
     Private ReadOnly m_sFolder As String = MakeTempFolder("lic")
 
-    Public Sub New()
-        StartProjectBuilder()
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(m_sFolder, True)
     End Sub
@@ -64,7 +60,7 @@ Public Class LicenceDialogTests
         Dim oMessages As New List(Of String)
         Dim sDongle As String = Nothing
         Dim nRows As Integer = -1
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.ProjectFilename = MakeProject()
             WithForms(Sub() ClickMenu(oMain, "&Licence report"),
                       Sub(oForm, sMessage)
@@ -112,7 +108,7 @@ Public Class LicenceDialogTests
         Dim oMessages As New List(Of String)
         Dim bClicked As Boolean = False
         Dim bStayedOpen As Boolean = False
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             WithForms(Sub() ClickMenu(oMain, "Licence &change"),
                       Sub(oForm, sMessage)
                           Dim dlg As dlgLicenseChange = TryCast(oForm, dlgLicenseChange)

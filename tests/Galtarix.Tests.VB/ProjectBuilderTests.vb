@@ -13,10 +13,6 @@ Public Class ProjectBuilderTests
 
     Private ReadOnly m_sFolder As String = MakeTempFolder("pb")
 
-    Public Sub New()
-        StartProjectBuilder()
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(m_sFolder, True)
     End Sub
@@ -36,27 +32,39 @@ Public Class ProjectBuilderTests
         Return CType(Node.GetRepresentation("XDoc"), CscXDocNode).XDoc
     End Function
 
+    ''' <summary>
+    ''' The recent projects' links of the project explorer bar.
+    ''' </summary>
+    Private Shared Function RecentLinks(ByVal oMain As frmMain) As IEnumerable(Of LinkLabel)
+        Return Find(Of ctlProjectExBar)(oMain).Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).SelectMany(Function(c) c.Controls.Cast(Of Control)).OfType(Of LinkLabel)()
+    End Function
+
+    Private Shared Sub Click(ByVal oLink As LinkLabel)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oLink, {EventArgs.Empty})
+    End Sub
+
     <Fact>
-    Public Sub LoadProject_ListsItsClassesAndDocuments()
-        Dim sProject As String = MakeProject("p")
-        Using oOCR As New frmMain
+    Public Sub Start_InTheLaunchOrder_ListsTheClassesDocumentsAndRecentProjects()
+        Dim sProject As String = MakeProject("start")
+        Using oOCR As frmMain = StartProjectBuilder()
             oOCR.LoadProject(sProject)
             oOCR.DoAction(modHelpers.eAction.ActionOCRFolder)
         End Using
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.ProjectFilename = sProject
             oMain.Show()
             Dim tvClasses As TreeView = Find(Of TreeView)(oMain)
             Assert.Equal({"Invoice", "Letter"}, tvClasses.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
             Assert.Equal({"a.xdc", "b.xdc"}, oDocs.Select(Function(n) Path.GetFileName(CType(n.GetRepresentation("XDoc"), CscXDocNode).FileName)))
+            Assert.Contains("start.fpr", RecentLinks(oMain).Select(Function(l) l.Text))
         End Using
     End Sub
 
     <Fact>
     Public Sub OCRFolder_WritesTheWordsOfEachDocument()
         Dim sProject As String = MakeProject("p")
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(sProject)
             oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
             Dim oDocs As List(Of CscDocNode) = Find(Of ctlFileLists)(oMain).AllDocNodes()
@@ -70,7 +78,7 @@ Public Class ProjectBuilderTests
     <Fact>
     Public Sub ProcessSelection_ClassifiesAndExtractsEachDocument()
         Dim sProject As String = MakeProject("p")
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(sProject)
             oMain.DoAction(modHelpers.eAction.ActionOCRFolder)
             Dim oList As ctlFileLists = Find(Of ctlFileLists)(oMain)
@@ -89,13 +97,35 @@ Public Class ProjectBuilderTests
     Public Sub RecentProject_Reopens()
         Dim sFirst As String = MakeProject("first")
         Dim sSecond As String = MakeProject("second")
-        Using oMain As New frmMain
+        Using oMain As frmMain = StartProjectBuilder()
             oMain.LoadProject(sFirst)
             oMain.LoadProject(sSecond)
-            Dim oLink As LinkLabel = Find(Of ctlProjectExBar)(oMain).Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).SelectMany(Function(c) c.Controls.Cast(Of Control)) _
-                .OfType(Of LinkLabel).First(Function(l) l.Text = "first.fpr")
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oLink, {EventArgs.Empty})
+            Click(RecentLinks(oMain).First(Function(l) l.Text = "first.fpr"))
             Assert.Equal(Path.GetFullPath(sFirst), oMain.ProjectFilename)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecentProject_WhoseFileIsGone_ShowsTheErrorAndKeepsTheLoadedProject()
+        Dim sGone As String = MakeProject("gone")
+        Dim sKept As String = MakeProject("kept")
+        Dim oErrors As New List(Of String)
+        Using oMain As frmMain = StartProjectBuilder(), oCloser As New Timer With {.Interval = 100}
+            oMain.LoadProject(sGone)
+            oMain.LoadProject(sKept)
+            File.Delete(sGone)
+            AddHandler oCloser.Tick, Sub()
+                                         For Each oBox As Galtarix.Shared.dlgErrorMessage In Application.OpenForms.OfType(Of Galtarix.Shared.dlgErrorMessage).ToList()
+                                             oErrors.Add(oBox.Controls.OfType(Of TextBox).Single().Text)
+                                             oBox.Close()
+                                         Next
+                                     End Sub
+            oCloser.Start()
+            Click(RecentLinks(oMain).First(Function(l) l.Text = "gone.fpr"))
+            Assert.Single(oErrors)
+            Assert.Contains("gone.fpr", oErrors(0))
+            Assert.Equal(Path.GetFullPath(sKept), oMain.ProjectFilename)
+            Assert.Equal(2, oMain.Project.ClassCount)
         End Using
     End Sub
 

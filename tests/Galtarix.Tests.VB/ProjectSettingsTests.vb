@@ -13,11 +13,6 @@ Public Class ProjectSettingsTests
 
     Private ReadOnly m_sFolder As String = MakeTempFolder("ps")
 
-    Public Sub New()
-        StartProjectBuilder()
-        Galtarix.Locator.modInfo.REG_SEC_SETTINGS = "Settings"
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         pfrmMain = Nothing
         Directory.Delete(m_sFolder, True)
@@ -32,7 +27,7 @@ Public Class ProjectSettingsTests
         File.WriteAllText(sFile, "<Project><Class ID=""1"" Name=""Invoice""><Field Name=""VendorName"" /><Field Name=""Items""><Column Name=""Article"" /><Column Name=""Price"" /></Field></Class><Class ID=""2"" Name=""Letter"" />" & _
             "<View Name=""Words"" Type=""TextClassifier"" FDSXmlPath="""" /><GlobalColumn ID=""1"" Name=""Article"" /><GlobalColumn ID=""2"" Name=""Price"" />" & _
             "<TableModel Name=""Positions""><Column GlobalColumnID=""1"" /><Column GlobalColumnID=""2"" /></TableModel></Project>")
-        pfrmMain = New frmMain
+        pfrmMain = StartProjectBuilder()
         pfrmMain.LoadProject(sFile)
         Return pfrmMain
     End Function

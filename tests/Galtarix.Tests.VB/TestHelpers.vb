@@ -104,13 +104,19 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
-    ''' The Project Builder's branding object and settings root, as clsAppStarter sets them once the licence is accepted.
+    ''' The Project Builder's main window, made as clsAppStarter.Launch makes it once the licence is accepted: the branding
+    ''' object, the window, then the settings roots that the window reads (unset before, as in a new process).
     ''' </summary>
-    Friend Sub StartProjectBuilder()
+    Friend Function StartProjectBuilder() As Galtarix.ProjectBuilder.frmMain
         Galtarix.ProjectBuilder.m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
+        Galtarix.Locator.modInfo.REG_ROOT = Nothing
+        Dim oMain As New Galtarix.ProjectBuilder.frmMain
         Galtarix.Locator.modInfo.REG_ROOT = "SOFTWARE\Galtarix\Transformation\4.0"
+        Galtarix.Locator.modInfo.HKLM_REG_KEY_LANGUAGES = "SOFTWARE\Galtarix\Transformation\4.0\Languages"
         Galtarix.Locator.modInfo.REG_SEC_SETTINGS = "Settings"
-    End Sub
+        Galtarix.Shared.modMain.AppTitle = Galtarix.ProjectBuilder.m_IOEM.MsgBoxTitle
+        Return oMain
+    End Function
 
     ''' <summary>
     ''' A new empty folder in the temporary folder, its name starting with Prefix.
