@@ -4,6 +4,8 @@ set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 name="$1"; shift
 export MONO_IOMAP=all
+# Stand-ins for the Windows tools that programs start (msiexec, services.msc).
+export PATH="$root/stubs/WindowsTools:$PATH"
 if [ -d "$root/registry" ]; then
   export MONO_REGISTRY_PATH="$root/bin/registry"
   [ -d "$MONO_REGISTRY_PATH" ] || { cp -r "$root/registry" "$MONO_REGISTRY_PATH"

@@ -1,9 +1,20 @@
+using System;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Xml.Linq;
 using Microsoft.Win32;
 using PatchInstaller;
 using Xunit;
 
-public class PatchInstallerTests
+public class PatchInstallerTests : IDisposable
 {
+    readonly string m_Folder = Path.Combine(Path.GetTempPath(), "PatchInstaller" + Guid.NewGuid().ToString("N"));
+
+    public void Dispose()
+    {
+        if (Directory.Exists(m_Folder)) Directory.Delete(m_Folder, true);
+    }
     static bool Init(string args, out string[] result)
     {
         result = new string[2];
@@ -54,5 +65,65 @@ public class PatchInstallerTests
         Assert.True(reboot && !error);
         PatchInstallerHelper.GetTerminationInfo(42, ref reboot, ref error, ref canceled);
         Assert.True(error);
+    }
+
+    /// <summary>
+    /// Runs PatchInstaller.exe as start.sh starts it, in the test's folder, with the stand-ins of the Windows tools
+    /// on PATH and a registry of the test's making: each value is {key under HKLM, name, value}, in Mono's file registry.
+    /// </summary>
+    string RunPatchInstaller(string args, params string[][] values)
+    {
+        string registry = Path.Combine(m_Folder, "registry");
+        foreach (var key in values.GroupBy(v => v[0]))
+        {
+            string dir = Path.Combine(registry, "LocalMachine", key.Key.ToLowerInvariant().Replace('\\', '/'));
+            Directory.CreateDirectory(dir);
+            new XElement("values", key.Select(v => new XElement("value", new XAttribute("name", v[1]), new XAttribute("type", "string"), v[2]))).Save(Path.Combine(dir, "values.xml"));
+        }
+        string bin = Path.GetDirectoryName(typeof(PatchInstallerHelper).Assembly.Location);
+        var start = new ProcessStartInfo("mono", "\"" + Path.Combine(bin, "PatchInstaller.exe") + "\" " + args)
+        {
+            UseShellExecute = false, RedirectStandardOutput = true, WorkingDirectory = m_Folder
+        };
+        start.EnvironmentVariables["MONO_REGISTRY_PATH"] = registry;
+        start.EnvironmentVariables["PATH"] = Path.Combine(bin, "..", "stubs", "WindowsTools") + Path.PathSeparator + Environment.GetEnvironmentVariable("PATH");
+        using (var process = Process.Start(start))
+        {
+            string output = process.StandardOutput.ReadToEnd();
+            process.WaitForExit();
+            return output;
+        }
+    }
+
+    [Fact]
+    public void FixPack_OnTheInstalledProduct_IsAppliedByMsiexec()
+    {
+        Directory.CreateDirectory(m_Folder);
+        File.WriteAllText(Path.Combine(m_Folder, "fix5.msp"), "patch");
+        string output = RunPatchInstaller("/mspfile fix5.msp /productname T /ktversion 4.0 /OEM KTM 4.0 /upgradetype P /patch 5 /servicepack 0",
+            new[] { @"SOFTWARE\Galtarix\Transformation", "ProductName", PatchInstallerHelper.DefaultTitle },
+            new[] { @"SOFTWARE\Galtarix\Transformation", "CurrentVersion", "4.0" },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "Patch", "4" },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "ServicePack", "0" });
+        Assert.Contains("The Galtarix Transformation Modules 4.0.0.5 has been successfully installed.", output);
+    }
+
+    [Fact]
+    public void ThinClientFixPack_ListsTheMergeLogWithAConflict()
+    {
+        string web = Path.Combine(m_Folder, "web");
+        Directory.CreateDirectory(web);
+        File.WriteAllText(Path.Combine(m_Folder, "tc2.msp"), "patch");
+        File.WriteAllText(Path.Combine(web, "a.merge.log"), "web.config: CONFLICT FOUND in appSettings");
+        File.WriteAllText(Path.Combine(web, "b.merge.log"), "web.config: merged");
+        string output = RunPatchInstaller("/mspfile tc2.msp /productname T /ktversion 4.0 /OEM KTM Thin Client Server /upgradetype P /patch 2 /servicepack 0 /rqktmpatch 3",
+            new[] { @"SOFTWARE\Galtarix\Transformation", "ProductName", PatchInstallerHelper.DefaultTitle },
+            new[] { @"SOFTWARE\Galtarix\Transformation", "WebServerVersion", "4.0" },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "WebServerPatch", "1" },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "WebServerInstallPath", web },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "Patch", "3" });
+        Assert.Contains("has been successfully installed.", output);
+        Assert.Contains("CONFLICT FOUND: " + Path.Combine(web, "a.merge.log"), output);
+        Assert.DoesNotContain("b.merge.log", output);
     }
 }
