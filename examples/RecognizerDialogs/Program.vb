@@ -6,8 +6,9 @@ Imports Galtarix.Recognizer
 Imports DatabaseDialog
 
 ''' <summary>
-''' Edits the settings of a zone recognition profile on the FineReader settings page, then looks up a record
-''' in the small database RecognizerDialogs.csv; prints the saved settings and the chosen record.
+''' Edits the settings of a zone recognition profile on the FineReader settings page, then those of a FineReader
+''' page recognition profile, then looks up a record in the small database RecognizerDialogs.csv; prints the saved
+''' settings and the chosen record.
 ''' </summary>
 Module Program
     Sub Main()
@@ -16,6 +17,19 @@ Module Program
         Using Dialog As New dlgZoneRecogProfile
             Dialog.Init(Registry, Profile, True, False, False, "Amount")
             If Dialog.ShowDialog() = DialogResult.OK Then Console.WriteLine(Dialog.Profile.DataXML)
+        End Using
+
+        Dim PageRegistry As MpsPageRecogProfileRegistry = New MpsPageRecogProfileRegistryClass
+        Using PageForm As New Form With {.Text = "Page recognition profile", .AutoSize = True}
+            Dim PageControl As New ctlPageRecogProfile
+            Dim OK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Dock = DockStyle.Bottom}
+            PageForm.Controls.AddRange(New Control() {PageControl, OK})
+            PageForm.AcceptButton = OK
+            PageControl.Init(PageRegistry, PageRegistry.CreatePageRecogProfileByClassname("MpsPageRecogProfileFR"), False, New MpsRecogProfiles)
+            If PageForm.ShowDialog() = DialogResult.OK Then
+                PageControl.SaveChanges()
+                Console.WriteLine(PageControl.Profile.DataXML)
+            End If
         End Using
 
         Dim Database As New CscDatabase(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RecognizerDialogs.csv"))

@@ -21,6 +21,13 @@ namespace Galtarix.Memphis.FR
     public class MpsPageRecogProfileFR : MpsRecogProfile, IMpsPageRecogProfile
     {
         public override string Displayname => "FineReader";
+        public override void GetControlInfo(ref string AssemblyName, ref string ClassName)
+        {
+            AssemblyName = "Galtarix.PR.FineReader"; ClassName = "ctlPrProfileFR";
+        }
+
+        public string TextLanguage { get => Get("TextLanguage", "English"); set => Set("TextLanguage", value); }
+        public bool FastMode { get => GetBool("FastMode", false); set => Set("FastMode", value); }
     }
 
     public class MpsZoneRecogProfileFR : MpsRecogProfile, IMpsZoneRecogProfile

@@ -88,6 +88,18 @@ Public Class RecognizerTests
     End Sub
 
     <Fact>
+    Public Sub PageProfileControl_LoadsTheFineReaderSettings_ASavedLanguageIsInTheProfile()
+        Dim Registry As MpsPageRecogProfileRegistry = New MpsPageRecogProfileRegistryClass
+        Using Host As New Form, Control As New ctlPageRecogProfile
+            Host.Controls.Add(Control)
+            Control.Init(Registry, Registry.CreatePageRecogProfileByClassname("MpsPageRecogProfileFR"), False, New MpsRecogProfiles)
+            Find(Of ComboBox)(Control, "cmbLanguage").Text = "German"
+            Control.SaveChanges()
+            Assert.Contains("TextLanguage=""German""", Control.Profile.DataXML)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FineReaderSettings_MoreThanTwoAsianLanguages_AreCutToTheFirstTwoWithAMessage()
         Dim Profile As IMpsZoneRecogProfile = New MpsZoneRecogProfileRegistryClass().CreateZoneRecogProfileByClassname("MpsZoneRecogProfileFR")
         CType(Profile, MpsZoneRecogProfileFR).TextLanguage = "English,Korean,ChinesePRC,Japanese"
