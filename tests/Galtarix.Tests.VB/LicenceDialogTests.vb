@@ -15,6 +15,13 @@ Public Class LicenceDialogTests
 
     Private ReadOnly m_sFolder As String = MakeTempFolder("lic")
 
+    ''' <summary>
+    ''' The branding object, which the start sets before its licence check opens these dialogs.
+    ''' </summary>
+    Public Sub New()
+        m_IOEM = New Galtarix.OEM.Product.OEMProjectBuilderInfo
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(m_sFolder, True)
     End Sub
