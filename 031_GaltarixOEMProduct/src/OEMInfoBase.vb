@@ -5,6 +5,16 @@
 Public MustInherit Class OEMInfoBase
     Implements IOEM_Base
 
+    ' The names of the modules, as the branding classes give them.
+    Protected Const ProjectBuilderModuleName As String = "Project Builder"
+    Protected Const ServerModuleName As String = "Server Instance 1"
+    Protected Const ServerModule2Name As String = "Server Instance 2"
+    Protected Const ValidationModuleName As String = "Validation"
+    Protected Const CorrectionModuleName As String = "Correction"
+    Protected Const DocumentReviewModuleName As String = "Document Review"
+    Protected Const VerificationModuleName As String = "Verification"
+    Protected Const KBModuleName As String = "KB Module Server"
+
     Private m_sModuleName As String
     Private m_oLicense As Licensing
     Private m_frmSplash As Form
@@ -112,9 +122,10 @@ Public MustInherit Class OEMInfoBase
     End Sub
 
     ''' <summary>
-    ''' The about box of every module: product, module and version.
+    ''' The about box of every module: product, module and version; sName for another name than the title.
     ''' </summary>
-    Protected Sub ShowAboutBox(ByVal pOwner As Form, ByVal sVersion As String)
-        MessageBox.Show(pOwner, MsgBoxTitle & vbCrLf & "Version " & sVersion, "About " & MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    Protected Sub ShowAboutBox(ByVal pOwner As Form, ByVal sVersion As String, Optional ByVal sName As String = Nothing)
+        If sName Is Nothing Then sName = MsgBoxTitle
+        MessageBox.Show(pOwner, sName & vbCrLf & "Version " & sVersion, "About " & sName, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 End Class

@@ -3,7 +3,7 @@ Public Class OEMKBModuleServerInfo
     Implements IOEM_KBModuleServer
 
     Public Sub New()
-        MyBase.New("KB Module Server")
+        MyBase.New(KBModuleName)
     End Sub
 
     Public Sub ShowAbout(ByVal pOwner As Form, ByVal sVersion As String) Implements IOEM_KBModuleServer.ShowAbout

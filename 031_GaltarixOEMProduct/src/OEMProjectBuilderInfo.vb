@@ -3,7 +3,7 @@ Public Class OEMProjectBuilderInfo
     Implements IOEM_ProjectBuilder
 
     Public Sub New()
-        MyBase.New("Project Builder")
+        MyBase.New(ProjectBuilderModuleName)
     End Sub
 
     Public Sub ShowAbout(ByVal pOwner As Form, ByVal sVersion As String) Implements IOEM_ProjectBuilder.ShowAbout
@@ -36,25 +36,25 @@ Public Class OEMProjectBuilderInfo
 
     Public ReadOnly Property RuntimeModuleServerInst1() As String Implements IOEM_ProjectBuilder.RuntimeModuleServerInst1
         Get
-            Return "Server Instance 1"
+            Return ServerModuleName
         End Get
     End Property
 
     Public ReadOnly Property RuntimeModuleServerInst2() As String Implements IOEM_ProjectBuilder.RuntimeModuleServerInst2
         Get
-            Return "Server Instance 2"
+            Return ServerModule2Name
         End Get
     End Property
 
     Public ReadOnly Property RuntimeModuleDocumentReview() As String Implements IOEM_ProjectBuilder.RuntimeModuleDocumentReview
         Get
-            Return "Document Review"
+            Return DocumentReviewModuleName
         End Get
     End Property
 
     Public ReadOnly Property RuntimeModuleValidation() As String Implements IOEM_ProjectBuilder.RuntimeModuleValidation
         Get
-            Return "Validation"
+            Return ValidationModuleName
         End Get
     End Property
 
@@ -66,7 +66,7 @@ Public Class OEMProjectBuilderInfo
 
     Public ReadOnly Property RuntimeModuleVerification() As String Implements IOEM_ProjectBuilder.RuntimeModuleVerification
         Get
-            Return "Verification"
+            Return VerificationModuleName
         End Get
     End Property
 End Class

@@ -25,6 +25,24 @@ Public Class OEMLicensingTests
     End Sub
 
     <Fact>
+    Public Sub InitResources_WithoutLicenceCheck_GiveTheBrandingOfEachModule_AValidationCheckWithoutLicenceFileGivesNothing()
+        Dim Info As New OEMInfo
+        Dim Titles As String() = {Info.InitNeutralResources(m_sBinPath, "Sorter").MsgBoxTitle,
+                                  Info.InitSyncToolResources(m_sBinPath, m_sBinPath).MsgBoxTitle,
+                                  Info.InitStatisticalViewerResources(m_sBinPath).MsgBoxTitle,
+                                  Info.InitValidationResources(m_sBinPath, m_sBinPath, False).MsgBoxTitle,
+                                  Info.InitVerificationResources(m_sBinPath, m_sBinPath, False).MsgBoxTitle,
+                                  Info.InitCorrectionResources(m_sBinPath, m_sBinPath, False).MsgBoxTitle,
+                                  Info.InitDocumentReviewResources(m_sBinPath, m_sBinPath, False).MsgBoxTitle}
+        Assert.Equal({"Sorter", "Sync Tool", "Statistical Viewer", "Validation", "Verification", "Correction", "Document Review"}.Select(Function(s) "Galtarix Transformation " & s), Titles)
+
+        Dim Validation As IOEM_Validation = Nothing
+        Dim Shown = RunClosingMessageBoxes(Sub() Validation = Info.InitValidationResources(m_sBinPath, m_sBinPath, True)).Select(Function(Box) Box.Title)
+        Assert.Null(Validation)
+        Assert.Equal({"Galtarix Transformation Validation"}, Shown)
+    End Sub
+
+    <Fact>
     Public Sub IsExpired_FollowsTheExpiryDateOfTheLicenceData()
         Dim License As New Licensing(m_sBinPath, Licensing.eApplicationType.Production, "Test", True, False)
         Dim Data As New clsLicenceData50
