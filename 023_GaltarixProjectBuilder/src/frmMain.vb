@@ -202,7 +202,7 @@ Public Class frmMain
         ctlProjectExBar1.SetMode(bLoaded)
         ctlInvoiceExBar1.Visible = m_Project.IsInvoiceProject
         ctlInvoiceExBar1.SetTemplateDetails(m_Project.ClassCount)
-        ctlInvoiceExBar1.EnableDeleteValForm(False)
+        ctlInvoiceExBar1.EnableDeleteValForm(Len(m_Project.ValidationForm) > 0)
         tvClasses.Nodes.Clear()
         AddClassNodes(tvClasses.Nodes, m_Project.BaseClasses)
         tvClasses.ExpandAll()
@@ -310,6 +310,21 @@ Public Class frmMain
         Dim sName As String = InputBox("Name", m_IOEM.MsgBoxTitle)
         If Len(sName) = 0 Then Exit Sub
         m_Project.AddClass(sName, GetSelectedClass())
+        SaveProject()
+    End Sub
+
+    ''' <summary>
+    ''' The project's validation form, held by its name.
+    ''' </summary>
+    Private Sub ctlInvoiceExBar1_OnDefineValidationForm() Handles ctlInvoiceExBar1.OnDefineValidationForm
+        Dim sName As String = InputBox("Name", m_IOEM.MsgBoxTitle)
+        If Len(sName) = 0 Then Exit Sub
+        m_Project.ValidationForm = sName
+        SaveProject()
+    End Sub
+
+    Private Sub ctlInvoiceExBar1_OnDeleteValidationForm() Handles ctlInvoiceExBar1.OnDeleteValidationForm
+        m_Project.ValidationForm = ""
         SaveProject()
     End Sub
 

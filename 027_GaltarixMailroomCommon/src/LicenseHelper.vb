@@ -44,12 +44,17 @@ Public Class LicenseHelper
         Return Project.LayoutClassificationType <> CscLayoutClassificatonType.CscLayoutStructureNone
     End Function
 
-    ' The project model of this suite holds no validation forms, review rules or keying queues, so a project
-    ' uses none of these modules.
+    ''' <summary>
+    ''' A project that has a validation form uses the validation module; FormName gets the form.
+    ''' </summary>
     Public Shared Function UsesValidationForm(ByVal Project As CscProject, ByRef FormName As String) As Boolean
-        Return False
+        If Len(Project.ValidationForm) = 0 Then Return False
+        FormName = Project.ValidationForm
+        Return True
     End Function
 
+    ' The project model of this suite holds no review rules or keying queues, so a project uses none of these
+    ' modules.
     Public Shared Function UsesDocumentReviewRules(ByVal Project As CscProject, ByRef ClassName As String, ByRef BatchClassName As String) As Boolean
         Return False
     End Function

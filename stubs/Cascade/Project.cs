@@ -320,6 +320,8 @@ namespace Galtarix.Cascade.Project
         public bool RotationOnDisk { get; set; }
         public bool ADSEnabled { get; set; }
         public bool IsInvoiceProject { get; set; }
+        /// <summary>The name of the project's validation form; empty for none.</summary>
+        public string ValidationForm { get; set; } = "";
         public bool UseHierarchicalRules { get; set; }
         public int ValidationInstances { get; set; } = 1;
         /// <summary>Foldering rule of the project: documents of one class go into one sub-folder.</summary>
@@ -367,7 +369,7 @@ namespace Galtarix.Cascade.Project
             first.Id = 0;
             RecogProfiles.Add(first);
             RecogProfiles.DefaultProfileIdPr = 0;
-            MinConfidence = 0; DefaultClassId = 0; FolderByClass = false; ValidateAfterBatchRestructuring = false; RotationOnDisk = false;
+            MinConfidence = 0; DefaultClassId = 0; FolderByClass = false; ValidateAfterBatchRestructuring = false; RotationOnDisk = false; ValidationForm = "";
         }
 
         // ---- classes ----
@@ -388,6 +390,7 @@ namespace Galtarix.Cascade.Project
             Clear();
             this.FileName = Path.GetFullPath(FileName);
             X.ReadSettings(this, e);
+            ValidationForm = X.S(e, "ValidationForm");
             X.ReadSettings(CorrectionSettings, e.Element("CorrectionSettings"));
             ReadClass(RootClass, e);
             foreach (var f in e.Elements("FolderField")) RootFolder.FolderFields.L.Add(new CscFieldDef { Name = X.S(f, "Name") });
@@ -444,7 +447,7 @@ namespace Galtarix.Cascade.Project
         public void Save(string FileName)
         {
             this.FileName = Path.GetFullPath(FileName);
-            var e = X.WriteSettings(this, new XElement("Project"));
+            var e = X.WriteSettings(this, new XElement("Project", new XAttribute("ValidationForm", ValidationForm ?? "")));
             e.Add(X.WriteSettings(CorrectionSettings, new XElement("CorrectionSettings")));
             WriteClass(RootClass, e);
             e.Add(RootFolder.FolderFields.L.Select(f => new XElement("FolderField", new XAttribute("Name", f.Name))));

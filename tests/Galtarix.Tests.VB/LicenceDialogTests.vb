@@ -91,6 +91,7 @@ Public Class LicenceDialogTests
     Public Sub LicenceReport_MarksEachUsedFeatureUnlicensed()
         Dim oProject As New Galtarix.Cascade.Project.CscProject
         oProject.Load(MakeProject())
+        oProject.ValidationForm = "Check"
         Using dlg As New dlgValidateLicence
             Dim tDlg As Type = GetType(dlgValidateLicence)
             tDlg.GetField("m_oProject", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(dlg, oProject)
@@ -103,6 +104,7 @@ Public Class LicenceDialogTests
             Dim oInvalid = oRows.Where(Function(r) Not CBool(r("Valid"))).Select(Function(r) CStr(r("Feature")) & "|" & CStr(r("Value")) & "|" & CStr(r("Used")) & "|" & CStr(r("Comment")))
             Assert.Equal({"Number of fields|0|6|The licence allows 5 fields per class; form Invoice uses 6.",
                           "Content Classification|Not allowed|Used|There is a content classifier in the project.",
+                          "Keying modules val|Not allowed|Used|validation form: Check",
                           "Fine reader|Not allowed|Used|Fine reader used but not licensed: FineReader",
                           "TDS|Not allowed|Used|TDS used but not licensed",
                           "Locator 12|Not allowed|Used|Locator 12 is used by Letter but is not licensed"}, oInvalid)

@@ -129,6 +129,43 @@ Public Class ProjectBuilderTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The link of a task of the invoice explorer bar.
+    ''' </summary>
+    Private Shared Function TaskLink(ByVal oBar As ctlInvoiceExBar, ByVal sKey As String) As LinkLabel
+        Dim sText As String = oBar.uebInvoice.Groups("Tasks").Items(sKey).Text
+        Return oBar.uebInvoice.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).OfType(Of LinkLabel).First(Function(l) l.Text = sText)
+    End Function
+
+    <Fact>
+    Public Sub ValidationForm_DefinedAndDeletedThroughTheInvoiceBar_IsSavedWithTheProject()
+        Dim sProject As String = Path.Combine(m_sFolder, "invoices.fpr")
+        File.WriteAllText(sProject, "<Project IsInvoiceProject=""True""><Class ID=""1"" Name=""Invoice"" /></Project>")
+        Using oMain As frmMain = StartProjectBuilder(), oAnswer As New Timer With {.Interval = 100}
+            oMain.LoadProject(sProject)
+            Dim oBar As ctlInvoiceExBar = Find(Of ctlInvoiceExBar)(oMain)
+            ' The name box of Define gets the form's name.
+            AddHandler oAnswer.Tick, Sub()
+                                         For Each oBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot oMain).ToList()
+                                             Find(Of TextBox)(oBox).Text = "Check"
+                                             oBox.AcceptButton.PerformClick()
+                                         Next
+                                     End Sub
+            oAnswer.Start()
+            Assert.False(TaskLink(oBar, "Delete Validation Form").Enabled)
+            Click(TaskLink(oBar, "Define Validation Form"))
+            Assert.True(TaskLink(oBar, "Delete Validation Form").Enabled)
+            Dim oSaved As New CscProject
+            oSaved.Load(sProject)
+            Assert.Equal("Check", oSaved.ValidationForm)
+
+            Click(TaskLink(oBar, "Delete Validation Form"))
+            Assert.False(TaskLink(oBar, "Delete Validation Form").Enabled)
+            oSaved.Load(sProject)
+            Assert.Equal("", oSaved.ValidationForm)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Start_WithoutLicence_StopsAtTheLicenceMessage()
         ' Windows that earlier tests left behind would answer the timer or keep pfrmMain set.
