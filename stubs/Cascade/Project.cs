@@ -321,7 +321,7 @@ namespace Galtarix.Cascade.Project
         public bool ADSEnabled { get; set; }
         public bool IsInvoiceProject { get; set; }
         /// <summary>The name of the project's validation form; empty for none.</summary>
-        public string ValidationForm { get; set; } = "";
+        public string ValidationForm { get; set; }
         public bool UseHierarchicalRules { get; set; }
         public int ValidationInstances { get; set; } = 1;
         /// <summary>Foldering rule of the project: documents of one class go into one sub-folder.</summary>
