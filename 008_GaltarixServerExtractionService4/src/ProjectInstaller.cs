@@ -171,6 +171,7 @@ namespace Galtarix.Server.ExtractionService4
             catch (Exception e)
             {
                 Console.WriteLine("An exception was thrown during service installation:\\n" + e.ToString());
+                throw;
             }
         }
 
