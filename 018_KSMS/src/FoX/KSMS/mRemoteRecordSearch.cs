@@ -1328,8 +1328,8 @@ namespace FoX.KSMS
                 else
                 {
 
-                    // A failed attempt whose inner exception is not a SocketException matches
-                    // neither branch, so the method falls through and returns eSuccess at the end.
+                    // A failed attempt whose inner exception is not a SocketException is rethrown
+                    // to the caller.
                     if (pLastException.InnerException != null && pLastException.InnerException.GetType() == typeof(SocketException))
                     {
                         // GetHostByName could either fail because the host is invalid or 
@@ -1348,6 +1348,10 @@ namespace FoX.KSMS
                             default:
                                 return eProbeResult.eEndpointNotAvaible;
                         }
+                    }
+                    else
+                    {
+                        throw pLastException;
                     }
                 } // end else if (pLastException.GetType() == typeof(Exception))
             } // end if (pLastException != null)
