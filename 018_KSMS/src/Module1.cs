@@ -847,7 +847,7 @@ internal partial class Module1
 	[return: MarshalAs(UnmanagedType.U1)]
 	internal unsafe static bool HasResults(ResultsStore *This)
 	{
-		return Module1.IsResultItem64VectorEmpty((ResItem64Vector*)((byte*)This + 4));
+		return !Module1.IsResultItem64VectorEmpty((ResItem64Vector*)((byte*)This + 4));
 	}
 
 	internal unsafe static uint AddResult(ResultsStore *This, ResItem64 *ri)
