@@ -92,12 +92,13 @@ namespace PatchInstaller
             CmdLnArgs = returnCommandLineArgs(RawArgs);
 
             // determine which product patcher is used
-            IsThinClient = CmdLnArgs["OEM"].EndsWith(KTM_THIN_CLIENT_OEM);
+            string oem = CmdLnArgs.ContainsKey("OEM") ? CmdLnArgs["OEM"] : string.Empty;
+            IsThinClient = oem.EndsWith(KTM_THIN_CLIENT_OEM);
             // The "KSMS" and "KSMA" prefixes are kept apart so that exactly one of IsKSMS and
             // IsKSMSAdmin can be true.
-            IsKSMS = CmdLnArgs["OEM"].StartsWith(KSMS_OEM) && !CmdLnArgs["OEM"].StartsWith(KSMSAdmin_OEM);
-            IsKSMSAdmin = CmdLnArgs["OEM"].StartsWith(KSMSAdmin_OEM);
-            IsKTT = CmdLnArgs["OEM"].StartsWith(KTT_OEM);
+            IsKSMS = oem.StartsWith(KSMS_OEM) && !oem.StartsWith(KSMSAdmin_OEM);
+            IsKSMSAdmin = oem.StartsWith(KSMSAdmin_OEM);
+            IsKTT = oem.StartsWith(KTT_OEM);
             // KTM is the fallback: any OEM string that matches none of the other prefixes, or the
             // thin-client suffix, is treated as KTM.
             IsKTM = !IsThinClient && !IsKSMS && !IsKSMSAdmin && !IsKTT;

@@ -27,6 +27,8 @@ public class PatchInstallerTests : IDisposable
         Assert.False(Init("/OEM KTM /productname KTM /ktversion 6.0 /upgradetype P", out var r));
         Assert.StartsWith("The name of the Windows Patch file (.msp) is not initialized.", r[0]);
         Assert.Equal(PatchInstallerHelper.DefaultTitle, r[1]);
+        Assert.False(Init("/mspfile a.msp /productname KTM", out r));
+        Assert.StartsWith("The name of the Windows Patch file (.msp) is not initialized.", r[0]);
     }
 
     [Fact]
