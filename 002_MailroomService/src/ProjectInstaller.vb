@@ -242,9 +242,10 @@ Public Class ProjectInstaller
                    End If
                End If
            Catch ex As Exception
-               ' Any failure, including one in MyBase.Install, is only written to the console,
-               ' and Install then returns normally.
+               ' Any failure, including one in MyBase.Install, is written to the console and
+               ' thrown on, so the installation is not reported as done.
                Console.WriteLine("An exception was thrown during service installation:\n" + ex.ToString())
+               Throw
            End Try
        End Sub
 

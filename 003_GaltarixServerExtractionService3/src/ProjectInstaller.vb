@@ -130,6 +130,7 @@ Imports Galtarix.Shared
 
         Catch e As Exception
             Console.WriteLine("An exception was thrown during service installation:\n" & e.ToString())
+            Throw
         End Try
     End Sub
 

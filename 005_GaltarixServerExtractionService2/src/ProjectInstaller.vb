@@ -171,6 +171,7 @@ Imports Microsoft.Win32
         Catch ex As Exception
 
             Console.WriteLine("An exception was thrown during service installation:\n" + ex.ToString())
+            Throw
 
         End Try
     End Sub

@@ -140,6 +140,7 @@ Imports System.Security.AccessControl
 
         Catch e As Exception
             Console.WriteLine("An exception was thrown during service installation:" & vbCrLf & e.ToString())
+            Throw
         End Try
 
     End Sub

@@ -131,10 +131,11 @@ Imports Microsoft.Win32
                 End If
             End If
         Catch ex As Exception
-            ' Errors are shown on the console and in a message box but not rethrown, so Install
-            ' returns normally even when they occur.
+            ' Errors are shown on the console and in a message box, then rethrown, so the
+            ' installation is not reported as done.
             System.Console.WriteLine("An exception was thrown during service installation:\" & "n" & ex.ToString)
             MsgBox("An exception was thrown during service installation:\" & "n" & ex.ToString)
+            Throw
         End Try
     End Sub
 
