@@ -222,13 +222,13 @@ Friend Class frmAutoOpt
 		Dim dMinClassEntropy As Double
 		Dim dMinClassEntropyStart As Double
 		Dim dMinClassEntropyEnd As Double
-		Dim nMaxFeatures As Integer
+		Dim nBestValue As Integer
 		Dim nMaxFeatureLenStart As Integer
 		Dim nMaxFeatureLenEnd As Integer
 		Dim nMinFeatureFreqStart As Integer
 		Dim nMinFeatureFreqEnd As Integer
 		Dim bParamsFound As Boolean
-		Dim StartPrecision As Double
+		Dim BestPrecision As Double
 		Dim TestedParams As clsAFClsParams
 		Dim dMinClassEntropyStep As Double
 		Dim nMaxFeaturesStep As Integer
@@ -279,8 +279,8 @@ Friend Class frmAutoOpt
 			StatusBar1.Panels(1).Text = m_oResMgr.GetString("TestOrgSettings")
 			
 			TestWithParams(m_StartParams)
-			' From here on StartPrecision is the best precision so far, not just the starting one.
-			StartPrecision = m_StartParams.m_Precision
+			' The start settings' precision is the best so far.
+			BestPrecision = m_StartParams.m_Precision
 			
 			' These bounds ensure the first plotted value sets both Y-axis limits.
 			m_MaxVal = -100
@@ -291,7 +291,7 @@ Friend Class frmAutoOpt
 			DisplayBestValues(m_StartParams)
 			
 			'Verifying if 100%
-			If StartPrecision = 1 Then
+			If BestPrecision = 1 Then
 				MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 				GoTo ExitButtonClick
 			End If
@@ -317,14 +317,14 @@ Friend Class frmAutoOpt
 						DisplayPrecision(TestedParams.m_Precision, dMinClassEntropyStep.ToString("0.0"))
 						' The comparison is strict, so on a tie the earlier setting stays the
 						' best.
-						If TestedParams.m_Precision > StartPrecision Then
-							StartPrecision = TestedParams.m_Precision
+						If TestedParams.m_Precision > BestPrecision Then
+							BestPrecision = TestedParams.m_Precision
 							dMinClassEntropy = dMinClassEntropyStep
 							bParamsFound = True
 							m_BestParams = TestedParams
 							DisplayBestValues(m_BestParams)
 							'Verifying if 100%
-							If StartPrecision = 1 Then
+							If BestPrecision = 1 Then
 								MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 								GoTo ExitButtonClick
 							End If
@@ -341,7 +341,7 @@ Friend Class frmAutoOpt
 				If m_AFParamRange.m_bTestMaxFeatures = True And m_bStopPressed = False Then
 					nMaxFeatureLenEnd = m_AFParamRange.m_MaxFeaturesEnd
 					nMaxFeatureLenStart = m_AFParamRange.m_MaxFeaturesStart
-					nMaxFeatures = TestedParams.m_MaxFeatures
+					nBestValue = TestedParams.m_MaxFeatures
 					For nMaxFeaturesStep = m_AFParamRange.m_MaxFeaturesStart To m_AFParamRange.m_MaxFeaturesEnd Step m_AFParamRange.m_MaxFeaturesStep
 						TestedParams.m_MaxFeatures = nMaxFeaturesStep
 						sMessage = String.Format(m_oResMgr.GetString("TestMaxFeatures"), nMaxFeaturesStep.ToString)
@@ -349,15 +349,15 @@ Friend Class frmAutoOpt
 						TestWithParams(TestedParams)
 						If m_bStopPressed = True Then Exit Do
 						DisplayPrecision(TestedParams.m_Precision)
-						If TestedParams.m_Precision > StartPrecision Then
-							StartPrecision = TestedParams.m_Precision
-							nMaxFeatures = nMaxFeaturesStep
+						If TestedParams.m_Precision > BestPrecision Then
+							BestPrecision = TestedParams.m_Precision
+							nBestValue = nMaxFeaturesStep
 							bParamsFound = True
 							m_BestParams = TestedParams
 							DisplayBestValues(m_BestParams)
 							
 							'Verifying if 100%
-							If StartPrecision = 1 Then
+							If BestPrecision = 1 Then
 								MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 								GoTo ExitButtonClick
 							End If
@@ -365,14 +365,14 @@ Friend Class frmAutoOpt
 						End If
 						TestedParams = TestedParams.Clone
 					Next 
-					TestedParams.m_MaxFeatures = nMaxFeatures
+					TestedParams.m_MaxFeatures = nBestValue
 				End If
 				If m_AFParamRange.m_bTestMinFeatureLen = True And m_bStopPressed = False Then
 					nMaxFeatureLenEnd = m_AFParamRange.m_MinFeatureLenEnd
 					nMaxFeatureLenStart = m_AFParamRange.m_MinFeatureLenStart
-					' nMaxFeatures here holds the best MinFeatureLen; it is reused the same way
+					' nBestValue here holds the best MinFeatureLen; it is reused the same way
 					' for MaxFeatureLen and MinFeatureFreq.
-					nMaxFeatures = TestedParams.m_MinFeatureLen
+					nBestValue = TestedParams.m_MinFeatureLen
 					For nMinFeatureLenStep = m_AFParamRange.m_MinFeatureLenStart To m_AFParamRange.m_MinFeatureLenEnd Step m_AFParamRange.m_MinFeatureLenStep
 						TestedParams.m_MinFeatureLen = nMinFeatureLenStep
 						sMessage = String.Format(m_oResMgr.GetString("TestMinFeatureLen"), nMinFeatureLenStep.ToString)
@@ -380,27 +380,27 @@ Friend Class frmAutoOpt
 						TestWithParams(TestedParams)
 						If m_bStopPressed = True Then Exit Do
 						DisplayPrecision(TestedParams.m_Precision)
-						If TestedParams.m_Precision > StartPrecision Then
-							StartPrecision = TestedParams.m_Precision
-							nMaxFeatures = nMinFeatureLenStep
+						If TestedParams.m_Precision > BestPrecision Then
+							BestPrecision = TestedParams.m_Precision
+							nBestValue = nMinFeatureLenStep
 							bParamsFound = True
 							m_BestParams = TestedParams
 							DisplayBestValues(m_BestParams)
 							
 							'Verifying if 100%
-							If StartPrecision = 1 Then
+							If BestPrecision = 1 Then
 								MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 								GoTo ExitButtonClick
 							End If
 						End If
 						TestedParams = TestedParams.Clone
 					Next 
-					TestedParams.m_MinFeatureLen = nMaxFeatures
+					TestedParams.m_MinFeatureLen = nBestValue
 				End If
 				If m_AFParamRange.m_bTestMaxFeatureLen = True And m_bStopPressed = False Then
 					nMaxFeatureLenEnd = m_AFParamRange.m_MaxFeatureLenEnd
 					nMaxFeatureLenStart = m_AFParamRange.m_MaxFeatureLenStart
-					nMaxFeatures = TestedParams.m_MaxFeatureLen
+					nBestValue = TestedParams.m_MaxFeatureLen
 					For nMaxFeatureLenStep = m_AFParamRange.m_MaxFeatureLenStart To m_AFParamRange.m_MaxFeatureLenEnd Step m_AFParamRange.m_MaxFeatureLenStep
 						TestedParams.m_MaxFeatureLen = nMaxFeatureLenStep
 						sMessage = String.Format(m_oResMgr.GetString("TestMaxFeatureLen"), nMaxFeatureLenStep.ToString)
@@ -408,27 +408,27 @@ Friend Class frmAutoOpt
 						TestWithParams(TestedParams)
 						If m_bStopPressed = True Then Exit Do
 						DisplayPrecision(TestedParams.m_Precision)
-						If TestedParams.m_Precision > StartPrecision Then
-							StartPrecision = TestedParams.m_Precision
-							nMaxFeatures = nMaxFeatureLenStep
+						If TestedParams.m_Precision > BestPrecision Then
+							BestPrecision = TestedParams.m_Precision
+							nBestValue = nMaxFeatureLenStep
 							bParamsFound = True
 							m_BestParams = TestedParams
 							DisplayBestValues(m_BestParams)
 							
 							'Verifying if 100%
-							If StartPrecision = 1 Then
+							If BestPrecision = 1 Then
 								MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 								GoTo ExitButtonClick
 							End If
 						End If
 						TestedParams = TestedParams.Clone
 					Next 
-					TestedParams.m_MaxFeatureLen = nMaxFeatures
+					TestedParams.m_MaxFeatureLen = nBestValue
 				End If
 				If m_AFParamRange.m_bTestMinFeatureFreq = True And m_bStopPressed = False Then
 					nMinFeatureFreqEnd = m_AFParamRange.m_MinFeatureFreqEnd
 					nMinFeatureFreqStart = m_AFParamRange.m_MinFeatureFreqStart
-					nMaxFeatures = TestedParams.m_MinFeatureFreq
+					nBestValue = TestedParams.m_MinFeatureFreq
 					For nMinFeatureFreqStep = m_AFParamRange.m_MinFeatureFreqStart To m_AFParamRange.m_MinFeatureFreqEnd Step m_AFParamRange.m_MinFeatureFreqStep
 						TestedParams.m_MinFeatureFreq = nMinFeatureFreqStep
 						sMessage = String.Format(m_oResMgr.GetString("TestMinFrequency"), nMinFeatureFreqStep.ToString)
@@ -436,15 +436,15 @@ Friend Class frmAutoOpt
 						TestWithParams(TestedParams)
 						If m_bStopPressed = True Then Exit Do
 						DisplayPrecision(TestedParams.m_Precision)
-						If TestedParams.m_Precision > StartPrecision Then
-							StartPrecision = TestedParams.m_Precision
-							nMaxFeatures = nMinFeatureFreqStep
+						If TestedParams.m_Precision > BestPrecision Then
+							BestPrecision = TestedParams.m_Precision
+							nBestValue = nMinFeatureFreqStep
 							bParamsFound = True
 							m_BestParams = TestedParams
 							DisplayBestValues(m_BestParams)
 							
 							'Verifying if 100%
-							If StartPrecision = 1 Then
+							If BestPrecision = 1 Then
 								MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 								GoTo ExitButtonClick
 							End If
@@ -452,7 +452,7 @@ Friend Class frmAutoOpt
 						
 						TestedParams = TestedParams.Clone
 					Next 
-					TestedParams.m_MinFeatureFreq = nMaxFeatures
+					TestedParams.m_MinFeatureFreq = nBestValue
 				End If
 				' Boolean settings are tried as False and then True. bUseWordsStart carries the
 				' winner and is reused the same way for fuzzy matching.
@@ -463,15 +463,15 @@ Friend Class frmAutoOpt
 					TestWithParams(TestedParams)
 					If m_bStopPressed = True Then Exit Do
 					DisplayPrecision(TestedParams.m_Precision)
-					If TestedParams.m_Precision > StartPrecision Then
-						StartPrecision = TestedParams.m_Precision
+					If TestedParams.m_Precision > BestPrecision Then
+						BestPrecision = TestedParams.m_Precision
 						bUseWordsStart = False
 						bParamsFound = True
 						m_BestParams = TestedParams
 						DisplayBestValues(m_BestParams)
 						
 						'Verifying if 100%
-						If StartPrecision = 1 Then
+						If BestPrecision = 1 Then
 							MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 							GoTo ExitButtonClick
 						End If
@@ -485,15 +485,15 @@ Friend Class frmAutoOpt
 					TestWithParams(TestedParams)
 					If m_bStopPressed = True Then Exit Do
 					DisplayPrecision(TestedParams.m_Precision)
-					If TestedParams.m_Precision > StartPrecision Then
-						StartPrecision = TestedParams.m_Precision
+					If TestedParams.m_Precision > BestPrecision Then
+						BestPrecision = TestedParams.m_Precision
 						bUseWordsStart = True
 						bParamsFound = True
 						m_BestParams = TestedParams
 						DisplayBestValues(m_BestParams)
 						
 						'Verifying if 100%
-						If StartPrecision = 1 Then
+						If BestPrecision = 1 Then
 							MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 							GoTo ExitButtonClick
 						End If
@@ -508,15 +508,15 @@ Friend Class frmAutoOpt
 					TestWithParams(TestedParams)
 					If m_bStopPressed = True Then Exit Do
 					DisplayPrecision(TestedParams.m_Precision)
-					If TestedParams.m_Precision > StartPrecision Then
-						StartPrecision = TestedParams.m_Precision
+					If TestedParams.m_Precision > BestPrecision Then
+						BestPrecision = TestedParams.m_Precision
 						bUseWordsStart = False
 						bParamsFound = True
 						m_BestParams = TestedParams
 						DisplayBestValues(m_BestParams)
 						
 						'Verifying if 100%
-						If StartPrecision = 1 Then
+						If BestPrecision = 1 Then
 							MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 							GoTo ExitButtonClick
 						End If
@@ -527,15 +527,15 @@ Friend Class frmAutoOpt
 					TestWithParams(TestedParams)
 					If m_bStopPressed = True Then Exit Do
 					DisplayPrecision(TestedParams.m_Precision)
-					If TestedParams.m_Precision > StartPrecision Then
-						StartPrecision = TestedParams.m_Precision
+					If TestedParams.m_Precision > BestPrecision Then
+						BestPrecision = TestedParams.m_Precision
 						bUseWordsStart = True
 						bParamsFound = True
 						m_BestParams = TestedParams
 						DisplayBestValues(m_BestParams)
 						
 						'Verifying if 100%
-						If StartPrecision = 1 Then
+						If BestPrecision = 1 Then
 							MessageBox.Show(m_oResMgr.GetString("OptReached100"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 							GoTo ExitButtonClick
 						End If
@@ -725,8 +725,6 @@ ExitButtonClick:
 	End Sub
 	
 	Private Sub InternalShowHelp()
-		Dim strMsg As String = ""
-		
-		Galtarix.Shared.modHelp.ShowHelp(0, nCONTEXTID, System.Reflection.Assembly.GetExecutingAssembly, m_IOEM.MsgBoxTitle, strMsg)
+		Galtarix.Shared.modHelp.ShowHelp(0, nCONTEXTID, System.Reflection.Assembly.GetExecutingAssembly, m_IOEM.MsgBoxTitle, "")
 	End Sub
 End Class

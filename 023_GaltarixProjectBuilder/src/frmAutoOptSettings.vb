@@ -180,7 +180,7 @@ Friend Class frmAutoOptSettings
     ''' <summary>
     ''' Esc also lands here because btnCancel is the form's CancelButton. Nothing is written back.
     ''' </summary>
-    Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         Me.Close()
 
     End Sub

@@ -90,14 +90,10 @@ Partial Public Class frmDocView
             ' Only keywords on the page being shown get a zone. The rest are skipped, not queued.
             If oKw.PageNr = m_CurrentDisplayPage Then
                 Dim zone As MpsSelectionZone
-                Dim s As String
 
-
-                s = String.Empty
                 ' The label is the keyword text plus its confidence as a percentage with two
-                ' decimals. A confidence of 0.8734 shows as "Total (87.34%)". s is always empty
-                ' here, so nothing more is added.
-                zone = MpsViewer1.Zones.Append(oKw.Left, oKw.Top, oKw.Width, oKw.Height, oKw.Text & " (" & Format(oKw.Confidence * 100, "0.00") & "%)" & s)
+                ' decimals. A confidence of 0.8734 shows as "Total (87.34%)".
+                zone = MpsViewer1.Zones.Append(oKw.Left, oKw.Top, oKw.Width, oKw.Height, oKw.Text & " (" & Format(oKw.Confidence * 100, "0.00") & "%)")
 
                 zone.BorderVisible = False
 
@@ -127,12 +123,12 @@ Partial Public Class frmDocView
 
         m_bAutomaticZoneAdd = True
         For z = 0 To UBound(oRcs)
-            oRc = CType(oRcs(z), String)
-            oRcAr = CType(oRc.Split(CType(";", Char)), String())
+            oRc = oRcs(z)
+            oRcAr = oRc.Split(CType(";", Char))
             ' The first field of each entry is the page number, and only entries for the current
             ' page are drawn.
             If CType(oRcAr(0), Int32) = m_CurrentDisplayPage Then
-                zone = MpsViewer1.Zones.Append(CType(oRcAr(1), Int32), CType(oRcAr(2), Int32), CType(oRcAr(3), Int32), CType(oRcAr(4), Int32), CType(oRcAr(5), String))
+                zone = MpsViewer1.Zones.Append(CType(oRcAr(1), Int32), CType(oRcAr(2), Int32), CType(oRcAr(3), Int32), CType(oRcAr(4), Int32), oRcAr(5))
 
                 zone.BorderVisible = False
 
@@ -208,7 +204,7 @@ Partial Public Class frmDocView
             UltraToolbarsManager1.Tools("Save").SharedProps.Enabled = False
 
         Else
-            Dim oImg As CscImage = CType(m_CurrentXDoc.CDoc.Pages.ItemByIndex(PageNr).GetImage(), Galtarix.Cascade.Image.CscImage)
+            Dim oImg As CscImage = m_CurrentXDoc.CDoc.Pages.ItemByIndex(PageNr).GetImage()
             MpsViewer1.Document = oImg
             ' SwitchToImage runs only while the viewer is visible. A hidden viewer gets the new
             ' document without that call.

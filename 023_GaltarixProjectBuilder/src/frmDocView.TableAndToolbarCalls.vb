@@ -264,7 +264,7 @@ Partial Public Class frmDocView
         End If
     End Sub
 
-    ' Defect 53090 - Color images do not display after Restart
+    ' Color images display again after a restart.
     Private Sub SetImageCheckedStatus()
         Dim popImage As Infragistics.Win.UltraWinToolbars.PopupMenuTool
 
@@ -325,7 +325,7 @@ Partial Public Class frmDocView
 
             popImage.Checked = True
             m_TextModeSelected = False
-            ' Defect 53090 - Color images do not display after Restart
+            ' Color images display again after a restart.
             SwitchToImage()
             SetImageCheckedStatus()
         End If
@@ -353,7 +353,7 @@ Partial Public Class frmDocView
         If (Not m_ImageEnabled) Or (m_TextEnabled And m_TextModeSelected) Then Return
         Dim popImage As Infragistics.Win.UltraWinToolbars.ToolBase
 
-        popImage = CType(UltraToolbarsManager1.Tools("ShowImagePopupMenu"), Infragistics.Win.UltraWinToolbars.ToolBase)
+        popImage = UltraToolbarsManager1.Tools("ShowImagePopupMenu")
         CType(popImage, Infragistics.Win.UltraWinToolbars.PopupMenuTool).Checked = True
         ' BW is checked only when the original is colour and the current mode is not Color.
         If (m_bOriginalImageIsColor = False) Or (m_CurrentImageMode = ImageMode.Color) Then
@@ -375,7 +375,7 @@ Partial Public Class frmDocView
             btn.Checked = True
             m_FromMakeTextVisible = False
 
-            popImage = CType(UltraToolbarsManager1.Tools("ShowImagePopupMenu"), Infragistics.Win.UltraWinToolbars.ToolBase)
+            popImage = UltraToolbarsManager1.Tools("ShowImagePopupMenu")
             CType(popImage, Infragistics.Win.UltraWinToolbars.PopupMenuTool).Checked = False
         End If
     End Sub

@@ -140,8 +140,7 @@ Partial Public Class frmDocView
 		m_bHighlighting = True
 		RichTextBox1.HideSelection = False
 		''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-		' fix to bug #771:
-		'            Library Preference: activation of "Show image" will
+		' Library Preference: activation of "Show image" will
 		'            not remembered, if the preference was set before
 		'            ProjectBuilder was started the last time
 		'
@@ -259,18 +258,18 @@ Partial Public Class frmDocView
 			' With Ctrl, PageUp and PageDown move between pages. Without Ctrl they move between
 			' documents. Unlike the toolbar path, no flag is set here, so ShowDocNode may make the
 			' image visible itself.
-			If e.keyCode = 33 Then ' Ctrl + PageUp was pressed
+			If e.keyCode = Keys.PageUp Then ' Ctrl + PageUp was pressed
 				OnPrevPage()
 				RaiseEvent PrevPagePressed(m_CurrentDisplayPage)
-			ElseIf e.keyCode = 34 Then ' Ctrl + PageDown was pressed
+			ElseIf e.keyCode = Keys.PageDown Then ' Ctrl + PageDown was pressed
 				OnNextPage()
 				RaiseEvent NextPagePressed(m_CurrentDisplayPage)
 			End If
 		Else
-			If e.keyCode = 33 Then
+			If e.keyCode = Keys.PageUp Then
 				RaiseEvent PrevDocPressed()
 				MakeImageVisible()
-			ElseIf e.keyCode = 34 Then
+			ElseIf e.keyCode = Keys.PageDown Then
 				RaiseEvent NextDocPressed()
 				MakeImageVisible()
 			End If
@@ -483,7 +482,7 @@ Partial Public Class frmDocView
 				' Old zones, keywords and special rectangles are cleared before another image is
 				' loaded.
 				MpsViewer1.Clear()
-				CType(MpsViewer1.Zones, Galtarix.Memphis.Viewer.IMpsSelectionZones).Clear()
+				MpsViewer1.Zones.Clear()
 				m_KeywordString = ""
 				m_SpecialRects = ""
 				tif = DocNode.GetRepresentation("Tiff")
@@ -646,9 +645,7 @@ Partial Public Class frmDocView
 		End If
 	End Sub
 	Friend Sub InternalShowHelp()
-		Dim ModInfo As System.Reflection.Assembly
-		ModInfo = System.Reflection.Assembly.GetExecutingAssembly()
-		Galtarix.Shared.modHelp.ShowHelp(TOPIC.MANUALINDEX, Galtarix.Shared.HelpTypes.Classes, ModInfo, m_IOEM.MsgBoxTitle, "")
+		Galtarix.Shared.modHelp.ShowHelp(TOPIC.MANUALINDEX, Galtarix.Shared.HelpTypes.Classes, System.Reflection.Assembly.GetExecutingAssembly(), m_IOEM.MsgBoxTitle, "")
 	End Sub
 
 	Private Sub frmDocView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

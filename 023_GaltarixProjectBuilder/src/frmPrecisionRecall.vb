@@ -235,7 +235,7 @@ Friend Class frmPrecisionRecall
         ' horizontal scroll bar.
         For nColumn = 0 To PrecisionTree.Columns - 1
             ' The sum of all column widths lets the horizontal scroll bar reach the last column.
-            nTotalColumnWidth = CInt(nTotalColumnWidth + PrecisionTree.ColumnWidth(nColumn))
+            nTotalColumnWidth = nTotalColumnWidth + PrecisionTree.ColumnWidth(nColumn)
         Next
 
         ' Have to reset to 0 the offset, dont know why??

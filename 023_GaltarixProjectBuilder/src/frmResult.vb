@@ -192,13 +192,11 @@ Friend Class frmResult
     ''' </summary>
     Private Sub MpsResults_ColumnSize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MpsResults.ColumnSize
         Dim i, Width As Integer
-        Dim ScrollPos As Integer
         Width = 0
         For i = 0 To MpsResults.Columns - 1
             Width = Width + MpsResults.ColumnWidth(i)
         Next i
-        ScrollPos = Width
-        MpsResults.HorizontalExtent = ScrollPos
+        MpsResults.HorizontalExtent = Width
     End Sub
 
     Private Sub MpsResults_ItemClick(ByVal eventSender As Object, ByVal eventArgs As Galtarix.Memphis.TreeGrid._IMpsTreeGridEvents_ItemClickEvent) Handles MpsResults.ItemClick

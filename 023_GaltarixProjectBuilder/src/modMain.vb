@@ -109,7 +109,7 @@ Public Module modMain
 
      ' Column indexes are passed as Short, so the count must stay within Short range.
      For lColumn = 0 To pTree.Columns - 1
-       lWidth = lWidth + CInt(pTree.ColumnWidth(CShort(lColumn)))
+       lWidth = lWidth + pTree.ColumnWidth(CShort(lColumn))
      Next lColumn
 
      ' Add a 100 margin beyond the summed widths, e.g. columns of 120 and 80 give an extent of
