@@ -343,18 +343,18 @@ Public Class ACIndexZone
   ''' field) too much.
   ''' </summary>
   Private Function GetBoostedLogCurve(ByVal nValue As Integer, ByVal nMax As Integer, ByVal nFinalRange As Integer) As Integer
-    Dim nMompha As Integer
+    Dim nKnee As Integer
 
     ' For nFinalRange 50 this is 40; for 100 it is 90.
-    nMompha = nFinalRange - 10
+    nKnee = nFinalRange - 10
 
-    ' Deltas up to 5 scale linearly from 0 to nMompha, e.g. delta 3 with nMompha 40 gives 24.
-    ' Above 5 the result starts at nMompha. When nMax is 5 the division yields infinity and CInt
+    ' Deltas up to 5 scale linearly from 0 to nKnee, e.g. delta 3 with nKnee 40 gives 24.
+    ' Above 5 the result starts at nKnee. When nMax is 5 the division yields infinity and CInt
     ' throws.
     If nValue > 5 Then
-      Return (CInt((nMompha + (nValue * 10) / (nMax - 5))))
+      Return (CInt((nKnee + (nValue * 10) / (nMax - 5))))
     Else
-      Return (CInt((nValue * nMompha / 5.0#)))
+      Return (CInt((nValue * nKnee / 5.0#)))
     End If
 
   End Function

@@ -193,7 +193,7 @@ Public Class ACSetup
         ' COM collections here are indexed from 1.
         For iRecoProfile = 1 To m_oRecoProfiles.Count
             ' get a recognition profile
-            oRecoProfileElement = CType(m_oRecoProfiles(iRecoProfile), ACDataElement)
+            oRecoProfileElement = m_oRecoProfiles(iRecoProfile)
 
             oACRecoProfile = New ACRecoProfile(oRecoProfileElement)
             m_oACRecoProfiles.Add(oACRecoProfile.Name, oACRecoProfile)
@@ -239,8 +239,8 @@ Public Class ACSetup
             End If
 
             For iBatchClass = 1 To oBatchClasses.Count
-                oBatchClass = CType(oBatchClasses(iBatchClass), ACDataElement)
-                sTest = CStr(oBatchClass.AttributeValue("Name"))
+                oBatchClass = oBatchClasses(iBatchClass)
+                sTest = oBatchClass.AttributeValue("Name")
                 If sTest = m_oBatch.BatchClassName Then
                     bFound = True
                     m_oBatchClass = oBatchClass
@@ -267,8 +267,8 @@ Public Class ACSetup
                 Dim oCSSElement As ACDataElement = m_oBatchClass.FindChildElementByName("BatchClassCustomStorageStrings")
                 Dim oCSSCollection As ACDataElementCollection = oCSSElement.FindChildElementsByName("BatchClassCustomStorageString")
                 For i As Integer = 1 To oCSSCollection.Count
-                    Dim oCSSstring As ACDataElement = CType(oCSSCollection(i), ACDataElement)
-                    If CStr(oCSSstring.AttributeValue("Name")) = CSSName Then
+                    Dim oCSSstring As ACDataElement = oCSSCollection(i)
+                    If oCSSstring.AttributeValue("Name") = CSSName Then
                         Dim CSSValue As String = oCSSstring.AttributeValue("Value")
                         If modXML.GetUseUTF7Encoding() Then
                             CSSValue = modXML.DoUTF7Decoding(CSSValue)
@@ -321,7 +321,7 @@ Public Class ACSetup
         End If
 
         For i = 1 To FolderClasses.Count
-            oFolderClassElement = CType(FolderClasses(i), ACDataElement)
+            oFolderClassElement = FolderClasses(i)
             oACFolderClass = New ACFolderClass(oFolderClassElement, Me)
             m_oACFolderClasses.Add(oACFolderClass)
         Next
@@ -353,8 +353,8 @@ Public Class ACSetup
 
         bFound = False
         For i = 1 To FolderClasses.Count
-            oFolderClassElement = CType(Me.FolderClasses(i), ACDataElement)
-            sTest = CStr(oFolderClassElement.AttributeValue("Name"))
+            oFolderClassElement = Me.FolderClasses(i)
+            sTest = oFolderClassElement.AttributeValue("Name")
             If sTest = sFolderClassName Then
                 Return oFolderClassElement
             End If
@@ -376,7 +376,7 @@ Public Class ACSetup
             Return Nothing
         End If
 
-        Return CType(m_oACFolderClasses(FolderID - 1), ACFolderClass)
+        Return m_oACFolderClasses(FolderID - 1)
 
     End Function
 
@@ -421,7 +421,7 @@ Public Class ACSetup
             Return Nothing
         End If
 
-        Return CType(m_oACDocClasses(DocID - 1), ACDocClass)
+        Return m_oACDocClasses(DocID - 1)
 
     End Function
 
@@ -440,7 +440,7 @@ Public Class ACSetup
         m_oACDocClasses = New List(Of ACDocClass)
 
         For i = 1 To DocClasses.Count
-            oDocumentClassElement = CType(DocClasses(i), ACDataElement)
+            oDocumentClassElement = DocClasses(i)
             oACDocClass = New ACDocClass(oDocumentClassElement, Me)
             m_oACDocClasses.Add(oACDocClass)
 
@@ -488,8 +488,8 @@ Public Class ACSetup
         bFound = False
 
         For iDocClass = 1 To DocClasses.Count
-            oDocClass = CType(Me.DocClasses(iDocClass), ACDataElement)
-            sTest = CStr(oDocClass.AttributeValue("Name"))
+            oDocClass = Me.DocClasses(iDocClass)
+            sTest = oDocClass.AttributeValue("Name")
             If sTest = sDocClassName Then
                 Return oDocClass
             End If
@@ -573,7 +573,7 @@ Public Class ACSetup
             ftColl = modXML.GetFormTypes(oDocClass)
             For ftPtr = 1 To ftColl.Count
                 ft = ftColl(ftPtr)
-                If CStr(ft.AttributeValue("Name")) = FTName Then
+                If ft.AttributeValue("Name") = FTName Then
                     ftFound = True
                     Exit For
                 End If
@@ -608,7 +608,7 @@ Public Class ACSetup
             ftColl = modXML.GetFormTypes(oDocClass)
             For ftPtr = 1 To ftColl.Count
                 ft = ftColl(ftPtr)
-                If CStr(ft.AttributeValue("Name")) = FTName Then
+                If ft.AttributeValue("Name") = FTName Then
                     ftFound = True
                     Exit For
                 End If
@@ -620,7 +620,7 @@ Public Class ACSetup
         Next
 
         If ftFound Then
-            Return CStr(oDocClass.AttributeValue("Name"))
+            Return oDocClass.AttributeValue("Name")
         End If
 
         Return ""

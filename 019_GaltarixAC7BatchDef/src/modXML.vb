@@ -222,27 +222,23 @@ Public Module modXML
    ''' Get the collection of Document Classes
    ''' </summary>
    Public Function GetDocClasses(ByVal oBatch As ACDB.Batch) As DBLiteOpt.ACDataElementCollection
-      Dim oRes As DBLiteOpt.ACDataElementCollection
       Dim oSetup As DBLiteOpt.ACDataElement
       Dim oDocClsCollNode As DBLiteOpt.ACDataElement
 
       oSetup = oBatch.ExtractSetupACDataElement(0)
       oDocClsCollNode = oSetup.FindChildElementByName("DocumentClasses")
-      oRes = oDocClsCollNode.FindChildElementsByName("DocumentClass")
 
-      Return oRes
+      Return oDocClsCollNode.FindChildElementsByName("DocumentClass")
    End Function
 
    ''' <summary>
    ''' Searches FormType elements of a given DocClass
    ''' </summary>
    Public Function GetFormTypes(ByRef oDocClass As DBLiteOpt.ACDataElement) As DBLiteOpt.ACDataElementCollection
-      Dim oRes As DBLiteOpt.ACDataElementCollection
       Dim oFormTypesNode As DBLiteOpt.ACDataElement
 
       oFormTypesNode = oDocClass.FindChildElementByName("FormTypes")
-      oRes = oFormTypesNode.FindChildElementsByName("FormType")
-      Return oRes
+      Return oFormTypesNode.FindChildElementsByName("FormType")
    End Function
 
    ''' <summary>

@@ -199,8 +199,8 @@ Partial Public Class ctlZrProfileFR
         Dim I As Integer
         Dim Index As Integer
 
-        Dim internalName As String = ""
-        Dim externalName As String = ""
+        Dim languageString As String = ""
+        Dim itemInternalName As String = ""
         Dim languages As New List(Of String)
         Dim externalLanguages As New List(Of String)
         Dim hieroNames As New List(Of String)
@@ -216,13 +216,13 @@ Partial Public Class ctlZrProfileFR
         For I = 0 To chkLBLanguages.CheckedIndices.Count - 1
             Index = chkLBLanguages.CheckedIndices(I)
 
-            If I > 0 Then internalName &= ","
-            externalName = CType(chkLBLanguages.Items(Index), Language).InternalName
-            internalName &= externalName
+            If I > 0 Then languageString &= ","
+            itemInternalName = CType(chkLBLanguages.Items(Index), Language).InternalName
+            languageString &= itemInternalName
 
             ' Languages named in languageList count as hieroglyphic, and every other checked
             ' language counts as normal.
-            If languageList.Contains(externalName) Then
+            If languageList.Contains(itemInternalName) Then
                 hieroNames.Add(CType(chkLBLanguages.Items(Index), Language).InternalName)
                 hieroExternalNames.Add(CType(chkLBLanguages.Items(Index), Language).ExternalName)
             Else
@@ -237,7 +237,7 @@ Partial Public Class ctlZrProfileFR
             ' Three or more hieroglyphic languages: keep the first two and drop every normal
             ' one. For example, ChinesePRC, Japanese and Korean checked gives
             ' "ChinesePRC,Japanese".
-            internalName = String.Format("{0},{1}", hieroNames(0), hieroNames(1))
+            languageString = String.Format("{0},{1}", hieroNames(0), hieroNames(1))
             reduceLanguages = True
             ' The resource text is formatted with the kept display names, joined by a comma,
             ' as {0}.
@@ -247,14 +247,14 @@ Partial Public Class ctlZrProfileFR
             ' the first two hieroglyphic are kept. With the next branch, the sets that pass
             ' unchanged are any number of normal languages, one or two hieroglyphic alone, or
             ' one of each.
-            internalName = String.Format("{0},{1}", hieroNames(0), hieroNames(1))
+            languageString = String.Format("{0},{1}", hieroNames(0), hieroNames(1))
             reduceLanguages = True
             MsgBox(String.Format(m_ResMgr.GetString("NormalAndHieroReducedTo2"), String.Format("{0},{1}", hieroExternalNames(0), hieroExternalNames(1))), MsgBoxStyle.OkOnly, AppTitle)
         ElseIf hieroNames.Count > 0 And languages.Count > 1 Then
             ' One hieroglyphic plus two or more normal: keep the first of each, with the
             ' hieroglyphic name written first whatever its list position. For example,
             ' English, German, Japanese in list order gives "Japanese,English".
-            internalName = String.Format("{0},{1}", hieroNames(0), languages(0))
+            languageString = String.Format("{0},{1}", hieroNames(0), languages(0))
             reduceLanguages = True
             MsgBox(String.Format(m_ResMgr.GetString("NormalAndHieroReducedTo1"), String.Format("{0},{1}", hieroExternalNames(0), externalLanguages(0))), MsgBoxStyle.OkOnly, AppTitle)
         End If
@@ -263,7 +263,7 @@ Partial Public Class ctlZrProfileFR
         If reduceLanguages Then
             ' The kept set is rebuilt from the result string, so the check below compares
             ' internal names.
-            Dim reducedLanguages As New List(Of String)(internalName.Split(","c))
+            Dim reducedLanguages As New List(Of String)(languageString.Split(","c))
 
             ' Without this, each uncheck below would raise Modified from ItemCheck in the
             ' middle of a save.
@@ -280,7 +280,7 @@ Partial Public Class ctlZrProfileFR
 
         End If
 
-        Return internalName
+        Return languageString
     End Function
 
     Private Sub UpdateControls()

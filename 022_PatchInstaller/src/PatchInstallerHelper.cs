@@ -893,9 +893,8 @@ namespace PatchInstaller
             Microsoft.Win32.RegistryKey rk = this.GetRegistryKey(hk_key, hk_path, sixtyFourBit);
             // hk_default is returned when the key cannot be opened or the value does not exist.
             object value = (rk == null) ? null : rk.GetValue(hk_keyname, hk_default);
-            string regValue = (value == null) ? hk_default : value.ToString();
 
-            return regValue;
+            return (value == null) ? hk_default : value.ToString();
         }
 
         /// <summary>
@@ -904,16 +903,16 @@ namespace PatchInstaller
         /// </summary>
         private Microsoft.Win32.RegistryKey GetRegistryKey(string hk_key, string hk_path, bool x64)
         {
-            var strAccountKey = (hk_key == "HKLM") ? Registry.LocalMachine :
+            var rootKey = (hk_key == "HKLM") ? Registry.LocalMachine :
                         (hk_key == "HKCU") ? Registry.CurrentUser : null;
-            if (strAccountKey == null)
+            if (rootKey == null)
             {
                 return null;
             }
 
             return x64 ?
-                registry._openSubKey(strAccountKey, hk_path, false, registry.RegWow64Options.KEY_WOW64_64KEY) :
-                registry._openSubKey(strAccountKey, hk_path, false, registry.RegWow64Options.KEY_WOW64_32KEY);
+                registry._openSubKey(rootKey, hk_path, false, registry.RegWow64Options.KEY_WOW64_64KEY) :
+                registry._openSubKey(rootKey, hk_path, false, registry.RegWow64Options.KEY_WOW64_32KEY);
         }
 
         /// <summary>
@@ -924,9 +923,8 @@ namespace PatchInstaller
         {
             var rk = GetRegistryKey(hk_key, hk_path, x64);
 
-            List<string> allKeyes = (rk != null) ? rk.GetValueNames().ToList() : new List<string>();
 
-            return allKeyes;
+            return (rk != null) ? rk.GetValueNames().ToList() : new List<string>();
         }
 
         /// <summary>
@@ -955,8 +953,8 @@ namespace PatchInstaller
 
             foreach (string keyname in allKeyes)
             {
-                bool isEnglish = KT_NATIVE_LANGUAGE_KEYNAMES.Contains(keyname);
-                if (!isEnglish)
+                bool isNativeLanguage = KT_NATIVE_LANGUAGE_KEYNAMES.Contains(keyname);
+                if (!isNativeLanguage)
                 {
                     // it is a keyname of a give native language keyname => there is at least one native languagepack installed for EN, DE, GB, US
                     return true;

@@ -385,7 +385,7 @@ namespace Galtarix.Server.Scheduler
                 }
                 if (countUtilization > 0)
                 {
-                    totalUtilization = (double)(totalUtilization / (double)countUtilization);
+                    totalUtilization = totalUtilization / countUtilization;
                 }
                 m_LastPerformanceCounterReporting = DateTime.Now;
             }
