@@ -136,7 +136,7 @@ Public Class clsBenchmarkClassification
         Dim FNSum As Integer
         Dim FPSum As Integer
 
-        Dim nSize As Integer
+        Dim RowClassID As Integer
 
         ClassCnt = project.ClassCount
         NumDocs = 0
@@ -155,17 +155,17 @@ Public Class clsBenchmarkClassification
             DocCnt = m_ResultMatrix.RefDocCount((Class_ID))
 
             For Row = 0 To ClassCnt - 1
-                nSize = project.ClassByIndex(Row).ClassID
+                RowClassID = project.ClassByIndex(Row).ClassID
 
-                If nSize <> Class_ID Then
-                    FalseNeg = (FalseNeg + m_ResultMatrix.GetDocumentCount((nSize), (Class_ID)))
+                If RowClassID <> Class_ID Then
+                    FalseNeg = (FalseNeg + m_ResultMatrix.GetDocumentCount((RowClassID), (Class_ID)))
                 End If
             Next
             For Row = 0 To ClassCnt - 1
-                nSize = project.ClassByIndex(Row).ClassID
+                RowClassID = project.ClassByIndex(Row).ClassID
 
-                If nSize <> Class_ID Then
-                    FalsePos = (FalsePos + m_ResultMatrix.GetDocumentCount((Class_ID), (nSize)))
+                If RowClassID <> Class_ID Then
+                    FalsePos = (FalsePos + m_ResultMatrix.GetDocumentCount((Class_ID), (RowClassID)))
                 End If
             Next
 

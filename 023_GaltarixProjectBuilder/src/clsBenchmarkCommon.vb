@@ -150,8 +150,7 @@ Public Class clsBenchmarkCommon
         Dim oMasterFileInfo As IO.FileInfo = GetMasterBenchmarkFileInfo()
 
         If oMasterFileInfo IsNot Nothing Then
-            Dim vliRet As Infragistics.Win.ValueListItem = cbo.Items.ValueList.FindByDataValue(oMasterFileInfo.FullName)
-            Return vliRet
+            Return cbo.Items.ValueList.FindByDataValue(oMasterFileInfo.FullName)
         End If
 
         Return Nothing
@@ -193,7 +192,6 @@ Public Class clsBenchmarkCommon
     Public Function SetNewMasterBenchmark(ByVal isChecked As Boolean, ByVal newMasterPath As String) As Boolean
         ' Returns whether newMasterPath ended up flagged as master. Returns False, the default,
         ' when the folder is missing, without touching any file.
-        Dim bRet As Boolean
         If System.IO.Directory.Exists(m_path) = False Then
             Exit Function
         End If
@@ -218,9 +216,8 @@ Public Class clsBenchmarkCommon
         ' Lower case matters: the XmlSerializer reads Boolean attributes only as
         ' "true"/"false"/"1"/"0", so "True" would make LoadXML fail.
         SetMasterAttribute(newMasterPath, isChecked.ToString.ToLower)
-        bRet = isChecked
 
-        Return bRet
+        Return isChecked
     End Function
 
     ''' <summary>Set the ISMaster attribute in the benchmark file</summary>

@@ -275,7 +275,7 @@ Imports System.Runtime.InteropServices
                        ExtractionClassName = String.Empty
                        ' A document whose class cannot be determined, or falls outside the chosen
                        ' class range, is counted as skipped without comparison.
-                       If FillExtractedFileName(ExtractionClassName, oXDocInfo) Then
+                       If FillExtractionClassName(ExtractionClassName, oXDocInfo) Then
                            ExtractionClass = m_Project.ClassByName(ExtractionClassName)
                            Dim FieldCount As Integer = ExtractionClass.Fields.Count
                            Dim CountFieldSum As Integer
@@ -389,7 +389,7 @@ Imports System.Runtime.InteropServices
            Dim tempSummary1, tempSummary2, tempSummary3, tempSummary4, tempSummary5 As BenchmarkSummary
            Dim FieldCount As Integer
            Dim FieldIndex As Integer
-           Dim FieldName As CscFieldDef
+           Dim FieldDef As CscFieldDef
            Dim tempDocumentField As Cascade.Project.CscXDocField = Nothing
            Dim XDocField As Cascade.Project.CscXDocField = Nothing
            Dim FieldValue As String = String.Empty
@@ -434,9 +434,9 @@ Imports System.Runtime.InteropServices
            ' the loop runs to the end, FieldIndex equals FieldCount, extraction is skipped, and
            ' every field below counts as Missing.
            For FieldIndex = 0 To FieldCount - 1
-               FieldName = extractionClass.Fields.Item(FieldIndex)
+               FieldDef = extractionClass.Fields.Item(FieldIndex)
 
-               If XDocOld.Fields.Exists(FieldName.Name) Then
+               If XDocOld.Fields.Exists(FieldDef.Name) Then
                    Exit For
                End If
            Next
@@ -457,22 +457,22 @@ Imports System.Runtime.InteropServices
            oBenchmarkDocument = AddDocument(Filename, XDocInfoIndex, extractionClass.Name)
 
            For FieldIndex = 0 To FieldCount - 1
-               FieldName = extractionClass.Fields.Item(FieldIndex)
+               FieldDef = extractionClass.Fields.Item(FieldIndex)
 
-               If XDocOld.Fields.Exists(FieldName.Name) Then
-                   tempDocumentField = CType(XDocOld.Fields.ItemByName(FieldName.Name), Cascade.Project.CscXDocField)
+               If XDocOld.Fields.Exists(FieldDef.Name) Then
+                   tempDocumentField = CType(XDocOld.Fields.ItemByName(FieldDef.Name), Cascade.Project.CscXDocField)
                    FieldValue = tempDocumentField.Text
                Else
                    FieldValue = String.Empty
                End If
 
-               If XDocNew.Fields.Exists(FieldName.Name) Then
-                   XDocField = CType(XDocNew.Fields.ItemByName(FieldName.Name), Cascade.Project.CscXDocField)
+               If XDocNew.Fields.Exists(FieldDef.Name) Then
+                   XDocField = CType(XDocNew.Fields.ItemByName(FieldDef.Name), Cascade.Project.CscXDocField)
                    NewFieldValue = XDocField.Text
                    ' FormatPercent with 2 digits turns a confidence of 0.8534 into "85.34%",
                    ' following the current culture's format.
                    NewFieldThreshold = FormatPercent(XDocField.Confidence, 2)
-                   NewFieldLocThreshold = FormatPercent(m_Project.ClassByName(extractionClass.Name).Fields.ItemByName(FieldName.Name).LocatorThreshold, 2)
+                   NewFieldLocThreshold = FormatPercent(m_Project.ClassByName(extractionClass.Name).Fields.ItemByName(FieldDef.Name).LocatorThreshold, 2)
                Else
                    NewFieldValue = String.Empty
                    NewFieldThreshold = String.Empty
@@ -483,7 +483,7 @@ Imports System.Runtime.InteropServices
                ' FalsePositives. Not valid and same text gives TrueNegatives. Not valid and
                ' different text gives FalseNegatives. tempDocumentField and XDocField were set
                ' above for this field only in the both-exist case.
-               If XDocNew.Fields.Exists(FieldName.Name) And XDocOld.Fields.Exists(FieldName.Name) Then
+               If XDocNew.Fields.Exists(FieldDef.Name) And XDocOld.Fields.Exists(FieldDef.Name) Then
                    If XDocField.Valid Then
                        If tempDocumentField.Text = XDocField.Text Then
                            ResultType = ResultType.ResultTruePositives
@@ -506,29 +506,29 @@ Imports System.Runtime.InteropServices
                    CountFieldMiss = CountFieldMiss + 1
                End If
 
-               oBenchmarkDocument.AddField(FieldName.Name, FieldValue, NewFieldValue, NewFieldThreshold, NewFieldLocThreshold, ResultType)
+               oBenchmarkDocument.AddField(FieldDef.Name, FieldValue, NewFieldValue, NewFieldThreshold, NewFieldLocThreshold, ResultType)
 
                ' Every field is added to all five summaries, so they share one field list.
                ' IncrementSummaryCounters counts only in the summary whose Name equals this
                ' result's name.
-               summaryField = AddSummaryField(tempSummary1, FieldName.Name)
+               summaryField = AddSummaryField(tempSummary1, FieldDef.Name)
                IncrementSummaryCounters(tempSummary1, summaryField, ResultType)
-               summaryField = AddSummaryField(tempSummary2, FieldName.Name)
+               summaryField = AddSummaryField(tempSummary2, FieldDef.Name)
                IncrementSummaryCounters(tempSummary2, summaryField, ResultType)
-               summaryField = AddSummaryField(tempSummary3, FieldName.Name)
+               summaryField = AddSummaryField(tempSummary3, FieldDef.Name)
                IncrementSummaryCounters(tempSummary3, summaryField, ResultType)
-               summaryField = AddSummaryField(tempSummary4, FieldName.Name)
+               summaryField = AddSummaryField(tempSummary4, FieldDef.Name)
                IncrementSummaryCounters(tempSummary4, summaryField, ResultType)
-               summaryField = AddSummaryField(tempSummary5, FieldName.Name)
+               summaryField = AddSummaryField(tempSummary5, FieldDef.Name)
                IncrementSummaryCounters(tempSummary5, summaryField, ResultType)
-               RaiseEvent AddGridsFieldColumn(FieldName.Name)
+               RaiseEvent AddGridsFieldColumn(FieldDef.Name)
 
                ' This counts how many documents each field was evaluated in, over the whole run.
                ' CalculateSummary uses it as the per-field denominator.
-               If m_fieldDocumentsCount.ContainsKey(FieldName.Name) Then
-                   m_fieldDocumentsCount(FieldName.Name) = CInt(m_fieldDocumentsCount(FieldName.Name)) + 1
+               If m_fieldDocumentsCount.ContainsKey(FieldDef.Name) Then
+                   m_fieldDocumentsCount(FieldDef.Name) = CInt(m_fieldDocumentsCount(FieldDef.Name)) + 1
                Else
-                   m_fieldDocumentsCount.Add(FieldName.Name, 1)
+                   m_fieldDocumentsCount.Add(FieldDef.Name, 1)
                End If
            Next
 
@@ -572,7 +572,7 @@ Imports System.Runtime.InteropServices
            RaiseEvent RefreshSumGrid(XDocInfoIndex)
        End Sub
 
-       Private Function FillExtractedFileName(ByRef extractionClassName As String, ByVal oXDocInfo As CscXDocInfo) As Boolean
+       Private Function FillExtractionClassName(ByRef extractionClassName As String, ByVal oXDocInfo As CscXDocInfo) As Boolean
            Dim docOk As Boolean = True
            Dim xDocNode As CscXDocNode = GetXDocNode(oXDocInfo)
            ' ExtractionOnlySelectedClass uses the selected class without classifying. The other
@@ -612,8 +612,7 @@ Imports System.Runtime.InteropServices
 
            ' This gives the share of all compared fields, over all documents so far, that fall in
            ' this result type. Example: AllCount 30 with CountFieldSum 40 gives 0.75.
-           Dim tempPercentage As Single = CSng(benchmarkSummary.AllCount / CountFieldSum)
-           benchmarkSummary.AllPercentage = tempPercentage
+           benchmarkSummary.AllPercentage = CSng(benchmarkSummary.AllCount / CountFieldSum)
 
            ' This is recomputed after every document, so percentages always reflect the documents
            ' processed so far.
@@ -634,11 +633,9 @@ Imports System.Runtime.InteropServices
                If totalFields - allFieldMissCount > 0 Then
 
                    Dim tempSummaryFieldCalc As BenchmarkSummary.SummaryField = benchmarkSummary.GetField(extractionClass.Fields.Item(index).Name)
-                   Dim tempPercentageFieldsCalc As Single
 
                    If Not tempSummaryFieldCalc Is Nothing Then
-                       tempPercentageFieldsCalc = CSng(tempSummaryFieldCalc.Count / CDbl(totalFields - allFieldMissCount))
-                       tempSummaryFieldCalc.Percentage = tempPercentageFieldsCalc
+                       tempSummaryFieldCalc.Percentage = CSng(tempSummaryFieldCalc.Count / CDbl(totalFields - allFieldMissCount))
                    End If
                End If
            Next
@@ -718,10 +715,8 @@ Imports System.Runtime.InteropServices
        End Function
 
        Private Function GetDocNode(ByVal project As CscProject, ByVal oXDocInfo As CscXDocInfo) As CscDocNode
-           Dim docNode As CscDocNode = Nothing
            Try
-               docNode = modHelpers.ConvertXDocInfo2DocNode(project, oXDocInfo)
-               Return docNode
+               Return modHelpers.ConvertXDocInfo2DocNode(project, oXDocInfo)
            Catch ex As Exception
                Return Nothing
            End Try

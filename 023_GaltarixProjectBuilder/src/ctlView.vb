@@ -148,13 +148,13 @@ Public Class ctlView
         m_Project.RenameView(OldName, NewName)
         ' Collection keys cannot be changed in place, so every entry is copied out and re-added
         ' under its current name to re-key the renamed view.
-        Dim m_ViewOptionsTemp As New Collection
+        Dim ViewOptionsTemp As New Collection
         For Each Item As Object In m_ViewOptions
-            m_ViewOptionsTemp.Add(Item)
+            ViewOptionsTemp.Add(Item)
         Next
         m_ViewOptions.Clear()
         Dim ViewOptions As clsViewOptions
-        For Each item As Object In m_ViewOptionsTemp
+        For Each item As Object In ViewOptionsTemp
             ViewOptions = CType(item, clsViewOptions)
             If ViewOptions.ViewName = OldName Then
                 ViewOptions.ViewName = NewName
@@ -171,7 +171,7 @@ Public Class ctlView
         nindex = m_Project.Views.ItemIndex(NewName)
         m_Project.ViewFDSXmlPath(nindex - 1) = NewName & ".xml"
         ViewOptions = Nothing
-        m_ViewOptionsTemp = Nothing
+        ViewOptionsTemp = Nothing
         RaiseEvent SettingsChanged()
         RaiseEvent SettingsChanged2()
     End Sub
@@ -232,10 +232,10 @@ Public Class ctlView
     ''' This matches on the type display name from column 1, not on the view name. Properties are
     ''' disabled for the two classifier types.
     ''' </summary>
-    Private Sub CheckPropertyButton(ByVal Viewname As String)
+    Private Sub CheckPropertyButton(ByVal TypeDisplayName As String)
         Dim nIndex As Integer
         For nIndex = 1 To m_Project.Views.Count
-            If m_Project.Views.ItemByIndex(nIndex).TypeDisplayName = Viewname Then
+            If m_Project.Views.ItemByIndex(nIndex).TypeDisplayName = TypeDisplayName Then
                 If m_Project.Views.ItemByIndex(nIndex).TypeName = "TextClassifier" Or m_Project.Views.ItemByIndex(nIndex).TypeName = "InstructionClassifier" Then
                     btnProperties.Enabled = False
                 Else

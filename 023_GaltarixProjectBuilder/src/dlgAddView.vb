@@ -115,7 +115,7 @@ Friend Class dlgAddView
 	' Update the doc type according to the classifier type selected
 	Private Sub UpdateDocType()
 		Dim nIdx As Integer
-		Dim nDocType As String
+		Dim sDocType As String
 		
 		txtDocType.Text = vbNullString
 		nIdx = cmbClassifierComboBox.SelectedIndex
@@ -123,8 +123,8 @@ Friend Class dlgAddView
 		' Tags are read by combo index, which only works because the combo was filled in ViewTypes
 		' order. Only "Asci" and "Tiff" set a file mask; any other tag leaves the doc type empty
 		' and the mask unchanged.
-		nDocType = m_Project.ViewTypes.ExternalRepTag(nIdx)
-		Select Case nDocType
+		sDocType = m_Project.ViewTypes.ExternalRepTag(nIdx)
+		Select Case sDocType
 			Case "Asci"
 				txtDocType.Text = My.Resources.dlgAddView_lng.dlgAddView_lng.LabelText
 				txtFilemask.Text = "txt"

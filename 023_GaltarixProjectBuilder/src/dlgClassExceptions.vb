@@ -547,7 +547,7 @@ Partial Public Class dlgClassExceptions
     ''' entry.
     ''' </summary>
     Private Function SelectActiveCellValueListItemByIndex(ByVal currentKey As Keys) As Boolean
-        Dim addedNewRow As Boolean
+        Dim itemSelected As Boolean
 
         If (grid.ActiveRow.Cells(COL_DESTINATION_CLASS).Activated Or _
             grid.ActiveRow.Cells(COL_SOURCE_CLASS).Activated Or _
@@ -558,10 +558,10 @@ Partial Public Class dlgClassExceptions
             Debug.Print("Selecting list item at index: " & CStr(itemIndex))
             grid.ActiveCell.ValueList.SelectedItemIndex = itemIndex
 
-            addedNewRow = True
+            itemSelected = True
         End If
 
-        Return addedNewRow
+        Return itemSelected
     End Function
 
     ''' <summary>
@@ -606,7 +606,7 @@ Partial Public Class dlgClassExceptions
     End Sub
 
 #Region "Event Handler Private functions"
-    Private Sub dlgClassLevelExceptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dlgClassExceptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Initialize the class level exceptions dialog
         InitializeClassExceptionsDialog()
 
@@ -622,7 +622,7 @@ Partial Public Class dlgClassExceptions
     ''' KeyPreview is on, so the form sees keys first. Escape in an editing cell is swallowed so it
     ''' does not close the dialog. Otherwise Escape cancels the dialog.
     ''' </summary>
-    Private Sub dlgClassLevelExceptions_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub dlgClassExceptions_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             InternalShowHelp()
         ElseIf e.KeyCode = Keys.Escape Then

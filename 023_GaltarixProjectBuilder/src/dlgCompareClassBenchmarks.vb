@@ -539,11 +539,11 @@ Friend Class dlgCompareClassBenchmarks
 
     Public Sub DeleteBenchmark1()
         'get newly selected benchmark
-        Dim deletedOK As Integer
+        Dim deleteResult As Integer
 
-        deletedOK = m_commonBenchmarkClass.DeleteBenchmark(cboSelectBenchmark1)
-        'deletedOK = 2 when operation was aborted by user !
-        If Not deletedOK.Equals(2) Then
+        deleteResult = m_commonBenchmarkClass.DeleteBenchmark(cboSelectBenchmark1)
+        'deleteResult = 2 when operation was aborted by user !
+        If Not deleteResult.Equals(2) Then
             m_commonBenchmarkClass.LoadBenchmarksCombo(cboSelectBenchmark1)
 
             LoadBenchmark1()
@@ -552,7 +552,7 @@ Friend Class dlgCompareClassBenchmarks
 
             ' If the deleted benchmark was used in the combo for changing classification confidence threshold values, 
             ' load the remaining benchmark to the second combo
-            If deletedOK = 0 Then
+            If deleteResult = 0 Then
                 LoadBenchmark2()
             End If
         End If
@@ -653,11 +653,11 @@ Friend Class dlgCompareClassBenchmarks
 
     Public Sub DeleteBenchmark2()
         'get newly selected benchmark
-        Dim deletedOK As Integer
+        Dim deleteResult As Integer
 
-        deletedOK = m_commonBenchmarkClass.DeleteBenchmark(cboSelectBenchmark2)
-        'deletedOK = 2 when operation was aborted by user !
-        If Not deletedOK.Equals(2) Then
+        deleteResult = m_commonBenchmarkClass.DeleteBenchmark(cboSelectBenchmark2)
+        'deleteResult = 2 when operation was aborted by user !
+        If Not deleteResult.Equals(2) Then
             m_commonBenchmarkClass.LoadBenchmarksCombo(cboSelectBenchmark2)
 
             LoadBenchmark2()
@@ -666,7 +666,7 @@ Friend Class dlgCompareClassBenchmarks
 
             ' If the deleted benchmark was used in the combo for changing classification confidence threshold values, 
             ' load the remaining benchmark to the second combo
-            If deletedOK = 0 Then
+            If deleteResult = 0 Then
                 LoadBenchmark1()
             End If
         End If

@@ -81,16 +81,16 @@ Partial Friend Class dlgExtractionBenchmark
         If e.Row.Index = 0 Then
             ' The enum member name itself, "A" to "D", is the row caption. Renaming a member
             ' changes the displayed text.
-            e.Row.Cells(0).Value = CType(SummaryRow.A, SummaryRow).ToString
+            e.Row.Cells(0).Value = SummaryRow.A.ToString
             e.Row.Cells(0).ToolTipText = m_ResMgr.GetString("CompareTruePositivesSummaryTooltip")
         ElseIf e.Row.Index = 1 Then
-            e.Row.Cells(0).Value = CType(SummaryRow.B, SummaryRow).ToString
+            e.Row.Cells(0).Value = SummaryRow.B.ToString
             e.Row.Cells(0).ToolTipText = m_ResMgr.GetString("CompareTrueNegativesSummaryTooltip")
         ElseIf e.Row.Index = 2 Then
-            e.Row.Cells(0).Value = CType(SummaryRow.C, SummaryRow).ToString
+            e.Row.Cells(0).Value = SummaryRow.C.ToString
             e.Row.Cells(0).ToolTipText = m_ResMgr.GetString("CompareFalseNegativesSummaryTooltip")
         ElseIf e.Row.Index = 3 Then
-            e.Row.Cells(0).Value = CType(SummaryRow.D, SummaryRow).ToString
+            e.Row.Cells(0).Value = SummaryRow.D.ToString
             e.Row.Cells(0).ToolTipText = m_ResMgr.GetString("CompareFalsePositivesSummaryTooltip")
         ElseIf e.Row.Index = 4 Then
             ' The fifth row has no caption and is hidden, but its cells are still coloured below.
@@ -244,7 +244,7 @@ Partial Friend Class dlgExtractionBenchmark
         'Col 3: A (TruePositives)
         col = e.Layout.Bands(0).Columns(CInt(FieldsColumns.A))
         With col
-            .Header.Caption = CType(SummaryRow.A, SummaryRow).ToString
+            .Header.Caption = SummaryRow.A.ToString
             .Header.Appearance.TextTrimming = TextTrimming.EllipsisPath
             .Header.Fixed = True
             .Header.ToolTipText = m_ResMgr.GetString("CompareTruePositivesPerDocTooltip")
@@ -253,7 +253,7 @@ Partial Friend Class dlgExtractionBenchmark
         'Col 4: B (TrueNegatives)
         col = e.Layout.Bands(0).Columns(CInt(FieldsColumns.B))
         With col
-            .Header.Caption = CType(SummaryRow.B, SummaryRow).ToString
+            .Header.Caption = SummaryRow.B.ToString
             .Header.Appearance.TextTrimming = TextTrimming.EllipsisPath
             .Header.Fixed = True
             .Header.ToolTipText = m_ResMgr.GetString("CompareTrueNegativesPerDocTooltip")
@@ -262,7 +262,7 @@ Partial Friend Class dlgExtractionBenchmark
         'Col 5: C (FalseNegatives)
         col = e.Layout.Bands(0).Columns(CInt(FieldsColumns.C))
         With col
-            .Header.Caption = CType(SummaryRow.C, SummaryRow).ToString
+            .Header.Caption = SummaryRow.C.ToString
             .Header.Appearance.TextTrimming = TextTrimming.EllipsisPath
             .Header.Fixed = True
             .Header.ToolTipText = m_ResMgr.GetString("CompareFalseNegativesPerDocTooltip")
@@ -271,7 +271,7 @@ Partial Friend Class dlgExtractionBenchmark
         'Col 6: D (FalsePositives)
         col = e.Layout.Bands(0).Columns(CInt(FieldsColumns.D))
         With col
-            .Header.Caption = CType(SummaryRow.D, SummaryRow).ToString
+            .Header.Caption = SummaryRow.D.ToString
             .Header.Appearance.TextTrimming = TextTrimming.EllipsisPath
             .Header.Fixed = True
             .Header.ToolTipText = m_ResMgr.GetString("CompareFalsePositivesPerDocTooltip")
@@ -384,9 +384,9 @@ Partial Friend Class dlgExtractionBenchmark
                                 ' from field1. In the tooltip, the original text is from the
                                 ' second run, then run 1's extracted text, then run 2's, then each
                                 ' run's result type. An empty text shows as "-/-".
-                                Dim orgText1 As String = CStr(IIf(field2.OriginalText.Length > 0, field2.OriginalText, "-/-"))
-                                Dim extractedText1 As String = CStr(IIf(field2.ExtractedText.Length > 0, field2.ExtractedText, "-/-"))
-                                Dim extractedText2 As String = CStr(IIf(field1.ExtractedText.Length > 0, field1.ExtractedText, "-/-"))
+                                Dim orgText1 As String = CStr(IIf(field2.OriginalText.Length > 0, field2.OriginalText, clsBenchmarkExtraction.EMPTY_VALUE_SIGN))
+                                Dim extractedText1 As String = CStr(IIf(field2.ExtractedText.Length > 0, field2.ExtractedText, clsBenchmarkExtraction.EMPTY_VALUE_SIGN))
+                                Dim extractedText2 As String = CStr(IIf(field1.ExtractedText.Length > 0, field1.ExtractedText, clsBenchmarkExtraction.EMPTY_VALUE_SIGN))
 
                                 SetCompGridFieldCellColor(cell, field1, field2)
                                 cell.ToolTipText = String.Format(m_ResMgr.GetString("CompareFieldsCellToolTip"), orgText1, _

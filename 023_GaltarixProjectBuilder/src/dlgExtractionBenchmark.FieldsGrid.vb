@@ -441,26 +441,26 @@ Partial Friend Class dlgExtractionBenchmark
 				strExtractedText = BenchmarkField.ExtractedText
 			Else
 				' For Displaying purposes only
-				strExtractedText = "-/-"
+				strExtractedText = clsBenchmarkExtraction.EMPTY_VALUE_SIGN
 			End If
 
 			If BenchmarkField.OriginalText.Trim.Length > 0 Then
 				strOriginalText = BenchmarkField.OriginalText
 			Else
 				' For Displaying purposes only
-				strOriginalText = "-/-"
+				strOriginalText = clsBenchmarkExtraction.EMPTY_VALUE_SIGN
 			End If
 			If BenchmarkField.ExtractedConfidence.Trim.Length > 0 Then
 				strExtractedConfidence = BenchmarkField.ExtractedConfidence
 			Else
 				' For Displaying purposes only
-				strExtractedConfidence = "-/-"
+				strExtractedConfidence = clsBenchmarkExtraction.EMPTY_VALUE_SIGN
 			End If
 			If BenchmarkField.LocatorThreshold.Trim.Length > 0 Then
 				strLocatorTreshold = BenchmarkField.LocatorThreshold
 			Else
 				' For Displaying purposes only
-				strLocatorTreshold = "-/-"
+				strLocatorTreshold = clsBenchmarkExtraction.EMPTY_VALUE_SIGN
 			End If
 
 			' Ordinal, case-sensitive comparison of the raw texts, before the "-/-" placeholders
@@ -547,7 +547,7 @@ Partial Friend Class dlgExtractionBenchmark
             ' When no column is sorted, the new mode is only stored and takes effect on the next
             ' sort. Otherwise only the first sorted column gets the comparer again and is
             ' re-sorted.
-            If DirectCast(CType(sender, Infragistics.Win.UltraWinGrid.UltraGrid).DisplayLayout.Bands(0), Infragistics.Win.UltraWinGrid.UltraGridBand).SortedColumns.Count > 0 Then
+            If CType(sender, Infragistics.Win.UltraWinGrid.UltraGrid).DisplayLayout.Bands(0).SortedColumns.Count > 0 Then
 
                 ' apply sorting to the first band    
                 ApplyColumnCustomComparer(CType(sender, Infragistics.Win.UltraWinGrid.UltraGrid), CType(sender, Infragistics.Win.UltraWinGrid.UltraGrid).DisplayLayout.Bands(0).SortedColumns(0))

@@ -265,7 +265,7 @@ Partial Friend Class dlgExtractionBenchmark
     ''' The timer's Tag holds the control whose tooltip is due. Nothing is shown while the Tag is
     ''' Nothing.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles TimerShowTooltip.Tick
+    Private Sub TimerShowTooltip_Tick(sender As Object, e As EventArgs) Handles TimerShowTooltip.Tick
         If Not DirectCast(sender, System.Windows.Forms.Timer).Tag Is Nothing Then
             UltraToolTipManager.ShowToolTip(DirectCast(DirectCast(sender, System.Windows.Forms.Timer).Tag, System.Windows.Forms.Control))
         End If

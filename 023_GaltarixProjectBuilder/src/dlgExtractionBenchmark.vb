@@ -340,7 +340,7 @@ Partial Friend Class dlgExtractionBenchmark
         Appearance34.ForceApplyResources = "FontData|"
         Me.GridSum.DisplayLayout.Override.FixedHeaderAppearance = Appearance34
         Appearance16.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance16.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance16.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance16.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance16.FontData, "Appearance16.FontData")
         Appearance16.ForeColor = System.Drawing.Color.White
@@ -350,7 +350,7 @@ Partial Friend Class dlgExtractionBenchmark
         Me.GridSum.DisplayLayout.Override.HeaderAppearance = Appearance16
         Me.GridSum.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
         Appearance17.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance17.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance17.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance17.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance17.FontData, "Appearance17.FontData")
         resources.ApplyResources(Appearance17, "Appearance17")
@@ -408,7 +408,7 @@ Partial Friend Class dlgExtractionBenchmark
         Appearance23.ForceApplyResources = "FontData|"
         Me.GridFields.DisplayLayout.Override.FixedHeaderAppearance = Appearance23
         Appearance6.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance6.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance6.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance6.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance6.FontData, "Appearance6.FontData")
         Appearance6.ForeColor = System.Drawing.Color.White
@@ -418,7 +418,7 @@ Partial Friend Class dlgExtractionBenchmark
         Me.GridFields.DisplayLayout.Override.HeaderAppearance = Appearance6
         Me.GridFields.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
         Appearance12.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance12.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance12.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance12.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance12.FontData, "Appearance12.FontData")
         resources.ApplyResources(Appearance12, "Appearance12")
@@ -526,7 +526,7 @@ Partial Friend Class dlgExtractionBenchmark
         'CompLabelD
         '
         Appearance24.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance24.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance24.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance24.BackGradientStyle = Infragistics.Win.GradientStyle.None
         Appearance24.ForeColor = System.Drawing.Color.White
         resources.ApplyResources(Appearance24, "Appearance24")
@@ -552,7 +552,7 @@ Partial Friend Class dlgExtractionBenchmark
         'CompLabelC
         '
         Appearance27.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance27.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance27.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance27.BackGradientStyle = Infragistics.Win.GradientStyle.None
         Appearance27.ForeColor = System.Drawing.Color.White
         resources.ApplyResources(Appearance27, "Appearance27")
@@ -578,7 +578,7 @@ Partial Friend Class dlgExtractionBenchmark
         'CompLabelB
         '
         Appearance25.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance25.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance25.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance25.BackGradientStyle = Infragistics.Win.GradientStyle.None
         Appearance25.ForeColor = System.Drawing.Color.White
         resources.ApplyResources(Appearance25, "Appearance25")
@@ -604,7 +604,7 @@ Partial Friend Class dlgExtractionBenchmark
         'CompLabelA
         '
         Appearance26.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance26.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance26.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance26.BackGradientStyle = Infragistics.Win.GradientStyle.None
         Appearance26.ForeColor = System.Drawing.Color.White
         resources.ApplyResources(Appearance26, "Appearance26")
@@ -804,7 +804,7 @@ Partial Friend Class dlgExtractionBenchmark
         Appearance33.ForceApplyResources = "FontData|"
         Me.gridSumComp.DisplayLayout.Override.FixedHeaderAppearance = Appearance33
         Appearance4.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance4.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance4.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance4.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         Appearance4.FontData.BoldAsString = resources.GetString("resource.BoldAsString")
         Appearance4.FontData.Name = resources.GetString("resource.Name")
@@ -816,7 +816,7 @@ Partial Friend Class dlgExtractionBenchmark
         Me.gridSumComp.DisplayLayout.Override.HeaderAppearance = Appearance4
         Me.gridSumComp.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
         Appearance5.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance5.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance5.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance5.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance5, "Appearance5")
         resources.ApplyResources(Appearance5.FontData, "Appearance5.FontData")
@@ -868,7 +868,7 @@ Partial Friend Class dlgExtractionBenchmark
         Appearance32.ForceApplyResources = "FontData|"
         Me.gridFieldsComp.DisplayLayout.Override.FixedHeaderAppearance = Appearance32
         Appearance8.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance8.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance8.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance8.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance8.FontData, "Appearance8.FontData")
         Appearance8.ForeColor = System.Drawing.Color.White
@@ -878,7 +878,7 @@ Partial Friend Class dlgExtractionBenchmark
         Me.gridFieldsComp.DisplayLayout.Override.HeaderAppearance = Appearance8
         Me.gridFieldsComp.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
         Appearance10.BackColor = System.Drawing.Color.FromArgb(CType(CType(89, Byte), Integer), CType(CType(135, Byte), Integer), CType(CType(214, Byte), Integer))
-        Appearance10.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(tabComparisonCONTEXTID, Byte), Integer), CType(CType(150, Byte), Integer))
+        Appearance10.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(7, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(150, Byte), Integer))
         Appearance10.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
         resources.ApplyResources(Appearance10, "Appearance10")
         resources.ApplyResources(Appearance10.FontData, "Appearance10.FontData")

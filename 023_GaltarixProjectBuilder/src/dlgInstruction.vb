@@ -31,7 +31,7 @@ Friend Class dlgInstruction
     ''' </summary>
     Const vbCFFiles As Integer = 15
     Const vbCFText As Integer = 1
-    Dim nCONTEXTID As Integer = vbCFFiles
+    Dim nCONTEXTID As Integer = 15
 
     Sub New()
         m_oResMgr = New System.Resources.ResourceManager("Galtarix.ProjectBuilder.dlgInstruction_lng", GetType(frmMain).Module.Assembly)

@@ -29,7 +29,6 @@ Public Class dlgSaveBenchmark
     ''' object by type, and only the classification one is set here.
     ''' </summary>
     Public Function Start(ByVal oProj As CscProject, ByVal oRootDoc As CscDocNode, ByVal sBenchmarksPath As String, ByVal eBenchType As clsBenchmarkCommon.BenchmarkType, ByVal oResultMatrix As AxCscErrorMatrix) As System.Windows.Forms.DialogResult
-        Dim retVal As DialogResult = DialogResult.Cancel
         m_classificationBenchmark = New clsBenchmarkClassification(oResultMatrix)
         m_oResultMatrix = oResultMatrix
         m_oProject = oProj
@@ -37,8 +36,7 @@ Public Class dlgSaveBenchmark
         m_path = sBenchmarksPath
         m_benchType = eBenchType
         SetForm()
-        retVal = Me.ShowDialog
-        Return retVal
+        Return Me.ShowDialog
     End Function
 
     ''' <summary>
@@ -48,13 +46,11 @@ Public Class dlgSaveBenchmark
                           ByVal sBenchmarksPath As String, _
                           ByVal eBenchType As clsBenchmarkCommon.BenchmarkType, _
                           ByVal sClassName As String) As System.Windows.Forms.DialogResult
-        Dim retVal As DialogResult = DialogResult.Cancel
         m_extractionBenchmark = oExtBenchmarkClass
         m_path = sBenchmarksPath
         m_benchType = eBenchType
         SetForm()
-        retVal = Me.ShowDialog
-        Return retVal
+        Return Me.ShowDialog
     End Function
 
     Private Sub SetForm()
@@ -208,7 +204,7 @@ Public Class dlgSaveBenchmark
         End If
     End Sub
 
-    Private Sub txtProjName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBenchName.TextChanged
+    Private Sub txtBenchName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBenchName.TextChanged
         ValidateBenchmarkName()
     End Sub
 

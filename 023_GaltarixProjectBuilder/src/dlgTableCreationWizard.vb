@@ -160,8 +160,7 @@ Public Class dlgTableCreationWizard
         m_bEvalCmbClsChange = False
         Me.cmbClasses.Items.Clear()
         Me.cmbClasses.Items.Add(m_oResMgr.GetString("Base Class"))
-        Dim loopTo As Integer = m_oProject.ClassCount - 1
-        For nIdx = 0 To loopTo
+        For nIdx = 0 To m_oProject.ClassCount - 1
             oCscClass = m_oProject.ClassByIndex(nIdx)
 
             Me.cmbClasses.Items.Add(oCscClass.Name)
@@ -185,8 +184,7 @@ Public Class dlgTableCreationWizard
         'fill cmbTableModels
         Me.cmbTableModels.Items.Clear()
 
-        Dim loopTo1 As Integer = Me.m_oProject.TableModels.Count - 1
-        For nIdx = 0 To loopTo1
+        For nIdx = 0 To Me.m_oProject.TableModels.Count - 1
             If IsFitting(Me.m_oProject.TableModels.Item((nIdx))) Then
                 Me.cmbTableModels.Items.Add(Me.m_oProject.TableModels.Item((nIdx)).Name)
             End If
@@ -214,8 +212,7 @@ Public Class dlgTableCreationWizard
     Private Function GetTable() As CscXDocTable
         Dim nIdx As Integer
 
-        Dim loopTo As Integer = m_oXDoc.Fields.Count - 1
-        For nIdx = 0 To loopTo
+        For nIdx = 0 To m_oXDoc.Fields.Count - 1
             ' The first table field with a non-null table wins. Later table fields are ignored.
             If m_oXDoc.Fields.ItemByIndex(nIdx).FieldType = CscExtractionFieldType.cscExtractionFieldTypeTable Then
 
@@ -240,8 +237,7 @@ Public Class dlgTableCreationWizard
         Dim oXDocTable As CscXDocTable
 
         oXDocTable = Me.GetTable()
-        Dim loopTo As Integer = oXDocTable.Columns.Count - 1
-        For nIdx = 0 To loopTo
+        For nIdx = 0 To oXDocTable.Columns.Count - 1
 
             If (Not Me.ColumnNameExists(oXDocTable.Columns.ItemByIndex(nIdx).Name, oTableModel)) Then
                 Return False
@@ -262,9 +258,8 @@ Public Class dlgTableCreationWizard
         Dim nGlobalColumnID As Integer
         Dim oGlobalColumn As CscGlobalColumn
 
-        Dim loopTo As Integer = oTableModel.ModelColumns.Count - 1
-        For nIdx = 0 To loopTo
-            nGlobalColumnID = CInt(oTableModel.ModelColumns.ItemByIndex(nIdx).GlobalColumnID)
+        For nIdx = 0 To oTableModel.ModelColumns.Count - 1
+            nGlobalColumnID = oTableModel.ModelColumns.ItemByIndex(nIdx).GlobalColumnID
             oGlobalColumn = m_oProject.GlobalColumns.ItemByID(nGlobalColumnID)
             If oGlobalColumn.DisplayNameLocalizations.[Default] = ColName Then
                 Return True
@@ -341,8 +336,7 @@ Public Class dlgTableCreationWizard
         cmbLocators.Items.Clear()
         ' Nothing means "Base Class" was chosen, so locators come from the project's root class.
         If m_oClass Is Nothing Then
-            Dim loopTo As Integer = m_oProject.RootClass.Locators.Count - 1
-            For nIdx = 0 To loopTo
+            For nIdx = 0 To m_oProject.RootClass.Locators.Count - 1
                 ValueListItem = New Infragistics.Win.ValueListItem
                 ValueListItem.DisplayText = m_oProject.RootClass.Locators.Item((nIdx)).Name
                 ValueListItem.DataValue = m_oProject.RootClass.Locators.Item((nIdx)).Name
@@ -357,8 +351,7 @@ Public Class dlgTableCreationWizard
                 If (IsTableLocator(m_oProject.RootClass.Locators.Item((nIdx)))) Then cmbLocators.SelectedIndex = nIdx
             Next
         Else
-            Dim loopTo1 As Integer = m_oClass.Locators.Count - 1
-            For nIdx = 0 To loopTo1
+            For nIdx = 0 To m_oClass.Locators.Count - 1
                 ValueListItem = New Infragistics.Win.ValueListItem
                 ValueListItem.DisplayText = m_oClass.Locators.Item((nIdx)).Name
                 ValueListItem.DataValue = m_oClass.Locators.Item((nIdx)).Name
@@ -466,8 +459,7 @@ Public Class dlgTableCreationWizard
 
             m_Mode = 1
 
-            Dim loopTo As Integer = Me.m_oTable.Rows.Count - 1
-            For nIdx = 0 To loopTo
+            For nIdx = 0 To Me.m_oTable.Rows.Count - 1
 
                 'show only table rows on first page
                 If Me.m_oTable.Rows.ItemByIndex(nIdx).StartPage = 0 Then
@@ -488,10 +480,9 @@ Public Class dlgTableCreationWizard
 
         Else
             m_Mode = 0
-            Dim loopTo1 As Integer = Me.m_oTable.Columns.Count - 1
             ' Columns are not filtered by page. Every column is drawn with the coordinates at
             ' index 0.
-            For nIdx = 0 To loopTo1
+            For nIdx = 0 To Me.m_oTable.Columns.Count - 1
                 oZone = Me.AxMpsViewer1.Zones.Append( _
                     Me.m_oTable.Columns.ItemByIndex(nIdx).Left(0), _
                     Me.m_oTable.Columns.ItemByIndex(nIdx).Top(0), _
