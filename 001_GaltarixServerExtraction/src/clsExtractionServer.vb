@@ -778,7 +778,7 @@ Public Class clsExtractionServer
         Dim sProgress As String = Nothing
         Dim bExecuteOCR As Boolean = False
         Dim CurrentFolderAccessPermission As UInteger
-        Dim OCRTime As TimeSpan
+        Dim ElapsedTime As TimeSpan
         Dim myExtractionClass As CscClass
 
 
@@ -879,11 +879,11 @@ Public Class clsExtractionServer
                         ' before classification and OCR. OCR time is then subtracted. Example:
                         ' 5000 ms elapsed with TimeOCR 1800 gives TimeExtraction 3200, which still
                         ' includes classification time.
-                        OCRTime = Now.Subtract(StartProcessTime)
-                        oXDoc.TimeExtraction = CInt(OCRTime.TotalMilliseconds - oXDoc.TimeOCR)
+                        ElapsedTime = Now.Subtract(StartProcessTime)
+                        oXDoc.TimeExtraction = CInt(ElapsedTime.TotalMilliseconds - oXDoc.TimeOCR)
                     Catch ex
-                        OCRTime = Now.Subtract(StartProcessTime)
-                        oXDoc.TimeExtraction = CInt(OCRTime.TotalMilliseconds - oXDoc.TimeOCR)
+                        ElapsedTime = Now.Subtract(StartProcessTime)
+                        oXDoc.TimeExtraction = CInt(ElapsedTime.TotalMilliseconds - oXDoc.TimeOCR)
                         Galtarix.Mailroom.Common.HAFileOperations.HA_SaveXDocument(oXDoc)
                         Throw New Exception(stepdescription & ": " & ex.Message)
                     End Try

@@ -475,7 +475,7 @@ Public Class MailroomService
         m_CurrentDocumentsTotal = m_CurrentDocumentsTotal + 1
         m_AverageDocumentsTotal = m_AverageDocumentsTotal + 1
         Try
-            Dim totalPagesProcessed As Integer
+            Dim ratePerHour As Integer
             Dim totalSeconds As Double
             Dim i As Integer
             m_CurrentSpeedTimeSpan = Now.Subtract(m_CurrentSpeedDT)
@@ -484,7 +484,7 @@ Public Class MailroomService
             ' document or batch open. For example, 50 pages in 90 s gives 50 * 3600 / 90 = 2000.
             ' Zero elapsed seconds gives an infinite value, the conversion to Integer throws, and
             ' the Catch skips the rest of this document's updates.
-            totalPagesProcessed = (m_CurrentPagesTotal * 3600) / totalSeconds
+            ratePerHour = (m_CurrentPagesTotal * 3600) / totalSeconds
             'dump current page speed
             If m_LastProcessedServiceID = serviceID Then
                 'new pass
@@ -495,15 +495,15 @@ Public Class MailroomService
             ' The per-service lists come from ChildServices, and serviceID must fall in
             ' 0..NumberOfChildServices. Otherwise this line throws, and the Catch skips the
             ' remaining updates.
-            m_ProcessorsCurrentPageSpeed(serviceID) = totalPagesProcessed
-            totalPagesProcessed = 0
+            m_ProcessorsCurrentPageSpeed(serviceID) = ratePerHour
+            ratePerHour = 0
             For i = 0 To m_ProcessorsCurrentPageSpeed.Count - 1
-                totalPagesProcessed = totalPagesProcessed + m_ProcessorsCurrentPageSpeed(i)
+                ratePerHour = ratePerHour + m_ProcessorsCurrentPageSpeed(i)
             Next
             ' The published total is the sum of the latest rate of each child service.
-            m_totalPagesPerHr.RawValue = totalPagesProcessed
+            m_totalPagesPerHr.RawValue = ratePerHour
 
-            totalPagesProcessed = (m_CurrentDocumentsTotal * 3600) / totalSeconds
+            ratePerHour = (m_CurrentDocumentsTotal * 3600) / totalSeconds
             'dump current docs speed
             If m_LastProcessedServiceID = serviceID Then
                 'new pass
@@ -511,12 +511,12 @@ Public Class MailroomService
                     m_ProcessorsCurrentDocumentSpeed(i) = 0
                 Next
             End If
-            m_ProcessorsCurrentDocumentSpeed(serviceID) = totalPagesProcessed
-            totalPagesProcessed = 0
+            m_ProcessorsCurrentDocumentSpeed(serviceID) = ratePerHour
+            ratePerHour = 0
             For i = 0 To m_ProcessorsCurrentDocumentSpeed.Count - 1
-                totalPagesProcessed = totalPagesProcessed + m_ProcessorsCurrentDocumentSpeed(i)
+                ratePerHour = ratePerHour + m_ProcessorsCurrentDocumentSpeed(i)
             Next
-            m_totalDocsPerHr.RawValue = totalPagesProcessed
+            m_totalDocsPerHr.RawValue = ratePerHour
 
             ' The current window restarts after every document, which makes the per-hour figures
             ' per-document rates.

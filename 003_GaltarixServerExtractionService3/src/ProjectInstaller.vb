@@ -67,7 +67,7 @@ Imports Galtarix.Shared
     Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
 
         Dim interactive As Boolean = False
-        Dim start As String
+        Dim strInteractive As String
         Dim localkey As Microsoft.Win32.RegistryKey
         Dim CCS As Microsoft.Win32.RegistryKey
         Dim services As Microsoft.Win32.RegistryKey
@@ -85,8 +85,8 @@ Imports Galtarix.Shared
             serviceAcct = ServiceAccount.User
         Else
             serviceAcct = ServiceAccount.LocalSystem
-            start = Environment.GetEnvironmentVariable("Galtarix.Interactive")
-            If Len(start) = 0 OrElse start = "1" Then
+            strInteractive = Environment.GetEnvironmentVariable("Galtarix.Interactive")
+            If Len(strInteractive) = 0 OrElse strInteractive = "1" Then
                 interactive = True
             End If
         End If

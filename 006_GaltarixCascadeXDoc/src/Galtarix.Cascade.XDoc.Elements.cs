@@ -184,14 +184,14 @@ namespace Galtarix.Cascade.XDoc
         /// browsers but not from callers. The permission members keep both forms: a raw uint mask
         /// and a single enum value to set or test.
         /// </summary>
-        [TypeLibFunc((short) 0x40)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [DispId(0x27), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void SetFolderAccessPermissions([In] uint nNewVal);
-        [DispId(40), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc((short) 0x40)]
+        [DispId(40), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void SetFolderAccessPermission([In] CscXFolderAccessPermissions eNewVal);
-        [TypeLibFunc((short) 0x40), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x29)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x29)]
         public virtual extern uint GetFolderAccessPermissions();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc((short) 0x40), DispId(0x2a)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(0x2a)]
         public virtual extern bool GetFolderAccessPermission([In] CscXFolderAccessPermissions eValToCheck);
         [DispId(0x2c), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern bool Normalize();
@@ -259,7 +259,7 @@ namespace Galtarix.Cascade.XDoc
         /// This member is hidden in the type library, in the same way as the folder permission
         /// members.
         /// </summary>
-        [TypeLibFunc((short) 0x40), DispId(11), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(11), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void CreateByFilename([In, MarshalAs(UnmanagedType.BStr)] string XDocFileName, [In] int Index);
     }
 

@@ -55,13 +55,13 @@ namespace Galtarix.Cascade.XDoc
 		/// 0x40 is TypeLibFuncFlags.FHidden. The member stays callable, but browsers and
 		/// IntelliSense over the type library do not list it.
 		/// </summary>
-		[TypeLibFunc((short)0x40), DispId(2), MethodImpl(MethodImplOptions.InternalCall)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(2), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void Append([In, MarshalAs(UnmanagedType.Interface)] CscCDocPage pPage);
 		
-		[TypeLibFunc((short)0x40), DispId(3), MethodImpl(MethodImplOptions.InternalCall)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(3), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void Remove([In] int Index);
 		
-		[TypeLibFunc((short)0x40), DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void Insert([In, MarshalAs(UnmanagedType.Interface)] CscCDocPage pPage, [In] int Index);
 	}
 	
@@ -107,10 +107,10 @@ namespace Galtarix.Cascade.XDoc
 		[DispId(2), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void AppendText([In, MarshalAs(UnmanagedType.BStr)] string Text);
 		
-		[TypeLibFunc((short)0x40), DispId(3), MethodImpl(MethodImplOptions.InternalCall)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(3), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void _InsertFile([In, MarshalAs(UnmanagedType.BStr)] string FileName, [In, MarshalAs(UnmanagedType.BStr)] string FileType, [In] int Index);
 		
-		[TypeLibFunc((short)0x40), DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void _InsertText([In, MarshalAs(UnmanagedType.BStr)] string Text, [In] int Index);
 		
 		[DispId(5), MethodImpl(MethodImplOptions.InternalCall)]
@@ -142,7 +142,7 @@ namespace Galtarix.Cascade.XDoc
 		/// page inside a multi-page TIFF. The parameter name keeps the spelling of the COM
 		/// signature.
 		/// </summary>
-		[DispId(8), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short)0x40)]
+		[DispId(8), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FHidden)]
 		public virtual extern void ReplaceSourceFile([In, MarshalAs(UnmanagedType.BStr)] string path, [In, MarshalAs(UnmanagedType.BStr)] string FileType, [In] int PageIndex, [In] int PageOffsetInMulitTIFF);
 	}
 	

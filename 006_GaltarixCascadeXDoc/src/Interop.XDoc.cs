@@ -41,7 +41,7 @@ namespace Galtarix.Cascade.XDoc {
             // Interface ID of the outgoing event interface, built from its 16-byte form. The
             // Guid(byte[]) constructor needs exactly 16 bytes, and their order decides the
             // resulting value.
-            System.Guid tmp = new System.Guid(new byte[] {  
+            System.Guid g_IID_ICscXFolderEvents_WRAPPER = new System.Guid(new byte[] {  
                     130,  
                     232,  
                     175,  
@@ -58,12 +58,11 @@ namespace Galtarix.Cascade.XDoc {
                     64,  
                     169,  
                     170});
-            System.Guid g_IID_ICscXFolderEvents_WRAPPER = tmp;
             // If the container does not offer this interface, the failed COM call raises an
             // exception out of the calling add method. m_ConnectionPoint then stays null, so the
             // next add tries again.
             m_ConnectionPointContainer.FindConnectionPoint(ref g_IID_ICscXFolderEvents_WRAPPER, out pCP);
-            m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+            m_ConnectionPoint = pCP;
             // A new, empty list for each connection. Every helper from an earlier connection was
             // removed before m_ConnectionPoint went back to null.
             m_aEventSinkHelpers = new System.Collections.ArrayList();

@@ -38,7 +38,7 @@ namespace Galtarix.Cascade.XDoc
             // The ComTypes signature turns a failing HRESULT into an exception. In that case
             // m_ConnectionPoint stays null, and the next add tries Init again.
             m_ConnectionPointContainer.FindConnectionPoint(ref IID_ICscXDocumentEvents, out tmp);
-            m_ConnectionPoint = (IConnectionPoint)tmp;
+            m_ConnectionPoint = tmp;
             // There is one sink per event pair (add, remove)
             m_aEventSinkHelpers = new ArrayList();
         }

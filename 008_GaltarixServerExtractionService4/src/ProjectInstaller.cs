@@ -111,8 +111,8 @@ namespace Galtarix.Server.ExtractionService4
             else
             {
                 Account = ServiceAccount.LocalSystem;
-                string Secure = Environment.GetEnvironmentVariable("Galtarix.Interactive");
-                if (Strings.Len(Secure) == 0 || string.CompareOrdinal(Secure, "1") == 0)
+                string strInteractive = Environment.GetEnvironmentVariable("Galtarix.Interactive");
+                if (Strings.Len(strInteractive) == 0 || string.CompareOrdinal(strInteractive, "1") == 0)
                 {
                     Interactive = true;
                 }
@@ -146,13 +146,13 @@ namespace Galtarix.Server.ExtractionService4
                 // Set the description for the service and enable/disable interactive
                 // based on if we are using the local system account or a user account
 
-                Microsoft.Win32.RegistryKey oLocalMachine;
+                Microsoft.Win32.RegistryKey oSystemKey;
                 Microsoft.Win32.RegistryKey oKey;
                 Microsoft.Win32.RegistryKey oKey2;
                 Microsoft.Win32.RegistryKey oKey3;
 
-                oLocalMachine = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"System");
-                oKey = oLocalMachine.OpenSubKey(@"CurrentControlSet");
+                oSystemKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"System");
+                oKey = oSystemKey.OpenSubKey(@"CurrentControlSet");
                 oKey3 = oKey.OpenSubKey(@"Services");
                 oKey2 = oKey3.OpenSubKey(ServiceInstaller1.ServiceName, true);
                 oKey2.SetValue("Description", Description);
@@ -180,13 +180,13 @@ namespace Galtarix.Server.ExtractionService4
         {
             try
             {
-                Microsoft.Win32.RegistryKey oLocalMachine;
+                Microsoft.Win32.RegistryKey oSystemKey;
                 Microsoft.Win32.RegistryKey oKey;
                 Microsoft.Win32.RegistryKey oKey2;
                 Microsoft.Win32.RegistryKey oKey3;
 
-                oLocalMachine = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"System");
-                oKey = oLocalMachine.OpenSubKey(@"CurrentControlSet");
+                oSystemKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"System");
+                oKey = oSystemKey.OpenSubKey(@"CurrentControlSet");
                 oKey3 = oKey.OpenSubKey(@"Services");
                 oKey2 = oKey3.OpenSubKey(ServiceInstaller1.ServiceName, true);
                 oKey2.DeleteSubKeyTree("Parameters");

@@ -72,8 +72,8 @@ Public Class ctlPageRecogProfile
                 ' With an empty RegSection every registry class is listed.
                 If Len(Main.RegSection) > 0 Then
                     'date is fetched from registry
-                    Dim GroupMAy As String = m_PageRecognizingRegistry.ClassName(i)
-                    Dim GroupSection As String = Registry.ReadRegistry(Registry.RegistryRoot.LocalMachine, Main.RegSection, GroupMAy, "")
+                    Dim sClassName As String = m_PageRecognizingRegistry.ClassName(i)
+                    Dim GroupSection As String = Registry.ReadRegistry(Registry.RegistryRoot.LocalMachine, Main.RegSection, sClassName, "")
                     If Len(GroupSection) > 0 Then
                         'Group KMLine was found---------------
                         cmbItem = Me.cmbProfileClasses.Items.Add(m_PageRecognizingRegistry.Displayname(i))
@@ -160,7 +160,7 @@ Public Class ctlPageRecogProfile
     ''' the message is shown and the panel stays empty.
     ''' </summary>
     Private Sub UpdateProfileControl(ByVal SingleProfile As Boolean, ByVal bValidProfile As Boolean, ByVal sProfile As String)
-        Dim Message As String = ""
+        Dim DllName As String = ""
         Dim ClassName As String = ""
         Dim iID As Integer
 
@@ -198,10 +198,10 @@ Public Class ctlPageRecogProfile
             m_Profile.Id = iID
         End If
 
-        ' Message receives the assembly name and ClassName the class. LoadProfileControl throws
+        ' DllName receives the assembly name and ClassName the class. LoadProfileControl throws
         ' with a localized message on any failure.
-        m_Profile.GetControlInfo(Message, ClassName)
-        LoadProfileControl(Message, ClassName)
+        m_Profile.GetControlInfo(DllName, ClassName)
+        LoadProfileControl(DllName, ClassName)
         m_ProfileControl2.Visible = False
         m_ProfileControl.Init(m_Profile, m_Profiles)
         Me.PanelProfile.Controls.Add(m_ProfileControl)

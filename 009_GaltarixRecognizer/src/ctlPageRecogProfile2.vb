@@ -147,16 +147,16 @@ Public Class ctlPageRecogProfile2
     ''' that class tries again.
     ''' </summary>
     Public Function GetSettingsControl(ByVal Settings As Galtarix.Memphis.Forms.IMpsPageRecogProfile, ByRef SettingsControl As IPageRecogProfileControl, ByRef SettingsControl2 As System.Windows.Forms.UserControl, ByRef Message As String) As Boolean
-        Dim MessageClassName As String = ""
-        Dim ErrMessage As String = ""
+        Dim ClassName As String = ""
+        Dim DllName As String = ""
 
         If (m_SettingsControlMap.ContainsKey(Settings.ClassName)) Then
             SettingsControl = m_SettingsControlMap(Settings.ClassName)
             SettingsControl2 = m_SettingsControl2Map(Settings.ClassName)
         Else
             Try
-                m_Settings.GetControlInfo(ErrMessage, MessageClassName)
-                LoadSettingsControl(ErrMessage, MessageClassName, SettingsControl, SettingsControl2)
+                m_Settings.GetControlInfo(DllName, ClassName)
+                LoadSettingsControl(DllName, ClassName, SettingsControl, SettingsControl2)
                 SettingsControl.Init(Settings, m_Profiles)
                 m_SettingsControlMap(Settings.ClassName) = SettingsControl
                 m_SettingsControl2Map(Settings.ClassName) = SettingsControl2

@@ -89,7 +89,7 @@ Public Class dlgZoneRecogProfile
         If CtlZoneRecogProfile.GetContextID = 1231 Then
             Dim path As String = System.Environment.GetEnvironmentVariable("CommonProgramFiles")
             Dim sHelpFile As String = path & "\Galtarix\Glory34\OCR_Glory.chm"
-            HtmlHelp(0, sHelpFile & Chr(0), 0, 0)
+            HtmlHelp(0, sHelpFile & Chr(0), HH_DISPLAY_TOPIC, 0)
         ElseIf CtlZoneRecogProfile.GetContextID = 1227 Then
             Dim path As String = System.Environment.GetEnvironmentVariable("CommonProgramFiles")
             Dim sHelpFile As String = path & "\Galtarix\iDRS114\OCR_iDRS.chm"

@@ -14,7 +14,7 @@ Partial Friend Class frmDBLookup
     Private m_oDB As CscDatabase
     Private m_SelectedAlternative As Integer
     Private m_QueryEvalMode As CscQueryEvalMode = 1
-    Private m_SortTypeConstants As Galtarix.Memphis.TreeGrid.SortTypeConstants = 1
+    Private m_SortTypeConstants As Galtarix.Memphis.TreeGrid.SortTypeConstants = Galtarix.Memphis.TreeGrid.SortTypeConstants.invStringAsc
     Private m_SearchImmediately As Boolean = False
     Private m_MaxResults As Integer = 1000
     Private m_StartColumn As Integer = 0
@@ -672,19 +672,18 @@ Partial Friend Class frmDBLookup
 
     Private Sub Search()
         Dim iCount As Integer
-        Dim bEmptyQuery As Boolean
+        Dim bHasQuery As Boolean
         Dim oResItems As CscDatabaseResItems = Nothing
         Dim aStr(m_VisibleDBFieldCount - 1) As String
         Dim aRes(m_VisibleDBFieldCount - 1) As Integer
-        bEmptyQuery = False
+        bHasQuery = False
 
-        ' bEmptyQuery becomes True once any visible query cell has text. The search is refused
-        ' only when every cell is empty.
+        ' The search is refused only when every visible query cell is empty.
         For iCount = 0 To m_VisibleDBFieldCount - 1
-            If Tree_Alternatives.CellText(0, CShort(iCount + 2)) <> "" Then bEmptyQuery = True
+            If Tree_Alternatives.CellText(0, CShort(iCount + 2)) <> "" Then bHasQuery = True
         Next iCount
 
-        If bEmptyQuery = False Then
+        If bHasQuery = False Then
             MsgBox(m_oResMgr.GetString("NoQuery"), MsgBoxStyle.Exclamation, Caption)
             Tree_Alternatives.Focus()
             Exit Sub

@@ -216,8 +216,7 @@ Friend Class frmLocAlternatives
     End Sub
 
     Private Sub frmLocAlternatives_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        ' 27 is the key code for Escape.
-        If (e.KeyCode = 27) Then
+        If (e.KeyCode = System.Windows.Forms.Keys.Escape) Then
             Me.Close()
         ElseIf (e.KeyCode = System.Windows.Forms.Keys.Enter) Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -230,7 +229,7 @@ Friend Class frmLocAlternatives
     ''' Only Escape is handled here. Enter reaches the form's own KeyDown handler instead.
     ''' </summary>
     Private Sub GroupBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GroupBox.KeyDown
-        If (e.KeyCode = 27) Then
+        If (e.KeyCode = System.Windows.Forms.Keys.Escape) Then
             Me.Close()
         End If
 

@@ -107,9 +107,9 @@ namespace Galtarix.Server.ExtractionProcess
 
         public SchedulerTask ProcessTask(SchedulerTask oSchedulerTask, Boolean bEmptyActivationCodes)
         {
-            // Server instance handle from the scheduler, passed through unchanged to every server
+            // Server instance number from the scheduler, passed through unchanged to every server
             // call.
-            Int32 hProcess = oSchedulerTask.ServerInstance;
+            Int32 nInstance = oSchedulerTask.ServerInstance;
             ModifiedInfo oModifiedInfo = null;
             try
             {
@@ -118,7 +118,7 @@ namespace Galtarix.Server.ExtractionProcess
                 {
                     case eTask.SchedulerTaskOpenBatch:
                         Console.WriteLine("ProcessTask: OpenBatchProcess");
-                        m_Server.FireBatchOpen(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, ref oModifiedInfo, hProcess);
+                        m_Server.FireBatchOpen(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, ref oModifiedInfo, nInstance);
                         // Copies the modification flags the server filled in back onto the task,
                         // so the scheduler sees what changed.
                         InternalInitializeSchedulerTaskFromModifiedInfo(oSchedulerTask, oModifiedInfo);
@@ -126,19 +126,19 @@ namespace Galtarix.Server.ExtractionProcess
 
                     case eTask.SchedulerTaskFolder:
                         Console.WriteLine("ProcessTask: DoFoldering");
-                        m_Server.ProcessFolder(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, ref oModifiedInfo, hProcess, oSchedulerTask.Extraction);
+                        m_Server.ProcessFolder(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, ref oModifiedInfo, nInstance, oSchedulerTask.Extraction);
                         InternalInitializeSchedulerTaskFromModifiedInfo(oSchedulerTask, oModifiedInfo);
                         break;
 
                     case eTask.SchedulerTaskSeparation:
                         Console.WriteLine("ProcessTask: SeparateDocument");
-                        m_Server.SeparateDocument(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, oSchedulerTask.GlobalDocumentID, hProcess);
+                        m_Server.SeparateDocument(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, oSchedulerTask.GlobalDocumentID, nInstance);
                         break;
 
                     case eTask.SchedulerTaskDocument:
                         Console.WriteLine("ProcessTask: ProcessDocument");
                         m_Server.ProcessFolderDocument(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, oSchedulerTask.GlobalDocumentID,
-                                                oSchedulerTask.Classify, oSchedulerTask.Extraction, oSchedulerTask.Validate, bEmptyActivationCodes, hProcess);
+                                                oSchedulerTask.Classify, oSchedulerTask.Extraction, oSchedulerTask.Validate, bEmptyActivationCodes, nInstance);
                         
                         // Null when no pages were reported since the last document task, and then
                         // the task goes back without ProcessedInfo.
@@ -181,7 +181,7 @@ namespace Galtarix.Server.ExtractionProcess
                                 break;
                         }
 
-                        m_Server.FireBatchClose(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, batchCloseMode, ref oModifiedInfo, hProcess);
+                        m_Server.FireBatchClose(oSchedulerTask.ProjectPath, oSchedulerTask.XFolderPath, batchCloseMode, ref oModifiedInfo, nInstance);
                         InternalInitializeSchedulerTaskFromModifiedInfo(oSchedulerTask, oModifiedInfo);
                         break;
 
@@ -246,7 +246,7 @@ namespace Galtarix.Server.ExtractionProcess
                 m_Server.Deinitialize();
                 m_Logger.LogExtractionProcess(LogLevel.LogLevelTrace, dwProcessId, "Terminating... ");
                 // Releases Main's wait so the host is closed and the process exits normally.
-                Program.ewh.Set();
+                Program.QuitEvent.Set();
             }
         }
 

@@ -12,7 +12,7 @@ namespace Galtarix.Server.ExtractionProcess
         /// <summary>
         /// Signalled by QuitProcess(false). AutoReset releases only the one waiting Main thread.
         /// </summary>
-        public static EventWaitHandle ewh = new EventWaitHandle(false, EventResetMode.AutoReset);
+        public static EventWaitHandle QuitEvent = new EventWaitHandle(false, EventResetMode.AutoReset);
         public static void Main(string[] args)
         {
             ServiceHost host = new ServiceHost(typeof(ExtractionProcessImpl));
@@ -31,7 +31,7 @@ namespace Galtarix.Server.ExtractionProcess
 
                 // Blocks the main thread while WCF serves calls on other threads, until a quit
                 // request arrives.
-                ewh.WaitOne();
+                QuitEvent.WaitOne();
 
             }
             catch (Exception ex)

@@ -125,15 +125,15 @@ Public Class dlgSetupLogin
         Dim LanguageId As String
         Dim Item As LanguageItem
         Dim RegKey As RegistryKey
-        Dim SubKey As String
-        Dim SubKeyCount As Integer
+        Dim ValueName As String
+        Dim ValueCount As Integer
         Dim j As Integer
-        Dim SubKeyNames() As String
+        Dim ValueNames() As String
 
         m_InstalledLanguages = New ArrayList
         ' Index 0 is the default entry with an empty id, so a stored empty ServiceLanguage selects
         ' it.
-        DisplayName = My.Resources.dlgSetupLogin_lng.DefaultLanguage 'KTI/TT 1711716 Default language changes from English(United States) to the corresponding language
+        DisplayName = My.Resources.dlgSetupLogin_lng.DefaultLanguage ' The default entry's name is localized.
         Item = New LanguageItem(DisplayName, "")
         m_InstalledLanguages.Add(Item)
 
@@ -144,15 +144,15 @@ Public Class dlgSetupLogin
             If Not RegKey Is Nothing Then
                 ' Each language is a value under the key: the value name is the id and its data is
                 ' the display name. Empty data falls back to the id.
-                SubKeyNames = RegKey.GetValueNames
-                SubKeyCount = SubKeyNames.GetLength(0)
-                For j = 0 To (SubKeyCount - 1)
-                    SubKey = SubKeyNames(j)
-                    DisplayName = RegKey.GetValue(SubKey)
+                ValueNames = RegKey.GetValueNames
+                ValueCount = ValueNames.GetLength(0)
+                For j = 0 To (ValueCount - 1)
+                    ValueName = ValueNames(j)
+                    DisplayName = RegKey.GetValue(ValueName)
                     If Len(DisplayName) = 0 Then
-                        DisplayName = SubKey
+                        DisplayName = ValueName
                     End If
-                    Item = New LanguageItem(DisplayName, SubKey)
+                    Item = New LanguageItem(DisplayName, ValueName)
                     m_InstalledLanguages.Add(Item)
                 Next
             End If
@@ -687,8 +687,8 @@ Public Class dlgSetupLogin
         bAutoStartBatchProcessing = False
         dOldCores = 0
         dNewCores = 0
-        mmOldMaxUsedMemory = 0 'KTI/TT 1891311. Service Configuration should restart server scheduler when change the max memory
-        mmNewMaxUsedMemory = 0 'KTI/TT 1891311. Service Configuration should restart server scheduler when change the max memory
+        mmOldMaxUsedMemory = 0
+        mmNewMaxUsedMemory = 0
 
         strOldLanguage = ReadRegisterServer("ServiceLanguage")
         strNewLanguage = CType(m_InstalledLanguages(cboLanguages.SelectedIndex), LanguageItem).LanguageId
@@ -847,14 +847,14 @@ Public Class dlgSetupLogin
 
     ''' <summary>
     ''' Returns an empty string for a missing, empty or unreadable value. Read errors are shown but
-    ''' not rethrown. The parameter name hides Microsoft.Win32.Registry inside this function.
+    ''' not rethrown.
     ''' </summary>
-    Friend Function ReadRegisterServer(ByVal Registry As String) As String
+    Friend Function ReadRegisterServer(ByVal ValueName As String) As String
         Dim Value As String
         Value = ""
         Try
-            If Not m_ServerReg.GetValue(Registry) Is Nothing And m_ServerReg.GetValue(Registry) <> "" Then
-                Value = m_ServerReg.GetValue(Registry)
+            If Not m_ServerReg.GetValue(ValueName) Is Nothing And m_ServerReg.GetValue(ValueName) <> "" Then
+                Value = m_ServerReg.GetValue(ValueName)
             End If
         Catch ex As Exception
             MsgBox(My.Resources.dlgSetupLogin_lng.Msg_ErrorServerRegistry, MsgBoxStyle.Exclamation)

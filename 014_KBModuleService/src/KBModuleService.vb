@@ -81,7 +81,7 @@ Public Class KBModuleService
         m_ControlThread.Start()
 
         Dim szError As String = ""
-        Dim nRetVal As Integer
+        Dim nTick As Integer
         Dim Username As String = ""
         Dim Password As String = ""
 
@@ -101,7 +101,7 @@ Public Class KBModuleService
             ' Login is retried every 60 seconds until it succeeds, checking the stop flag once a
             ' second.
             While Not m_KBModule.Login(szError, False, Username, Password)
-                For nRetVal = 1 To 60
+                For nTick = 1 To 60
                     System.Threading.Thread.Sleep(1000)
                     If m_bMustStop = True Then
                         Exit Sub
@@ -113,7 +113,7 @@ Public Class KBModuleService
         While (m_bExit = False)
             ' Twenty half-second sleeps give about 10 seconds between batch runs while still
             ' reacting to a stop within half a second.
-            For nRetVal = 1 To 20 'if we need to process, take this as the chance to interrupt
+            For nTick = 1 To 20 'if we need to process, take this as the chance to interrupt
                 System.Threading.Thread.Sleep(500)
                 If m_bMustStop = True Then
                     If Not m_KBModule Is Nothing Then

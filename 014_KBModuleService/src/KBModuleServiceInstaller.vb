@@ -49,7 +49,7 @@ Imports Microsoft.Win32
     End Sub
 
     Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
-        Dim bCoFreeThreaded As Boolean = False
+        Dim bInteractive As Boolean = False
 
         ' Init sets the defaults that the environment values below override.
         Init()
@@ -57,10 +57,10 @@ Imports Microsoft.Win32
 
         Dim Username As String = Environment.GetEnvironmentVariable(ENV_Username)
         Dim Password As String
-        Dim aClassicaccount As ServiceAccount
+        Dim svcAccount As ServiceAccount
         Dim sDisplayName As String
         Dim sDescription As String
-        Dim rkMaskCo As RegistryKey
+        Dim rkSystem As RegistryKey
         Dim sInteractive As String
         Dim sStartupType As String
         Dim startupType As ServiceStartMode
@@ -69,14 +69,14 @@ Imports Microsoft.Win32
         ' A non-empty Galtarix.Username runs the service under that account with Galtarix.Password;
         ' otherwise it runs as LocalSystem.
         If (Len(Username) > 0) Then
-            aClassicaccount = ServiceAccount.User
+            svcAccount = ServiceAccount.User
         Else
-            aClassicaccount = ServiceAccount.LocalSystem
+            svcAccount = ServiceAccount.LocalSystem
             sInteractive = Environment.GetEnvironmentVariable(ENV_Interactive)
             ' Interactive is on when Galtarix.Interactive is unset or exactly "1"; any other value
             ' turns it off.
             If (Len(sInteractive) = 0) OrElse (sInteractive = "1") Then
-                bCoFreeThreaded = True
+                bInteractive = True
             End If
         End If
         sDisplayName = Environment.GetEnvironmentVariable(ENV_DisplayName)
@@ -98,8 +98,8 @@ Imports Microsoft.Win32
 
         Try
             m_ServiceInstaller.StartType = startupType
-            m_ServiceProcessInstaller.Account = aClassicaccount
-            If aClassicaccount = ServiceAccount.User Then
+            m_ServiceProcessInstaller.Account = svcAccount
+            If svcAccount = ServiceAccount.User Then
                 m_ServiceProcessInstaller.Password = Password
                 m_ServiceProcessInstaller.UserName = Username
             End If
@@ -111,8 +111,8 @@ Imports Microsoft.Win32
             MyBase.Install(stateSaver)
 
             'Change the description & maybe the executable path
-            rkMaskCo = Registry.LocalMachine.OpenSubKey("System")
-            Dim rkCurrControlSet As RegistryKey = rkMaskCo.OpenSubKey("CurrentControlSet")
+            rkSystem = Registry.LocalMachine.OpenSubKey("System")
+            Dim rkCurrControlSet As RegistryKey = rkSystem.OpenSubKey("CurrentControlSet")
             Dim rkServices As RegistryKey = rkCurrControlSet.OpenSubKey("Services")
             Dim rkService As RegistryKey = rkServices.OpenSubKey(m_ServiceInstaller.ServiceName, True)
             rkService.SetValue("Description", sDescription)
@@ -120,9 +120,9 @@ Imports Microsoft.Win32
                 rkService.SetValue("ImagePath", rkService.GetValue("ImagePath").ToString & " " & m_Servicenumber.ToString)
             End If
 
-            If (aClassicaccount = ServiceAccount.LocalSystem) Then
+            If (svcAccount = ServiceAccount.LocalSystem) Then
                 If (rkService.GetValue("Type") IsNot Nothing) Then
-                    If (bCoFreeThreaded) Then
+                    If (bInteractive) Then
                         ' &H100 is the Windows flag for a service that may interact with the
                         ' desktop. It is added only for LocalSystem, the only account allowed it.
                         rkService.SetValue("Type", CInt(rkService.GetValue("Type")) Or &H100)

@@ -518,7 +518,7 @@ Public Class frmMain
                 m_nNextPoll = m_nInterval
             End If
 
-            SetTimer(m_nNextPoll)
+            ShowTimeLeft(m_nNextPoll)
 
             If Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then
                 Me.Text = String.Format(My.Resources.frmMain_lng.CaptionMinimized_Polling, stbMain.Panels.Item("Time").Text)
@@ -538,7 +538,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub SetTimer(ByVal TimeVal As Integer)
+    Private Sub ShowTimeLeft(ByVal TimeVal As Integer)
         Dim min As Integer
         Dim sec As Integer
 
@@ -707,12 +707,12 @@ Public Class frmMain
                     If (nOut > 0 And nOut < 86401) Then
                         m_nInterval = nOut
                         m_nNextPoll = m_nInterval
-                        ' Item(2) is the "Time" panel. From one hour up the countdown is shown as
-                        ' hh:mm:ss, below that as mm:ss by SetTimer.
+                        ' From one hour up the countdown is shown as hh:mm:ss, below that as mm:ss
+                        ' by ShowTimeLeft.
                         If m_nNextPoll >= 3600 Then
-                            stbMain.Panels.Item(2).Text = Format(MyTimeSerial(m_nNextPoll), "hh:mm:ss")
+                            stbMain.Panels.Item("Time").Text = Format(MyTimeSerial(m_nNextPoll), "hh:mm:ss")
                         Else
-                            SetTimer(m_nNextPoll)
+                            ShowTimeLeft(m_nNextPoll)
                         End If
                     Else
                         MessageBox.Show(My.Resources.frmMain_lng.MsgError_PollingIntervalOutOfRange, m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)

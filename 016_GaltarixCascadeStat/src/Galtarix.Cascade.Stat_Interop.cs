@@ -939,7 +939,7 @@ namespace Galtarix.Cascade.Stat {
 				252,
 				223});
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-			this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+			this.m_ConnectionPoint = pCP;
 			// A new list is made on every Init. Init runs only while m_ConnectionPoint is null,
 			// which is before the first add or after the last remove has also set the list to
 			// null.

@@ -99,9 +99,7 @@ Public Class ACResultMapping
 
     Private Function InternalGetFieldMappings() As DiagnosticSortedList(Of String, ACFieldMapping)
 
-        Dim oXDClassColl As ACDocClassFieldMapping
-        oXDClassColl = m_oACBatchMapping.GetDocClassFieldMapping(m_sDocumentClassName)
-        Return oXDClassColl.FieldMappings
+        Return m_oACBatchMapping.GetDocClassFieldMapping(m_sDocumentClassName).FieldMappings
 
     End Function
 
