@@ -276,7 +276,7 @@ internal partial class Module1
     }
 
     [DebuggerStepThrough]
-    internal unsafe static RecordSearchBase* DuplicateGCHandle(RecordSearchBase* pThis)
+    internal unsafe static RecordSearchBase* AllocRecordSearchHandle(RecordSearchBase* pThis)
     {
         *(IntPtr*)pThis = (IntPtr)GCHandle.Alloc(null);
         return pThis;
@@ -294,7 +294,7 @@ internal partial class Module1
     /// <summary>
     /// Native objects of this kind keep a GCHandle in their first pointer-sized slot, and every
     /// bridge call reaches the managed search object through it. If that slot was never filled by
-    /// DuplicateGCHandle or was already freed, the cast here fails or returns null.
+    /// AllocRecordSearchHandle or was already freed, the cast here fails or returns null.
     /// </summary>
     internal unsafe static FoX.KSMS.mRemoteRecordSearch GetRecordSearchTarget(RecordSearchBase* pThis)
     {
