@@ -1362,8 +1362,6 @@ namespace FoX.KSMS
                 // NullReferenceException.
                 throw pLastException;
             }
-
-            return eProbeResult.eSuccess;
         }
 
         /// <summary>
