@@ -195,15 +195,19 @@ Public Class MailroomService
             oKey = oroot.OpenSubKey("SOFTWARE\Galtarix\Transformation\4.0\Server")
 
             ' If the key is missing, the username and password stay empty, and the login loop
-            ' keeps retrying with them. Any registry error is ignored the same way.
+            ' keeps retrying with them. Any registry error is written to the event log.
             If Not oKey Is Nothing Then
                 Username = oKey.GetValue("Username", "").ToString
                 Password = oKey.GetValue("PasswordAC", "").ToString
 
                 Decrypt(Password, SECKEY, "Password decryption failed")
+                oKey.Close()
             End If
         Catch e As Exception
-
+            Try
+                System.Diagnostics.EventLog.WriteEntry(GetServiceName(), "GetLoginDataFromRegistry: " & e.Message, EventLogEntryType.Error)
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -257,11 +261,11 @@ Public Class MailroomService
 
                 'just in case
                 If j < 1 Then
-                    clsMailroom.m_ServiceShift = 1
+                    j = 1
                 End If
 
                 If j > 4 Then
-                    clsMailroom.m_ServiceShift = 1
+                    j = 4
                 End If
             Catch ex As Exception
                 j = 1
@@ -290,6 +294,10 @@ Public Class MailroomService
         ' The display name becomes the counter category, so each installed instance gets its own
         ' category.
         PERF_CNT_CATEGORY = oKey3.GetValue("DisplayName", "Document Services").ToString()
+        oKey3.Close()
+        oKey2.Close()
+        oKey1.Close()
+        okey.Close()
     End Sub
 
     Public Shared Sub SetupPerformanceCounters()
@@ -430,6 +438,7 @@ Public Class MailroomService
             m_serviceState.RemoveInstance()
             m_validFieldsRate.RemoveInstance()
             m_validDocsRate.RemoveInstance()
+            m_numberOfBatchClassesProcessed.RemoveInstance()
         Catch ex As Exception
             EventLog.WriteEntry("RemovePerformanceCounters: " & ex.Message)
         End Try
