@@ -137,6 +137,7 @@ Public Class ExtractionService3
             Else
                 m_ServicePort = port
             End If
+            regKey.Close()
         End If
 
     End Sub
