@@ -131,16 +131,22 @@ Imports Galtarix.Shared
         Catch e As Exception
             Console.WriteLine("An exception was thrown during service installation:\n" & e.ToString())
             Throw
+        Finally
+            If Not servicekey Is Nothing Then servicekey.Close()
+            If Not services Is Nothing Then services.Close()
+            If Not CCS Is Nothing Then CCS.Close()
+            If Not localkey Is Nothing Then localkey.Close()
         End Try
     End Sub
 
     Public Overrides Sub Uninstall(ByVal savedState As IDictionary)
 
+        Dim localkey As Microsoft.Win32.RegistryKey
+        Dim CCS As Microsoft.Win32.RegistryKey
+        Dim services As Microsoft.Win32.RegistryKey
+        Dim servicekey As Microsoft.Win32.RegistryKey
+
         Try
-            Dim localkey As Microsoft.Win32.RegistryKey
-            Dim CCS As Microsoft.Win32.RegistryKey
-            Dim services As Microsoft.Win32.RegistryKey
-            Dim servicekey As Microsoft.Win32.RegistryKey
 
             ' Open the HKEY_LOCAL_MACHINE\SYSTEM key 
             localkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System")
@@ -155,6 +161,10 @@ Imports Galtarix.Shared
         Catch ex As Exception
             Console.WriteLine("Exception encountered while uninstalling service:\n" & ex.ToString())
         Finally
+            If Not servicekey Is Nothing Then servicekey.Close()
+            If Not services Is Nothing Then services.Close()
+            If Not CCS Is Nothing Then CCS.Close()
+            If Not localkey Is Nothing Then localkey.Close()
             MyBase.Uninstall(savedState)
         End Try
     End Sub
