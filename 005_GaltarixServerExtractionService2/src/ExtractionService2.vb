@@ -166,6 +166,7 @@ Public Class ExtractionService2
                 m_ServicePort = Port
 
             End If
+            RegKey.Close()
 
 
         End If
