@@ -168,9 +168,15 @@ Imports Microsoft.Win32
                 End If
             End If
 
+            hklmSystemCurrentControlSetServicesThisService.Close()
+            hklmSystemCurrentControlSetServices.Close()
+            hklmSystemCurrentControlSet.Close()
+            hklmSystem.Close()
+
         Catch ex As Exception
 
             Console.WriteLine("An exception was thrown during service installation:\n" + ex.ToString())
+            Throw
             Throw
 
         End Try
@@ -196,6 +202,11 @@ Imports Microsoft.Win32
             Dim hklmSystemCurrentControlSetServicesThisService As RegistryKey = hklmSystemCurrentControlSetServices.OpenSubKey(ServiceInstaller1.ServiceName, True)
 
             hklmSystemCurrentControlSetServicesThisService.DeleteSubKeyTree("Parameters")
+
+            hklmSystemCurrentControlSetServicesThisService.Close()
+            hklmSystemCurrentControlSetServices.Close()
+            hklmSystemCurrentControlSet.Close()
+            hklmSystem.Close()
 
         Catch ex As Exception
 
