@@ -137,6 +137,7 @@ Public Class ExtractionService1
         Const Default_Port = "9211"
         Dim strPort As String
         strPort = CType(CurrentConfiguration.GetValue("Port1", ""), String)
+        CurrentConfiguration.Close()
         If strPort = "" Then
             m_ServicePort = Default_Port
             Exit Sub
