@@ -62,9 +62,9 @@ Public Class clsPageRecogProfileManager
             End If
         Next
 
-        ' The index is reset to 0 when it is not below the number of loaded entries. With
+        ' The index is reset to 0 when it is not below the number of registered profile types. With
         ' nothing stored, it always becomes 0.
-        If (m_CurrentSettingsIndex >= m_SettingsStringMap.Count) Then
+        If (m_CurrentSettingsIndex >= m_SettingsRegistry.Count) Then
             m_CurrentSettingsIndex = 0
         End If
     End Sub
