@@ -487,13 +487,13 @@ Partial Friend Class frmDBLookup
             ' This keeps the highlight on field columns, 2 and above.
             If m_StartColumn > 2 Then
                 SetCellSelection(m_StartColumn - 1)
-                Tree_Alternatives.MakeCellVisible(0, CShort(m_StartColumn - 1))
+                Tree_Alternatives.MakeCellVisible(0, CShort(m_StartColumn))
             End If
 
         ElseIf eventArgs.keyCode = Keys.Right Then
             If m_StartColumn < (Tree_Alternatives.Columns - 1) Then
                 SetCellSelection(m_StartColumn + 1)
-                Tree_Alternatives.MakeCellVisible(0, CShort(m_StartColumn + 1))
+                Tree_Alternatives.MakeCellVisible(0, CShort(m_StartColumn))
             End If
 
         ElseIf eventArgs.keyCode = Keys.Delete Then
