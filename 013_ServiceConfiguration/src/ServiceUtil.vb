@@ -75,48 +75,51 @@ Public Class ServiceUtil
 
         Dim waitinginterval As Integer = 30 ' maximum amount of time to wait for a service in seconds
         Dim t0 As Date
-        Dim SC As New System.ServiceProcess.ServiceController
+        Using SC As New System.ServiceProcess.ServiceController
 
-        Try
-            SC.ServiceName = ServiceName
-            SC.Refresh()
-            If SC.Status = ServiceProcess.ServiceControllerStatus.Running Then
-                Return True
-            End If
-        Catch ex As Exception
-            ' Any failure to query the service, such as it not being installed, is treated as
-            ' success and nothing is started.
-            Return True
-        End Try
-
-        ' service is stopped, start it 
-        ' if an error occures, show a message and cancel the operation
-        Try
-            ' Start only sends the request; the wait below confirms the state.
-            SC.Start()
-            t0 = Now
-        Catch ex As Exception
-            MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStarted, DisplayName) & " " & ex.Message)
-            Return False
-        End Try
-
-        ' wait until the service is really started
-        Try
-            ' WaitForStatus throws after thirty seconds if the service is not Running yet.
-            SC.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, (TimeSpan.FromSeconds(waitinginterval)))
-            SC.Refresh()
-        Catch ex As Exception
-            ' probably timeout reached
             Try
-                ' A second start request is sent after a failed wait, its errors are ignored, and
-                ' the method still returns True.
-                SC.Start()
-            Catch ex2 As Exception
-
+                SC.ServiceName = ServiceName
+                SC.Refresh()
+                If SC.Status = ServiceProcess.ServiceControllerStatus.Running Then
+                    Return True
+                End If
+            Catch ex As Exception
+                ' Any failure to query the service, such as it not being installed, is treated as
+                ' success and nothing is started.
+                Return True
             End Try
-        End Try
 
-        Return True
+            ' service is stopped, start it 
+            ' if an error occures, show a message and cancel the operation
+            Try
+                ' Start only sends the request; the wait below confirms the state.
+                SC.Start()
+                t0 = Now
+            Catch ex As Exception
+                MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStarted, DisplayName) & " " & ex.Message)
+                Return False
+            End Try
+
+            ' wait until the service is really started
+            Try
+                ' WaitForStatus throws after thirty seconds if the service is not Running yet.
+                SC.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, (TimeSpan.FromSeconds(waitinginterval)))
+                SC.Refresh()
+            Catch ex As Exception
+                ' probably timeout reached
+                Try
+                    ' A second start request is sent after a failed wait; if it fails or the service
+                    ' still does not reach Running, a message is shown and the method returns False.
+                    SC.Start()
+                    SC.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, (TimeSpan.FromSeconds(waitinginterval)))
+                Catch ex2 As Exception
+                    MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStarted, DisplayName) & " " & ex2.Message)
+                    Return False
+                End Try
+            End Try
+
+            Return True
+        End Using
 
     End Function
 #End Region
@@ -144,43 +147,44 @@ Public Class ServiceUtil
     Private Function InternalStopService(ByVal ServiceName As String, ByVal DisplayName As String) As Boolean
 
         Dim waitinginterval As Integer = 30 ' maximum amount of time to wait for a service in seconds
-        Dim SC As New System.ServiceProcess.ServiceController
+        Using SC As New System.ServiceProcess.ServiceController
 
-        Try
-            SC.ServiceName = ServiceName
-            SC.Refresh()
-            ' A failed status query returns True as well, so only a service that exists and is not
-            ' stopped reaches the loop.
-            If SC.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
-                Return True
-            End If
-        Catch ex As Exception
-            Return True
-        End Try
-
-        ' Two attempts, each up to thirty seconds, so a stop can block for about sixty seconds.
-        For i As Integer = 0 To 1
-
-            ' service is running, try to stop it
-            ' if an error occures, then show a message box and cancel the operation
             Try
-                SC.Stop()
-                ' wait until service is really stopped
-                SC.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, (TimeSpan.FromSeconds(waitinginterval)))
-                Exit For
-
-            Catch ex As Exception
-                ' The message appears only after the second attempt fails; a first failure falls
-                ' through to retry.
-                If i = 1 Then
-                    MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStopped, DisplayName) & ex.Message, OEM)
-                    Return False
+                SC.ServiceName = ServiceName
+                SC.Refresh()
+                ' A failed status query returns True as well, so only a service that exists and is not
+                ' stopped reaches the loop.
+                If SC.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
+                    Return True
                 End If
+            Catch ex As Exception
+                Return True
             End Try
 
-        Next
+            ' Two attempts, each up to thirty seconds, so a stop can block for about sixty seconds.
+            For i As Integer = 0 To 1
 
-        Return True
+                ' service is running, try to stop it
+                ' if an error occures, then show a message box and cancel the operation
+                Try
+                    SC.Stop()
+                    ' wait until service is really stopped
+                    SC.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, (TimeSpan.FromSeconds(waitinginterval)))
+                    Exit For
+
+                Catch ex As Exception
+                    ' The message appears only after the second attempt fails; a first failure falls
+                    ' through to retry.
+                    If i = 1 Then
+                        MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStopped, DisplayName) & ex.Message, OEM)
+                        Return False
+                    End If
+                End Try
+
+            Next
+
+            Return True
+        End Using
 
     End Function
 
