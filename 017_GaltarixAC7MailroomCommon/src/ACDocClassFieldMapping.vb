@@ -168,13 +168,12 @@ Public Class ACDocClassFieldMapping
             ' in list order. It is empty when no field is flagged.
             For nIdx = 0 To m_oFieldMappings.Count - 1
                 If m_oFieldMappings.Values(nIdx).UseAsDisplayField Then
-                    If nIdx < m_oFieldMappings.Count - 1 Then
-                        sDisplayFields = sDisplayFields & m_oFieldMappings.Values(nIdx).ACFieldName & ACBatchMapping.CSSDelimiter212
-                    Else
-                        sDisplayFields = sDisplayFields & m_oFieldMappings.Values(nIdx).ACFieldName
-                    End If
+                    sDisplayFields = sDisplayFields & m_oFieldMappings.Values(nIdx).ACFieldName & ACBatchMapping.CSSDelimiter212
                 End If
             Next nIdx
+            If sDisplayFields.Length > 0 Then
+                sDisplayFields = sDisplayFields.Remove(sDisplayFields.Length - 1, 1)
+            End If
             Return sDisplayFields
         End Get
         Set(ByVal Value As String)
