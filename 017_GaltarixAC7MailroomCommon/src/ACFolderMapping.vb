@@ -139,8 +139,8 @@ Public Class ACFolderMapping
             ' field is a display field.
             For i = 0 To m_vFolderFieldMappings.Count - 1
                 If m_vFolderFieldMappings.Values(i).UseAsDisplayField Then
-                    If i < m_vFolderFieldMappings.Count - 1 Then
-                        sDisplayFields = sDisplayFields & m_vFolderFieldMappings.Values(i).ACFolderFieldName & ACBatchMapping.CSSDelimiter212
+                    If Len(sDisplayFields) > 0 Then
+                        sDisplayFields = sDisplayFields & ACBatchMapping.CSSDelimiter212 & m_vFolderFieldMappings.Values(i).ACFolderFieldName
                     Else
                         sDisplayFields = sDisplayFields & m_vFolderFieldMappings.Values(i).ACFolderFieldName
                     End If
@@ -184,8 +184,8 @@ Public Class ACFolderMapping
                 FolderFieldMapping = m_vFolderFieldMappings.Values(i)
                 If Len(FolderFieldMapping.XFolderFieldName) > 0 Then
                     sFieldValPair = FolderFieldMapping.ACFolderFieldName & ACBatchMapping.CSSDelimiter212 & FolderFieldMapping.XFolderFieldName
-                    If i < m_vFolderFieldMappings.Count - 1 Then
-                        sFields = sFields & sFieldValPair & ACBatchMapping.CSSDelimiter211
+                    If Len(sFields) > 0 Then
+                        sFields = sFields & ACBatchMapping.CSSDelimiter211 & sFieldValPair
                     Else
                         sFields = sFields & sFieldValPair
                     End If
