@@ -21,8 +21,8 @@ Public Class ACTableMapping
         Next
     End Sub
     ''' <summary>
-    ''' Reassigns every entry with this capture name. If none exists, it adds an entry flagged as
-    ''' absent from capture, keyed by the lowercased name.
+    ''' Reassigns every entry with this capture name. If none exists, it reuses an unassigned entry
+    ''' under the same key, or else adds an entry flagged as absent from capture, keyed by the lowercased name.
     ''' </summary>
     Public Sub AssignColumn(ByVal nGlobalColumnID As Integer, ByVal sACColumnName As String)
         Dim nIndex As Integer
@@ -35,6 +35,12 @@ Public Class ACTableMapping
                 bUpdated = True
             End If
         Next
+
+        If Not bUpdated AndAlso m_oColInfos.ContainsKey(sACColumnName.ToLower()) AndAlso m_oColInfos(sACColumnName.ToLower()).ACColName = "" Then
+            m_oColInfos(sACColumnName.ToLower()).ACColName = sACColumnName
+            m_oColInfos(sACColumnName.ToLower()).CscGlobalColumnID = nGlobalColumnID
+            bUpdated = True
+        End If
 
         If Not bUpdated Then
             Dim oColInfo As ColInfo
@@ -223,7 +229,9 @@ Public Class ACTableMapping
         If m_bRuntimeMode Then
 
             ' Runtime keys are display names, so this is a direct key lookup.
-            Return m_oColInfos(sExtractionColumnName)
+            If m_oColInfos.ContainsKey(sExtractionColumnName) Then
+                Return m_oColInfos(sExtractionColumnName)
+            End If
 
         Else
             For nIndex = 0 To m_oColInfos.Count - 1
