@@ -150,7 +150,8 @@ Public Class ACIndexZone
 
       oOmrIndexZone = oIndexZoneElement.FindChildElementByName("OmrIndexZone")
       ' The profile threshold is a whole percent and is stored as a fraction, e.g. 70 becomes
-      ' 0.70. m_Threshold is assigned only when the zone overrides it.
+      ' 0.70. m_Threshold keeps the profile's whole percent unless the zone overrides it.
+      m_Threshold = m_oACRecoProfile.Threshold
       m_OMRThreshold = m_oACRecoProfile.Threshold / 100.0#
 
       If oOmrIndexZone IsNot Nothing Then
@@ -298,9 +299,12 @@ Public Class ACIndexZone
           Exit Select
       End Select
 
-      ' Only the upper bound is clamped. For example, a curve of 60 plus 50 becomes 100.
+      ' The result is clamped to 0 to 100. For example, a curve of 60 plus 50 becomes 100.
       If nConfidence > 100 Then
         nConfidence = 100
+      End If
+      If nConfidence < 0 Then
+        nConfidence = 0
       End If
 
       m_Confidence = nConfidence
