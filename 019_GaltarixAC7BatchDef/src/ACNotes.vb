@@ -61,7 +61,7 @@ Public Class ACNotes
             oNode = oModulesNodes.Item(i)
             If oNode.Name = "Module" Then
               Dim oCol As List(Of String)
-              Dim sModuleId As String, k As Integer, p As Integer, q As Integer
+              Dim sModuleId As String, p As Integer, q As Integer
 
               oAttrColl = oNode.Attributes
               oAttrNode = oAttrColl.GetNamedItem("Name")
@@ -69,29 +69,27 @@ Public Class ACNotes
                 sModuleId = oAttrNode.Value
                 oCol = New List(Of String)
 
-                For k = 0 To oNode.ChildNodes.Count - 1
-                  Dim oModuleChildNodes As XmlNodeList
-                  Dim oModuleChildNode As XmlNode
-                  Dim oCurrentNode As XmlNode
-                  Dim oCurrentAttributeColl As XmlAttributeCollection
-                  Dim oCurrentAttributeNode As XmlNode
+                Dim oModuleChildNodes As XmlNodeList
+                Dim oModuleChildNode As XmlNode
+                Dim oCurrentNode As XmlNode
+                Dim oCurrentAttributeColl As XmlAttributeCollection
+                Dim oCurrentAttributeNode As XmlNode
 
-                  oModuleChildNodes = oNode.ChildNodes
+                oModuleChildNodes = oNode.ChildNodes
 
-                  ' Notes are read from the grandchildren of each Module, one level below its
-                  ' child elements.
-                  For p = 0 To oModuleChildNodes.Count - 1
-                    oModuleChildNode = oModuleChildNodes.Item(p)
-                    For q = 0 To oModuleChildNode.ChildNodes.Count - 1
-                      oCurrentNode = oModuleChildNode.ChildNodes(q)
-                      If oCurrentNode.Name = "Note" Then
-                        oCurrentAttributeColl = oCurrentNode.Attributes
-                        oCurrentAttributeNode = oCurrentAttributeColl.GetNamedItem("Name")
-                        If oCurrentAttributeNode IsNot Nothing Then oCol.Add(oCurrentAttributeNode.Value)
-                      End If
-                    Next q
-                  Next p
-                Next k
+                ' Notes are read from the grandchildren of each Module, one level below its
+                ' child elements.
+                For p = 0 To oModuleChildNodes.Count - 1
+                  oModuleChildNode = oModuleChildNodes.Item(p)
+                  For q = 0 To oModuleChildNode.ChildNodes.Count - 1
+                    oCurrentNode = oModuleChildNode.ChildNodes(q)
+                    If oCurrentNode.Name = "Note" Then
+                      oCurrentAttributeColl = oCurrentNode.Attributes
+                      oCurrentAttributeNode = oCurrentAttributeColl.GetNamedItem("Name")
+                      If oCurrentAttributeNode IsNot Nothing Then oCol.Add(oCurrentAttributeNode.Value)
+                    End If
+                  Next q
+                Next p
 
                 m_NotesCols.Add(sModuleId, oCol)
 
