@@ -364,7 +364,7 @@ Public Class ACSetup
     End Function
 
     ''' <summary>
-    ''' FolderID is 1-based: ID 1 maps to list index 0. Values above Count or below 0 return
+    ''' FolderID is 1-based: ID 1 maps to list index 0. Values above Count or below 1 return
     ''' Nothing.
     ''' </summary>
     Public Function GetACFolderClassByIndex(ByVal FolderID As Integer) As ACFolderClass
@@ -372,7 +372,7 @@ Public Class ACSetup
             InitializeFolderClasses()
         End If
 
-        If FolderID > m_oACFolderClasses.Count Or FolderID < 0 Then
+        If FolderID > m_oACFolderClasses.Count Or FolderID < 1 Then
             Return Nothing
         End If
 
@@ -408,7 +408,7 @@ Public Class ACSetup
     End Function
 
     ''' <summary>
-    ''' DocID is 1-based like FolderID. Values above Count or below 0 return Nothing.
+    ''' DocID is 1-based like FolderID. Values above Count or below 1 return Nothing.
     ''' </summary>
     Public Function GetACDocClassByIndex(ByVal DocID As Integer) As ACDocClass
 
@@ -417,7 +417,7 @@ Public Class ACSetup
         End If
 
         ' Why treat like an array here by starting base 0??
-        If DocID > m_oACDocClasses.Count Or DocID < 0 Then
+        If DocID > m_oACDocClasses.Count Or DocID < 1 Then
             Return Nothing
         End If
 
