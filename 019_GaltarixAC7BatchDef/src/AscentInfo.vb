@@ -394,42 +394,43 @@ Public Class AEXFile
     ''' and the two flags accept only text CBool can convert.
     ''' </summary>
     Private Sub ReadAEXFile()
-        Dim oFile As StreamReader = File.OpenText(m_sFilename)
-        Dim sLine As String
+        Using oFile As StreamReader = File.OpenText(m_sFilename)
+            Dim sLine As String
 
-        ' Reading stops at the first empty line or at end of file, so every field must come before
-        ' any blank line.
-        Do
-            sLine = oFile.ReadLine()
+            ' Reading stops at the first empty line or at end of file, so every field must come before
+            ' any blank line.
+            Do
+                sLine = oFile.ReadLine()
 
-            If sLine = "[Modules]" Then
-                sLine = oFile.ReadLine
-                m_sModuleName = sLine
-            ElseIf sLine <> "" Then
-                Dim sProperty As String
-                sProperty = sLine.Substring(0, sLine.IndexOf("="))
+                If sLine = "[Modules]" Then
+                    sLine = oFile.ReadLine
+                    m_sModuleName = sLine
+                ElseIf sLine <> "" Then
+                    Dim sProperty As String
+                    sProperty = sLine.Substring(0, sLine.IndexOf("="))
 
-                Select Case sProperty
-                    Case "RuntimeProgram"
-                        m_sRuntimeProgram = sLine.Replace(sProperty & "=", "")
-                    Case "ModuleID"
-                        m_sModuleID = sLine.Replace(sProperty & "=", "")
-                    Case "Description"
-                        m_sDescription = sLine.Replace(sProperty & "=", "")
-                    Case "Version"
-                        m_sVersion = sLine.Replace(sProperty & "=", "")
-                    Case "Precede"
-                        m_sPrecede = sLine.Replace(sProperty & "=", "")
-                    Case "SupportsNonImageFiles"
-                        m_bSupportsNonImageFiles = CBool(sLine.Replace(sProperty & "=", ""))
-                    Case "SetupProgram"
-                        m_sSetupProgram = sLine.Replace(sProperty & "=", "")
-                    Case "SupportsTableFields"
-                        m_bSupportsTableFields = CBool(sLine.Replace(sProperty & "=", ""))
-                End Select
+                    Select Case sProperty
+                        Case "RuntimeProgram"
+                            m_sRuntimeProgram = sLine.Replace(sProperty & "=", "")
+                        Case "ModuleID"
+                            m_sModuleID = sLine.Replace(sProperty & "=", "")
+                        Case "Description"
+                            m_sDescription = sLine.Replace(sProperty & "=", "")
+                        Case "Version"
+                            m_sVersion = sLine.Replace(sProperty & "=", "")
+                        Case "Precede"
+                            m_sPrecede = sLine.Replace(sProperty & "=", "")
+                        Case "SupportsNonImageFiles"
+                            m_bSupportsNonImageFiles = CBool(sLine.Replace(sProperty & "=", ""))
+                        Case "SetupProgram"
+                            m_sSetupProgram = sLine.Replace(sProperty & "=", "")
+                        Case "SupportsTableFields"
+                            m_bSupportsTableFields = CBool(sLine.Replace(sProperty & "=", ""))
+                    End Select
 
-            End If
-        Loop While (Not sLine Is Nothing AndAlso sLine.Length > 0)
+                End If
+            Loop While (Not sLine Is Nothing AndAlso sLine.Length > 0)
+        End Using
 
     End Sub
 
