@@ -108,8 +108,10 @@ Public Class FieldChooserDialog
 			Return
 		End If
 
+		Dim bModified As Boolean = m_Modified
 		WidthEditor.Value = CObj(CType(FieldsList.Items(FieldsList.SelectedIndex), FieldItem).FieldRenderer.Width)
 		SortTypeCombo.Value = CObj(CType(FieldsList.Items(FieldsList.SelectedIndex), FieldItem).FieldRenderer.Type)
+		m_Modified = bModified
 
 		UpdateControls()
 	End Sub
