@@ -34,7 +34,7 @@ Public Class clsAppStarter
             'not found
             Return Nothing
         Else
-            System.Windows.Forms.MessageBox.Show(String.Format("Unresolved Assembly: {0}", args.Name), m_IOEM.MsgBoxTitle)
+            System.Windows.Forms.MessageBox.Show(String.Format("Unresolved Assembly: {0}", args.Name), If(m_IOEM Is Nothing, "", m_IOEM.MsgBoxTitle))
             Return Nothing
         End If
     End Function
@@ -84,7 +84,7 @@ Public Class clsAppStarter
         End If
 
         If m_IOEM Is Nothing Then
-            MessageBox.Show(m_oResMgr.GetString("ErrorStartingApplicationOEM"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(m_oResMgr.GetString("ErrorStartingApplicationOEM"), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         ElseIf m_IOEM.License.IsExpired(False) = True Then
             MessageBox.Show(m_oResMgr.GetString("ErrorStartingApplicationLicenseIsExpired"), m_IOEM.MsgBoxTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         ElseIf InitComponent_Licensing() = False Then
