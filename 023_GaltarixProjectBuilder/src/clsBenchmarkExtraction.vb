@@ -327,7 +327,7 @@ Imports System.Runtime.InteropServices
                    ' This check runs after the cleanup above, so the current document's images
                    ' and data are unloaded before leaving.
                    If m_extractionErrorResult = ExtractionErrorResult.CancelExtraction Then
-                       Exit Sub
+                       Exit For
                    End If
                Next
                RaiseEvent UpdateClassLabel(m_ResMgr.GetString("ExtractionComplete"))
@@ -476,6 +476,7 @@ Imports System.Runtime.InteropServices
                Else
                    NewFieldValue = String.Empty
                    NewFieldThreshold = String.Empty
+                   NewFieldLocThreshold = String.Empty
                End If
 
                ' Both documents must hold the field, otherwise the result is Missing. Valid after
@@ -1171,7 +1172,7 @@ Imports System.Runtime.InteropServices
                cellText = benchmark2Value & "<font color=""DimGray"">" & " &nbsp; " & _
                        "<b>[</b>" & benchmark1Value & "<b>]</b></font>"
            Else
-               cellText = benchmark2Value
+               cellText = HTMLEncodeSpecialChars(benchmark2Value)
            End If
 
            Return cellText
@@ -1194,14 +1195,16 @@ Imports System.Runtime.InteropServices
                    rowTable = dtSummaryComparison.NewRow()
                    ' There is one row per summary, in BenchmarkSummaries order. Column 0 is left
                    ' empty here.
-                   rowTable(1) = GetFormattedNumberCellValue(tempSummary.AllPercentage, newSummary.AllPercentage)
-                   For Each newSummaryField In newSummary.SummaryFields
-                       AddCompareGridDtColumn(dtSummaryComparison, newSummaryField.Name)
-                       tempSummaryField = tempSummary.GetField(newSummaryField.Name)
-                       If Not tempSummaryField Is Nothing Then
-                           rowTable(newSummaryField.Name) = GetFormattedNumberCellValue(tempSummaryField.Percentage, newSummaryField.Percentage)
-                       End If
-                   Next
+                   If Not tempSummary Is Nothing Then
+                       rowTable(1) = GetFormattedNumberCellValue(tempSummary.AllPercentage, newSummary.AllPercentage)
+                       For Each newSummaryField In newSummary.SummaryFields
+                           AddCompareGridDtColumn(dtSummaryComparison, newSummaryField.Name)
+                           tempSummaryField = tempSummary.GetField(newSummaryField.Name)
+                           If Not tempSummaryField Is Nothing Then
+                               rowTable(newSummaryField.Name) = GetFormattedNumberCellValue(tempSummaryField.Percentage, newSummaryField.Percentage)
+                           End If
+                       Next
+                   End If
                    dtSummaryComparison.Rows.Add(rowTable)
                Next
 
@@ -1338,19 +1341,24 @@ Imports System.Runtime.InteropServices
            End Property
 
            Private m_backgroundImage As Bitmap = Nothing
+           Private m_backgroundImageCopy As Bitmap = Nothing
            ''' <summary>
-           ''' This must be set before the grid creates header elements. A new Bitmap copy is made
-           ''' for each header.
+           ''' This must be set before the grid creates header elements. One Bitmap copy is made
+           ''' and shared by all headers.
            ''' </summary>
            Friend WriteOnly Property BackgroundImage() As Bitmap
                Set(ByVal value As Bitmap)
                    m_backgroundImage = value
+                   m_backgroundImageCopy = Nothing
                End Set
            End Property
 
            Friend Overridable Sub AfterCreateChildElements(ByVal parent As UIElement) Implements Infragistics.Win.IUIElementCreationFilter.AfterCreateChildElements
                Dim appear As New Infragistics.Win.Appearance
-               appear.ImageBackground = New Bitmap(m_backgroundImage)
+               If m_backgroundImageCopy Is Nothing Then
+                   m_backgroundImageCopy = New Bitmap(m_backgroundImage)
+               End If
+               appear.ImageBackground = m_backgroundImageCopy
                appear.ImageBackgroundStyle = Infragistics.Win.ImageBackgroundStyle.Stretched
                appear.Cursor = System.Windows.Forms.Cursors.Hand
 
@@ -1363,6 +1371,7 @@ Imports System.Runtime.InteropServices
                parent.ChildElements.Add(headerButtonElement)
                headerButtonElement.Rect = parent.RectInsideBorders
                headerButtonElement.Appearance = appear
+               RemoveHandler headerButtonElement.ElementClick, AddressOf Me.ButtonUIElement_ElementClick
                AddHandler headerButtonElement.ElementClick, AddressOf Me.ButtonUIElement_ElementClick
            End Sub
 
