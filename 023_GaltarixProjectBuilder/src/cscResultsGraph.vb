@@ -26,8 +26,8 @@ Partial Public Class CscResultsGraph
     Private m_CscProject As CscProject = Nothing
 
     ''' <summary>
-    ''' Percentage (MinConfidence * 100), and 0 until a project is set. It is pushed only to bars
-    ''' that exist when CscProject is assigned. Bars built later keep their own default of 70.
+    ''' Percentage (MinConfidence * 100), and 0 until a project is set. It is pushed to bars that
+    ''' exist when CscProject is assigned and to bars built later while a project is set.
     ''' </summary>
     Private m_ConfidenceThreshold As Double
     Private m_ClassCount As Integer = DFLT_CLASSCOUNT
@@ -72,6 +72,7 @@ Partial Public Class CscResultsGraph
                 .ValidUnconfidentGraphColor = m_ValidUnconfidentGraphColor
                 .InvalidGraphColor = m_InvalidGraphColor
                 .ParentCtrl = m_MyParentCtl
+                If Not m_CscProject Is Nothing Then .ConfidenceThreshold = m_ConfidenceThreshold
 
                 If bSetDefaults Then
                     ' Set the default screen data
@@ -206,15 +207,17 @@ Partial Public Class CscResultsGraph
     End Property
 
     ''' <summary>
-    ''' Expects m_vResGraph to be allocated. It leaves an empty array rather than Nothing, so later
-    ''' loops simply skip.
+    ''' Skips removal when m_vResGraph is not yet allocated. It leaves an empty array rather than
+    ''' Nothing, so later loops simply skip.
     ''' </summary>
     Public Sub ClearControl()
         Dim lRow As Integer
-        For lRow = LBound(m_vResGraph) To UBound(m_vResGraph)
-            Me.Controls.Remove(m_vResGraph(lRow))
-            m_vResGraph(lRow).Dispose()
-        Next lRow
+        If Not m_vResGraph Is Nothing Then
+            For lRow = LBound(m_vResGraph) To UBound(m_vResGraph)
+                Me.Controls.Remove(m_vResGraph(lRow))
+                m_vResGraph(lRow).Dispose()
+            Next lRow
+        End If
         ReDim m_vResGraph(-1)
         m_CurrentClassCount = 0
     End Sub
@@ -337,7 +340,9 @@ Partial Public Class CscResultsGraph
     Private Sub CscResultsGraph_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.HandleCreated
         ' Builds DFLT_CLASSCOUNT placeholder bars with sample values before any result is shown,
         ' regardless of ClassCount.
-        CreateResultGraphs(DFLT_CLASSCOUNT)
+        If m_vResGraph Is Nothing Then
+            CreateResultGraphs(DFLT_CLASSCOUNT)
+        End If
     End Sub
 
     Private Sub CscResultsGraph_ParentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ParentChanged
