@@ -99,7 +99,7 @@ Public Class ctlCorrectionGeneral
 
         Me.chkFullImagePreview.Checked = m_Project.CorrectionSettings.FullImagePreview
 
-        Me.chkFastSave.Checked = False
+        Me.chkFastSave.Checked = m_Project.CorrectionSettings.FastSaving
         ' Auto-duplication depends on the previous-field preview. With previews off it is forced
         ' unchecked and disabled, overriding the AutoDupe value loaded above. This mirrors
         ' chkFieldPreviews_CheckedChanged.

@@ -157,17 +157,24 @@ Public Class ProjectSettingsTests
     <Fact>
     Public Sub ProjectSettings_SaveTheCorrectionOptions()
         Using oMain As frmMain = OpenMain()
-            WorkWindows(Sub() ClickProjectTask(oMain, "Project Settings"),
-                        Sub(oForm)
-                            Dim oPage As ctlCorrectionGeneral = Find(Of ctlCorrectionGeneral)(oForm)
-                            If oPage Is Nothing Then Exit Sub
-                            Field(Of CheckBox)(oPage, "chkFieldPreviews").Checked = True
-                            Field(Of CheckBox)(oPage, "chkAutodupe").Checked = True
-                            oForm.Controls.OfType(Of Button).First().PerformClick()
-                        End Sub)
+            ' The second save leaves the page as it was shown, so the options saved first stay.
+            For Each bChange As Boolean In {True, False}
+                WorkWindows(Sub() ClickProjectTask(oMain, "Project Settings"),
+                            Sub(oForm)
+                                Dim oPage As ctlCorrectionGeneral = Find(Of ctlCorrectionGeneral)(oForm)
+                                If oPage Is Nothing Then Exit Sub
+                                If bChange Then
+                                    Field(Of CheckBox)(oPage, "chkFieldPreviews").Checked = True
+                                    Field(Of CheckBox)(oPage, "chkAutodupe").Checked = True
+                                    Field(Of CheckBox)(oPage, "chkFastSave").Checked = True
+                                End If
+                                oForm.Controls.OfType(Of Button).First().PerformClick()
+                            End Sub)
+            Next
             Dim oSaved As New CscProject
             oSaved.Load(oMain.ProjectFilename)
             Assert.True(oSaved.CorrectionSettings.AutoDupe)
+            Assert.True(oSaved.CorrectionSettings.FastSaving)
         End Using
     End Sub
 
