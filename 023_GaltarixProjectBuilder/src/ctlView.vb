@@ -73,7 +73,7 @@ Public Class ctlView
                 RetVal = MessageBox.Show(String.Format(m_oResMgr.GetString("Really delete view?"), ViewName), m_IOEM.MsgBoxTitle, MessageBoxButtons.YesNo)
                 If RetVal = DialogResult.Yes Then
                     DeleteView(ViewName)
-                    mpsView.RemoveItem(mpsView.ListIndex)
+                    If Not m_ViewOptions.Contains(ViewName) Then mpsView.RemoveItem(mpsView.ListIndex)
                     UpdateButtonStates()
                 End If
             End If
