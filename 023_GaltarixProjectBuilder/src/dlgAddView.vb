@@ -211,7 +211,7 @@ Friend Class dlgAddView
 				chkUseExLearnset.Enabled = True
 				optCopyDocs(0).Enabled = True
 				optCopyDocs(1).Enabled = True
-				optCopyDocs(2).Enabled = True
+				optCopyDocs(2).Enabled = (m_Project.Views.Count > 0)
 			End If
 		End If
 	End Sub
