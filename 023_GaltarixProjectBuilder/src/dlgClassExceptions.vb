@@ -838,7 +838,9 @@ Partial Public Class dlgClassExceptions
     End Sub
 
     Private Sub DeleteExceptionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteExceptionToolStripMenuItem.Click
-        Me.DeleteRow(grid.ActiveRow.Index)
+        If Not grid.ActiveRow Is Nothing Then
+            Me.DeleteRow(grid.ActiveRow.Index)
+        End If
     End Sub
     ''' <summary>
     ''' Delete is enabled only when rows exist, and Add only when every row is complete.
