@@ -215,7 +215,7 @@ Partial Friend Class dlgExtractionBenchmark
           objWriter.Write(";")
         End If
         objWriter.Write("""")
-        objWriter.Write(cells(j).Text)
+        objWriter.Write(cells(j).Text.Replace("""", """"""))
         objWriter.Write("""")
       Next
       objWriter.WriteLine()
