@@ -474,7 +474,7 @@ Partial Friend Class dlgExtractionBenchmark
 				' a gray [21].
 				strExtractedAndOriginalText = strExtractedTextHTMLEncoded & "<font color=" & Chr(34) & "DimGray" & Chr(34) & ">" & " &nbsp; <b>[</b>" & strOriginalTextHTMLEncoded & "<b>]</b></font>"
 			Else
-				strExtractedAndOriginalText = strExtractedText
+				strExtractedAndOriginalText = clsBenchmarkExtraction.HTMLEncodeSpecialChars(strExtractedText)
 			End If
 
             e.Row.Cells(BenchmarkField.Name).Value = strExtractedAndOriginalText
