@@ -59,9 +59,8 @@ Partial Friend Class dlgExtractionBenchmark
     Private Sub ApplyColumnCustomComparer(ByVal grid As UltraGrid, ByVal sortedColumn As UltraGridColumn)
         Dim column As UltraGridColumn = Nothing
         If sortedColumn.Header.VisiblePosition <> 0 AndAlso sortedColumn.Header.VisiblePosition <> 1 AndAlso sortedColumn.Header.VisiblePosition <> 2 AndAlso sortedColumn.Header.VisiblePosition <> 3 AndAlso sortedColumn.Header.VisiblePosition <> 4 AndAlso sortedColumn.Header.VisiblePosition <> 5 Then
-            ' The column is looked up by index using the header's visible position. Both refer to
-            ' the same column only while column order and visible order agree.
-            column = grid.DisplayLayout.Bands(0).Columns(sortedColumn.Header.VisiblePosition)
+            ' The comparer is set on the sorted column itself, whatever its visible position.
+            column = grid.DisplayLayout.Bands(0).Columns(sortedColumn.Index)
             If m_clsBenchmarkExt.CurrentSortFieldsMode = clsBenchmarkExtraction.SortFieldsMode.STATUS Then
                 ' In STATUS mode the comparer is created only once. An existing comparer is kept
                 ' on later sorts.
