@@ -61,7 +61,7 @@ Friend Class dlgInstruction
         m_ClassName = className
         m_ClassId = ClassId
         m_bNewInstruction = bNewInstr
-        sldRelevance.Value = Instruction.Relevance
+        sldRelevance.Value = Math.Max(-100, Math.Min(100, Instruction.Relevance))
         txtRelevance.Text = Instruction.Relevance
 
         'Display Properties
@@ -311,7 +311,7 @@ Friend Class dlgInstruction
     End Sub
 
     Private Sub MpsPhrases_OLEDragDrop(ByVal eventSender As System.Object, ByVal eventArgs As Galtarix.Memphis.TreeGrid._IMpsTreeGridEvents_OLEDragDropEvent) Handles MpsPhrases.OLEDragDrop
-        Dim Phrase As CscInstructionPhrase
+        Dim lNum As Integer
         Dim sPhrase As String
         With eventArgs
             ' Only plain text (clipboard format 1) is accepted; other data is refused.
@@ -324,13 +324,12 @@ Friend Class dlgInstruction
                     sPhrase = Microsoft.VisualBasic.Left(sPhrase, InStr(1, sPhrase, Chr(13) & Chr(10)) - 1)
                 End If
 
-                Phrase = New CscInstructionPhrase
-                Phrase.Phrase = sPhrase
-                ' The dropped phrase goes straight into the instruction's collection without a NOT
-                ' flag. DisplayPhrases then rebuilds the grid from that collection.
-                CType(m_Instruction.Phrases, CscInstructionPhrases).Append(Phrase)
-
-                DisplayPhrases()
+                ' The dropped phrase is added as a grid row without a NOT flag, and reaches the
+                ' instruction's collection on apply like any other row.
+                lNum = MpsPhrases.AddItem(sPhrase)
+                MpsPhrases.ItemData(lNum) = 0
+                MpsPhrases.MakeColumnOptimal(0)
+                MpsPhrases.HorizontalExtent = MpsPhrases.CalcOptimalColumnWidth(0)
                 m_bModified = True
             Else
                 .effect = Galtarix.Memphis.TreeGrid.ConstDragOverEffectsConstants.mpsConstDropEffectNone 'vbDropEffectNone
@@ -369,7 +368,7 @@ Friend Class dlgInstruction
         If Not m_bDuringInit And Not m_bAutomaticChanges Then
             ' Partial input such as a lone "-" is not numeric and is ignored.
             If IsNumeric(txtRelevance.Text) Then
-                lVal = CInt(txtRelevance.Text)
+                lVal = CInt(Math.Max(-101, Math.Min(101, CDbl(txtRelevance.Text))))
                 ' A value outside -100 to 100 leaves the slider where it is but still marks the
                 ' rule modified. Apply saves the slider value, not the text.
                 If lVal >= -100 And lVal <= 100 Then sldRelevance.Value = lVal
@@ -386,7 +385,7 @@ Friend Class dlgInstruction
     End Sub
 
     Private Sub sldRelevance_Scroll(ByVal sender As Object, ByVal e As EventArgs) Handles sldRelevance.Scroll
-        If m_bDuringInit And Not m_bAutomaticChanges Then
+        If Not m_bDuringInit And Not m_bAutomaticChanges Then
             txtRelevance.Text = sldRelevance.Value
             m_bModified = True
         End If
