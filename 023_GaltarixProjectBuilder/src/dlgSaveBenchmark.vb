@@ -14,6 +14,7 @@ Public Class dlgSaveBenchmark
     Private m_path As String = String.Empty
     Private m_fileName As String = String.Empty
     Private m_benchType As clsBenchmarkCommon.BenchmarkType = clsBenchmarkCommon.BenchmarkType.Classification
+    Private m_oldMasterPath As String = String.Empty
 
     ''' <summary>
     ''' Includes ".xml". It is set even when validation later fails.
@@ -96,6 +97,11 @@ Public Class dlgSaveBenchmark
                         m_extractionBenchmark.SetBenchmarkCustomValues(m_fileName, txtComment.Text, chkIsMaster.Checked, txtDate.Text)
                         m_extractionBenchmark.SaveXML(IO.Path.Combine(m_path, m_fileName))
                 End Select
+                If m_oldMasterPath.Length > 0 Then
+                    Dim oCommon As New clsBenchmarkCommon(m_path)
+                    oCommon.SetMasterAttribute(m_oldMasterPath, Boolean.FalseString.ToLower)
+                    m_oldMasterPath = String.Empty
+                End If
             Else
                 Return True
             End If
@@ -133,6 +139,7 @@ Public Class dlgSaveBenchmark
     End Function
 
     Private Sub ValidateBenchmarkMaster(ByRef isValidForm As Boolean)
+        m_oldMasterPath = String.Empty
         ' With no folder there can be no existing master.
         If Not IO.Directory.Exists(m_path) Then
             Return
@@ -144,8 +151,8 @@ Public Class dlgSaveBenchmark
                                                    m_IOEM.MsgBoxTitle, _
                                                    MessageBoxButtons.YesNoCancel)
             If msgReponse = DialogResult.Yes Then
-                ' The old master loses its flag here, before the new file is written.
-                oCommon.SetMasterAttribute(masterFileInfo.FullName, Boolean.FalseString.ToLower)
+                ' The old master loses its flag after the new file is written.
+                m_oldMasterPath = masterFileInfo.FullName
             ElseIf msgReponse = DialogResult.No Then
                 ' No still saves, but not as master.
                 chkIsMaster.Checked = False
