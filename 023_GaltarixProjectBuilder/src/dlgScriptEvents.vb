@@ -270,10 +270,10 @@ Public Class dlgScriptEvents
             End If
         End If
 
-        ' Restore selection. If same close mode is not available anymore, select "Final" by default.
+        ' Restore selection. If same close mode is not available anymore, select "Final" by default while close mode is enabled.
         If Not savedCloseMode Is Nothing AndAlso lstCloseMode.Items.Contains(savedCloseMode) Then
             lstCloseMode.SelectedItem = savedCloseMode
-        Else
+        ElseIf m_bCloseModeAvailable Then
             lstCloseMode.SelectedItem = sFINAL
         End If
         lstCloseMode.TopIndex = lstCloseMode.SelectedIndex
