@@ -564,6 +564,8 @@ ExitButtonClick:
 		StatusBar1.Panels(1).Text = ""
 		StatusBar1.Panels(2).Text = ""
 		
+		If m_BestParams Is Nothing Then ApplyParamsToClassifier(m_StartParams)
+		
 		m_bRunning = False
 	End Sub
 	

@@ -250,31 +250,37 @@ Public Class ProjectSettingsTests
             oMain.DoAction(modHelpers.eAction.ActionTrain)
             oMain.DoAction(modHelpers.eAction.ActionClassify)
             Find(Of ComboBox)(Find(Of ctlResultMatrixControl)(oMain)).SelectedIndex = 2
-            Dim nStep As Integer = 0
-            WorkWindows(Sub() ClickMenu(oMain, "&Auto optimisation"),
-                        Sub(oForm)
-                            If MessageText(oForm) IsNot Nothing Then
-                                Dim oYes As Button = oForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                                If oYes IsNot Nothing Then oYes.PerformClick() Else oForm.Close()
-                            ElseIf TypeOf oForm Is frmAutoOptSettings Then
-                                For Each sCheck As String In {"chkMaxFeatures", "chkMaxFeatureLen", "chkMinFeatureFreq", "chkMinClassEntropy", "chkUseWords", "chkUseFuzzyMatch"}
-                                    Field(Of CheckBox)(oForm, sCheck).Checked = False
-                                Next
-                                Field(Of Control)(oForm, "txtMinFeatureLenEnd").Text = "4"
-                                Field(Of Button)(oForm, "btnOk").PerformClick()
-                            ElseIf TypeOf oForm Is frmAutoOpt Then
-                                nStep += 1
-                                If nStep = 1 Then
-                                    Field(Of Button)(oForm, "btnAdvanced").PerformClick()
-                                ElseIf nStep = 2 Then
-                                    Field(Of Object)(oForm, "optTestset")(1).Checked = True
-                                    Field(Of Control)(oForm, "txtTestsetPath").Text = Path.Combine(m_sFolder, "tests")
-                                    Field(Of Button)(oForm, "btnStart").PerformClick()
-                                    Field(Of Button)(oForm, "btnClose").PerformClick()
+            ' Words of 9 letters or more are none, so that trial is worse and the start value stays.
+            Dim oKept As New List(Of Integer)
+            For Each sRange As String() In {({"9", "9"}), ({"3", "4"})}
+                Dim nStep As Integer = 0
+                WorkWindows(Sub() ClickMenu(oMain, "&Auto optimisation"),
+                            Sub(oForm)
+                                If MessageText(oForm) IsNot Nothing Then
+                                    Dim oYes As Button = oForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                    If oYes IsNot Nothing Then oYes.PerformClick() Else oForm.Close()
+                                ElseIf TypeOf oForm Is frmAutoOptSettings Then
+                                    For Each sCheck As String In {"chkMaxFeatures", "chkMaxFeatureLen", "chkMinFeatureFreq", "chkMinClassEntropy", "chkUseWords", "chkUseFuzzyMatch"}
+                                        Field(Of CheckBox)(oForm, sCheck).Checked = False
+                                    Next
+                                    Field(Of Control)(oForm, "txtMinFeatureLenStart").Text = sRange(0)
+                                    Field(Of Control)(oForm, "txtMinFeatureLenEnd").Text = sRange(1)
+                                    Field(Of Button)(oForm, "btnOk").PerformClick()
+                                ElseIf TypeOf oForm Is frmAutoOpt Then
+                                    nStep += 1
+                                    If nStep = 1 Then
+                                        Field(Of Button)(oForm, "btnAdvanced").PerformClick()
+                                    ElseIf nStep = 2 Then
+                                        Field(Of Object)(oForm, "optTestset")(1).Checked = True
+                                        Field(Of Control)(oForm, "txtTestsetPath").Text = Path.Combine(m_sFolder, "tests")
+                                        Field(Of Button)(oForm, "btnStart").PerformClick()
+                                        Field(Of Button)(oForm, "btnClose").PerformClick()
+                                    End If
                                 End If
-                            End If
-                        End Sub)
-            Assert.Equal(4, CType(oMain.Project.Views.Item("Terms"), Galtarix.Cascade.AFC.CscAFClassifier).MinFeatureLen)
+                            End Sub)
+                oKept.Add(CType(oMain.Project.Views.Item("Terms"), Galtarix.Cascade.AFC.CscAFClassifier).MinFeatureLen)
+            Next
+            Assert.Equal({3, 4}, oKept)
         End Using
     End Sub
 
