@@ -99,6 +99,24 @@ Friend Class frmAutoOptSettings
     End Sub
 	
     Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOk.Click
+        'Convert every range box first, so bad text throws before anything is written back.
+        Dim nCheck As Integer
+        Dim dCheck As Double
+        nCheck = CInt(Me.txtMaxFeaturesStart.Text)
+        nCheck = CInt(Me.txtMaxFeaturesEnd.Text)
+        nCheck = CInt(Me.txtMaxFeaturesStep.Text)
+        nCheck = CInt(Me.txtMinFeatureLenStart.Text)
+        nCheck = CInt(Me.txtMinFeatureLenEnd.Text)
+        nCheck = CInt(Me.txtMinFeatureLenStep.Text)
+        nCheck = CInt(Me.txtMaxFeatureLenStart.Text)
+        nCheck = CInt(Me.txtMaxFeatureLenEnd.Text)
+        nCheck = CInt(Me.txtMaxFeatureLenStep.Text)
+        nCheck = CInt(Me.txtMinFeatureFreqStart.Text)
+        nCheck = CInt(Me.txtMinFeatureFreqEnd.Text)
+        nCheck = CInt(Me.txtMinFeatureFreqStep.Text)
+        dCheck = CDbl(Me.txtMinClassEntrStart.Text)
+        dCheck = CDbl(Me.txtMinClassEntrEnd.Text)
+        dCheck = CDbl(Me.txtMinClassEntrStep.Text)
 		
 		'Save parameters if required
 		'=================================
@@ -147,7 +165,7 @@ Friend Class frmAutoOptSettings
 		'Maximum Number of Features
         m_AFClsParamRange.m_MaxFeaturesStart = CInt(Me.txtMaxFeaturesStart.Text)
         ' CInt rounds halves to even, so "2.5" is saved as 2. Empty or non-numeric text throws,
-        ' which leaves the dialog open with the check flags and the values above already written.
+        ' which leaves the dialog open; every box is converted at the top, so nothing is written then.
         m_AFClsParamRange.m_MaxFeaturesEnd = CInt(Me.txtMaxFeaturesEnd.Text)
         m_AFClsParamRange.m_MaxFeaturesStep = CInt(Me.txtMaxFeaturesStep.Text)
 		
