@@ -86,9 +86,11 @@ Partial Public Class frmDocView
 				oZone.BorderVisible = False
 
 				If oSF.Left < nLeft Then
+					If lWidth <> -1 Then lWidth = lWidth + nLeft - oSF.Left
 					nLeft = oSF.Left
 				End If
 				If oSF.Top < nTop Then
+					If lHeight <> -1 Then lHeight = lHeight + nTop - oSF.Top
 					nTop = oSF.Top
 				End If
 				' The width is measured from the current left edge; e.g. Left 100 Width 50 gives
@@ -220,9 +222,11 @@ Partial Public Class frmDocView
 			oZone.BorderVisible = False
 
 			If oSF.Left < nLeft Then
+				If lWidth <> -1 Then lWidth = lWidth + nLeft - oSF.Left
 				nLeft = oSF.Left
 			End If
 			If oSF.Top < nTop Then
+				If lHeight <> -1 Then lHeight = lHeight + nTop - oSF.Top
 				nTop = oSF.Top
 			End If
 			If (oSF.Left + oSF.Width > nLeft + lWidth) Then lWidth = oSF.Left + oSF.Width - nLeft
@@ -309,9 +313,9 @@ Partial Public Class frmDocView
 				End If
 
 				oSF = oLocField.Alternatives.ItemByIndex(i).SubFields.ItemByIndex(nSubFieldIndex)
-				' Alternatives whose subfield text is empty are not drawn and do not widen the
-				' scroll area.
-				If Len(oSF.Text) > 0 Then
+				' Alternatives whose subfield text is empty or lies on another page are not drawn
+				' and do not widen the scroll area.
+				If Len(oSF.Text) > 0 AndAlso oSF.PageIndex = m_CurrentDisplayPage Then
 					m_bAutomaticZoneAdd = True
 					strSubFieldInfoText = ""
 					Select Case m_eZoneInformation
@@ -331,9 +335,11 @@ Partial Public Class frmDocView
 					oZone.BorderVisible = False
 
 					If oSF.Left < nLeft Then
+						If lWidth <> -1 Then lWidth = lWidth + nLeft - oSF.Left
 						nLeft = oSF.Left
 					End If
 					If oSF.Top < nTop Then
+						If lHeight <> -1 Then lHeight = lHeight + nTop - oSF.Top
 						nTop = oSF.Top
 					End If
 					If (oSF.Left + oSF.Width > nLeft + lWidth) Then lWidth = oSF.Left + oSF.Width - nLeft
