@@ -72,9 +72,7 @@ Partial Public Class frmDocView
                 Next
 
             Case eHighlightMode.Column
-                ' The loop starts at 1, so column 0 never gets a zone in this mode, and
-                ' SelectedCol = 0 highlights nothing.
-                For nCol = 1 To oTable.Columns.Count - 1
+                For nCol = 0 To oTable.Columns.Count - 1
                     oCol = oTable.Columns.ItemByIndex(nCol)
                     ' Column and row geometry is read for the displayed page. Cells are instead
                     ' filtered by their PageIndex.
