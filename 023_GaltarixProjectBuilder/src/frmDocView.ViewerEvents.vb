@@ -37,14 +37,20 @@ Partial Public Class frmDocView
 					' skips its own MakeImageVisible, and the call after RaiseEvent makes the
 					' image visible once.
 					m_ToolbarWasClicked = True
-					RaiseEvent NextDocPressed()
-					MakeImageVisible()
-					m_ToolbarWasClicked = False
+					Try
+						RaiseEvent NextDocPressed()
+						MakeImageVisible()
+					Finally
+						m_ToolbarWasClicked = False
+					End Try
 				Case "PrevDoc"
 					m_ToolbarWasClicked = True
-					RaiseEvent PrevDocPressed()
-					MakeImageVisible()
-					m_ToolbarWasClicked = False
+					Try
+						RaiseEvent PrevDocPressed()
+						MakeImageVisible()
+					Finally
+						m_ToolbarWasClicked = False
+					End Try
 				Case "ZoomIn"
 					OnZoomIn()
 				Case "ZoomOut"
@@ -82,15 +88,21 @@ Partial Public Class frmDocView
 				Case "ClassifyCurrentDocument"
 					RaiseEvent OnProcessCurrentDocument(True, False)
 				Case "ExtractCurrentDocument"
-					' The toolbar is disabled while handlers run and re-enabled only after they
-					' return normally.
+					' The toolbar is disabled while handlers run and re-enabled after they
+					' return, whether or not they succeed.
 					UltraToolbarsManager1.Enabled = False
-					RaiseEvent OnProcessCurrentDocument(False, True)
-					UltraToolbarsManager1.Enabled = True
+					Try
+						RaiseEvent OnProcessCurrentDocument(False, True)
+					Finally
+						UltraToolbarsManager1.Enabled = True
+					End Try
 				Case "ProcessCurrentDocument"
 					UltraToolbarsManager1.Enabled = False
-					RaiseEvent OnProcessCurrentDocument(True, True)
-					UltraToolbarsManager1.Enabled = True
+					Try
+						RaiseEvent OnProcessCurrentDocument(True, True)
+					Finally
+						UltraToolbarsManager1.Enabled = True
+					End Try
 				Case "Save"
 					SaveText()
 				Case "Rotate Left"
