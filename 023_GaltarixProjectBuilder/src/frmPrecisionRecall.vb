@@ -374,6 +374,12 @@ Friend Class frmPrecisionRecall
             ts.Close()
 
         Catch ex2
+            If Not ts Is Nothing Then
+                Try
+                    ts.Close()
+                Catch
+                End Try
+            End If
             ' The cursor is reset before the error is shown.
             Me.Cursor = Cursors.Default
             dlgErrorMessage.ShowErrorEx(ex2, "", "", False)
@@ -437,6 +443,12 @@ Friend Class frmPrecisionRecall
             ts.Close()
 
         Catch ex2
+            If Not ts Is Nothing Then
+                Try
+                    ts.Close()
+                Catch
+                End Try
+            End If
             Me.Cursor = Cursors.Default
             dlgErrorMessage.ShowErrorEx(ex2, "", "", False)
         End Try
