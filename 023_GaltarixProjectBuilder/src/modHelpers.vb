@@ -71,10 +71,11 @@ Module modHelpers
             fXDoc = New FileInfo(sFileName)
             ' False means any existing file is overwritten rather than appended to. The text is
             ' written as UTF-16 (Encoding.Unicode).
-            Dim dwriter As New StreamWriter(sFileName, False, System.Text.Encoding.Unicode)
-            dwriter.Write(pXDoc.Representations.ItemByIndex(0).Text)
-            dwriter.Flush()
-            dwriter.Close()
+            Using dwriter As New StreamWriter(sFileName, False, System.Text.Encoding.Unicode)
+                dwriter.Write(pXDoc.Representations.ItemByIndex(0).Text)
+                dwriter.Flush()
+                dwriter.Close()
+            End Using
 
         Catch Ex As Exception
             ' Any failure, whether in recognition, saving or writing the text file, is reported to
