@@ -241,6 +241,10 @@ Public Class ProjectInstaller
                        End If
                    End If
                End If
+               MailroomServiceKey.Close()
+               ServicesKey.Close()
+               CurrControlSetKey.Close()
+               SystemKey.Close()
            Catch ex As Exception
                ' Any failure, including one in MyBase.Install, is written to the console and
                ' thrown on, so the installation is not reported as done.

@@ -137,6 +137,10 @@ Imports System.Security.AccessControl
                     End If
                 End If
             End If
+            service.Close()
+            services.Close()
+            ccs.Close()
+            reg.Close()
 
         Catch e As Exception
             Console.WriteLine("An exception was thrown during service installation:" & vbCrLf & e.ToString())
@@ -156,6 +160,10 @@ Imports System.Security.AccessControl
             Dim service As RegistryKey = services.OpenSubKey(Me.ServiceInstaller1.ServiceName, True)
 
             service.DeleteSubKeyTree("Parameters")
+            service.Close()
+            services.Close()
+            ccs.Close()
+            reg.Close()
 
         Catch e As Exception
             Console.WriteLine("Exception encountered while uninstalling service:" & vbCrLf & e.ToString())

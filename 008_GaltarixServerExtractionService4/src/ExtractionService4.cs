@@ -139,6 +139,7 @@ namespace Galtarix.Server.ExtractionService4
                 {
                     m_ServicePort = refServicePort;
                 }
+                oKey.Close();
             }
         }
 

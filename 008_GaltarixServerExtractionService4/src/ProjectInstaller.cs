@@ -167,6 +167,10 @@ namespace Galtarix.Server.ExtractionService4
                         oKey2.SetValue("Type", oKey2.GetValue("Type"));
                     }
                 }
+                oKey2.Close();
+                oKey3.Close();
+                oKey.Close();
+                oSystemKey.Close();
             }
             catch (Exception e)
             {
@@ -190,6 +194,10 @@ namespace Galtarix.Server.ExtractionService4
                 oKey3 = oKey.OpenSubKey(@"Services");
                 oKey2 = oKey3.OpenSubKey(ServiceInstaller1.ServiceName, true);
                 oKey2.DeleteSubKeyTree("Parameters");
+                oKey2.Close();
+                oKey3.Close();
+                oKey.Close();
+                oSystemKey.Close();
             }
             catch (Exception e)
             {

@@ -145,7 +145,7 @@ Public Class KBModuleService
 
     ''' <summary>
     ''' A missing key or any error leaves the caller's values as passed in, empty here, and the
-    ''' login is attempted anyway.
+    ''' login is attempted anyway; an error is written to the event log.
     ''' </summary>
     Public Shared Sub GetLoginDataFromRegistry(ByRef Username As String, ByRef Password As String)
         Dim keyLocalMachine As Microsoft.Win32.RegistryKey
@@ -158,9 +158,14 @@ Public Class KBModuleService
                 Username = key.GetValue("Username", "").ToString
                 Password = key.GetValue("PasswordAC", "").ToString
                 Galtarix.Shared.modEncryption.Decrypt(Password, SECKEY, "Password decryption failed")
+                key.Close()
             End If
 
         Catch Ex As Exception
+            Try
+                EventLog.WriteEntry("Online Learning", "GetLoginDataFromRegistry: " & Ex.Message, EventLogEntryType.Error)
+            Catch
+            End Try
         End Try
     End Sub
 

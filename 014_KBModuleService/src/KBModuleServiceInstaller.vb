@@ -130,6 +130,10 @@ Imports Microsoft.Win32
                     End If
                 End If
             End If
+            rkService.Close()
+            rkServices.Close()
+            rkCurrControlSet.Close()
+            rkSystem.Close()
         Catch ex As Exception
             ' Errors are shown on the console and in a message box, then rethrown, so the
             ' installation is not reported as done.
