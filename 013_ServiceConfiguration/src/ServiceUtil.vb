@@ -74,7 +74,6 @@ Public Class ServiceUtil
     Private Function InternalStartService(ByVal ServiceName As String, ByVal DisplayName As String) As Boolean
 
         Dim waitinginterval As Integer = 30 ' maximum amount of time to wait for a service in seconds
-        Dim t0 As Date
         Using SC As New System.ServiceProcess.ServiceController
 
             Try
@@ -94,7 +93,6 @@ Public Class ServiceUtil
             Try
                 ' Start only sends the request; the wait below confirms the state.
                 SC.Start()
-                t0 = Now
             Catch ex As Exception
                 MessageBox.Show(String.Format(My.Resources.clsServiceUtil_lng.Error_ServiceCannotBeStarted, DisplayName) & " " & ex.Message)
                 Return False
