@@ -36,9 +36,10 @@ Public Class ACTableMapping
             End If
         Next
 
-        If Not bUpdated AndAlso m_oColInfos.ContainsKey(sACColumnName.ToLower()) AndAlso m_oColInfos(sACColumnName.ToLower()).ACColName = "" Then
-            m_oColInfos(sACColumnName.ToLower()).ACColName = sACColumnName
-            m_oColInfos(sACColumnName.ToLower()).CscGlobalColumnID = nGlobalColumnID
+        Dim oUnassigned As ColInfo = Nothing
+        If Not bUpdated AndAlso m_oColInfos.TryGetValue(sACColumnName.ToLower(), oUnassigned) AndAlso oUnassigned.ACColName = "" Then
+            oUnassigned.ACColName = sACColumnName
+            oUnassigned.CscGlobalColumnID = nGlobalColumnID
             bUpdated = True
         End If
 
