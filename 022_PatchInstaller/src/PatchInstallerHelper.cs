@@ -649,8 +649,8 @@ namespace PatchInstaller
                 IsThinClient = false;   // temporarily leave Thinclient mode, for register readout
                 Dictionary<string, string> reg = returnRegistryArgs();
                 // int.Parse throws when the argument is not a number. Thin-client runs must pass
-                // /rqktmpatch.
-                int cmdKTMSP = int.Parse(cmdlineArgs["servicepack"]);
+                // /rqktmpatch. A language pack has no /servicepack, which counts as 0.
+                int cmdKTMSP = int.Parse(cmdlineArgs.ContainsKey("servicepack") ? cmdlineArgs["servicepack"] : "0");
                 int cmdKTMP = int.Parse(cmdlineArgs["rqktmpatch"]);
                 bool okSP = cmdKTMSP <= int.Parse(reg["servicepack"]);
                 bool okP = cmdKTMP <= int.Parse(reg["patch"]);

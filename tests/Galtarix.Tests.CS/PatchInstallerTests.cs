@@ -127,5 +127,14 @@ public class PatchInstallerTests : IDisposable
         Assert.Contains("has been successfully installed.", output);
         Assert.Contains("CONFLICT FOUND: " + Path.Combine(web, "a.merge.log"), output);
         Assert.DoesNotContain("b.merge.log", output);
+
+        // A language pack takes no /servicepack.
+        File.WriteAllText(Path.Combine(m_Folder, "lp.msp"), "patch");
+        output = RunPatchInstaller("/mspfile lp.msp /productname T /ktversion 4.0 /OEM KTM Thin Client Server /upgradetype LP /language fr /rqktmpatch 3",
+            new[] { @"SOFTWARE\Galtarix\Transformation", "ProductName", PatchInstallerHelper.DefaultTitle },
+            new[] { @"SOFTWARE\Galtarix\Transformation", "WebServerVersion", "4.0" },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "WebServerInstallPath", web },
+            new[] { @"SOFTWARE\Galtarix\Transformation\4.0", "Patch", "3" });
+        Assert.Contains("has been successfully installed.", output);
     }
 }
