@@ -656,13 +656,13 @@ Public Class dlgSetupLogin
         strOldValue = ReadRegisterServer("ServiceLanguage")
 
         strNewValue = CType(m_InstalledLanguages(cboLanguages.SelectedIndex), LanguageItem).LanguageId
-        ' An empty stored language always counts as a change, including when the default entry
-        ' (empty id) is selected.
+        ' An empty stored language counts as a change unless the default entry (empty id) is
+        ' selected.
         If strOldValue.Length > 0 Then
             If strOldValue <> strNewValue Then
                 bKBLSettingsChanged = True
             End If
-        Else
+        ElseIf strNewValue.Length > 0 Then
             bKBLSettingsChanged = True
         End If
 

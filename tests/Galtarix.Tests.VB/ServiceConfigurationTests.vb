@@ -157,6 +157,9 @@ Public Class ServiceConfigurationTests
             Assert.Equal("scanner", Registry.LocalMachine.OpenSubKey(ServerKey).GetValue("Username"))
 
             Dialog.txtUsernameAC.Text = "scanner"
+            ' The default language, once applied, is stored as an empty id and is no unsaved change.
+            Dialog.cboLanguages.SelectedIndex = 0
+            Dialog.btnApply.PerformClick()
             Texts = CloseMessageBoxes(Sub() Dialog.btnCancel.PerformClick())
             Assert.Empty(Texts)
             Assert.True(Dialog.IsDisposed OrElse Not Dialog.Visible)
