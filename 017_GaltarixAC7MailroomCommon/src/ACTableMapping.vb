@@ -64,8 +64,8 @@ Public Class ACTableMapping
 
     ''' <summary>
     ''' Each entry is "captureName" and a global column ID joined by CSSDelimiter214, and entries
-    ''' are separated by CSSDelimiter211. Every entry must contain the inner delimiter, or reading
-    ''' index 1 throws.
+    ''' are separated by CSSDelimiter211. Empty entries, as in an empty mapping, are skipped; every
+    ''' other entry must contain the inner delimiter, or reading index 1 throws.
     ''' </summary>
     Public Sub InitTableMappingForRuntime(ByVal sCSSTableMapping As String, _
                                           ByVal oGlobalColumns As Galtarix.Cascade.Project.CscGlobalColumns)
@@ -76,7 +76,7 @@ Public Class ACTableMapping
         m_oColInfos = New DiagnosticSortedList(Of String, ColInfo)
 
         Dim aColMappings() As String
-        aColMappings = sCSSTableMapping.Split(ACBatchMapping.CSSDelimiter211)
+        aColMappings = sCSSTableMapping.Split(New Char() {ACBatchMapping.CSSDelimiter211}, StringSplitOptions.RemoveEmptyEntries)
         Dim sColMapping As String
         Dim oColInfo As ColInfo
 
