@@ -205,10 +205,11 @@ Public Class ACIndexZone
         For i = 0 To m_GroupMemZones.Count - 1
           oThisZone = m_GroupMemZones.Item(i)
           ' The best confidence starts at 0 and the test is strict, so members at 0 or -1 are
-          ' never picked and ties keep the earlier member.
+          ' never picked and ties keep the earlier member. The group takes the member's marked
+          ' value.
           If (oThisZone.Confidence > nThisConfidence) Then
             nThisConfidence = oThisZone.Confidence
-            sValue = oThisZone.GetValue()
+            sValue = oThisZone.TrueValue
           End If
         Next i
 

@@ -40,9 +40,12 @@ Public Class CaptureTests
                              </IndexFieldDefinitions>
                              <FormTypes><FormType Name="InvoiceForm"><IndexZones>
                                  <IndexZone IndexFieldDefinitionName="Paid" RecognitionProfileName="Checkbox" PageNumber="1" ZoneLeft="1" ZoneTop="1" ZoneWidth="9" ZoneHeight="9">
-                                     <OmrIndexZone OverrideThreshold="1" Threshold="70" OverrideValue="0"/>
+                                     <OmrIndexZone OverrideThreshold="1" Threshold="70" OverrideValue="1" FalseValue="No" TrueValue="Yes"/>
                                  </IndexZone>
                                  <IndexZone IndexFieldDefinitionName="Number" RecognitionProfileName="Zonal" PageNumber="1" ZoneLeft="1" ZoneTop="20" ZoneWidth="90" ZoneHeight="9"/>
+                                 <IndexZone IndexFieldDefinitionName="Paid" RecognitionProfileName="Checkbox" PageNumber="1" ZoneLeft="1" ZoneTop="1" ZoneWidth="9" ZoneHeight="9">
+                                     <GroupIndexZone ForceDisplay="0" ConcatChar="" MinSet="1" MaxSet="1" Algorithm="0"/>
+                                 </IndexZone>
                              </IndexZones></FormType></FormTypes>
                              <DocumentClassCustomStorageStrings/>
                          </DocumentClass></DocumentClasses>
@@ -117,6 +120,11 @@ Public Class CaptureTests
             Assert.Equal(96, oOmrZone.GetConfidence(0.85))
             Assert.Equal(5, oOmrZone.GetConfidence(0.4))
             Assert.Equal(0, New ACIndexZone(oZones(2), oSetup).GetConfidence(0.85))
+            ' A PickBest group takes the value of its most confident member.
+            Dim oGroup As New ACIndexZone(oZones(3), oSetup)
+            oGroup.AddGroupMemZone(oOmrZone)
+            oOmrZone.SetBlackness(0.85)
+            Assert.Equal("Yes", oGroup.GetValue())
         End Using
     End Sub
 
@@ -182,6 +190,9 @@ Public Class CaptureTests
         oRuntime.InitTableMappingForRuntime("Qty" & D214 & "3" & D211 & "Price" & D214 & "7" & D211 & "Gone" & D214 & "9", oColumns)
         Assert.Equal("Price", oRuntime.GetColumnByExtractionColumnName("UnitPrice").ACColName)
         Assert.Equal(2, oRuntime.GetColumnCount())
+        ' A table that maps no column.
+        oRuntime.InitTableMappingForRuntime("", oColumns)
+        Assert.Equal(0, oRuntime.GetColumnCount())
         Dim sError As String = ""
         Assert.Null([Global].LoadProject(Path.Combine(ServerPath, "None.fpr"), sError))
         Assert.NotEqual("", sError)
