@@ -89,7 +89,7 @@ Public Class dlgZoneRecogProfile
         If CtlZoneRecogProfile.GetContextID = 1231 Then
             Dim path As String = System.Environment.GetEnvironmentVariable("CommonProgramFiles")
             Dim sHelpFile As String = path & "\Galtarix\Glory34\OCR_Glory.chm"
-            HtmlHelp(0, sHelpFile & Chr(0), HH_DISPLAY_TOPIC, 0)
+            HtmlHelp(0, sHelpFile & Chr(0), HH_DISPLAY_TOPIC, IntPtr.Zero)
         ElseIf CtlZoneRecogProfile.GetContextID = 1227 Then
             Dim path As String = System.Environment.GetEnvironmentVariable("CommonProgramFiles")
             Dim sHelpFile As String = path & "\Galtarix\iDRS114\OCR_iDRS.chm"
@@ -260,7 +260,7 @@ Public Class dlgZoneRecogProfile
     ''' <summary>
     ''' ANSI entry point; a caller handle of 0 leaves the help window without an owner.
     ''' </summary>
-    Private Declare Function HtmlHelp Lib "hhctrl.ocx" Alias "HtmlHelpA" (ByVal hwndCaller As Integer, ByVal pszFile As String, ByVal uCommand As Integer, ByVal dwData As Long) As Integer
+    Private Declare Function HtmlHelp Lib "hhctrl.ocx" Alias "HtmlHelpA" (ByVal hwndCaller As Integer, ByVal pszFile As String, ByVal uCommand As Integer, ByVal dwData As IntPtr) As Integer
 
     'Command sent to API
     Private Const HH_DISPLAY_TOPIC As Long = &H0
