@@ -524,6 +524,9 @@ Public Class frmMain
                 Me.Text = String.Format(My.Resources.frmMain_lng.CaptionMinimized_Polling, stbMain.Panels.Item("Time").Text)
             End If
         Catch ex As System.ServiceModel.CommunicationObjectFaultedException
+            ' The next batch connects to the scheduler anew, so polling goes on.
+            EnableTimer()
+            m_nNextPoll = m_nInterval
             Exit Sub
         Catch ex As Exception
             Throw
