@@ -43,12 +43,12 @@ Partial Public Class ctlZrProfileFR
             optNumeric.Value = "Alphanumeric"
         End If
 
-        ' The recognizer and the language list are built only on the first Init. Later calls
-        ' keep the current language checks and do not reread TextLanguage.
+        ' The recognizer is built only on the first Init. The language checks are read from
+        ' each profile's TextLanguage.
         If m_Recognizer Is Nothing Then
             m_Recognizer = CType(m_Profile.CreateRecognizer, MpsZoneRecognizerFR)
-            InitLanguages()
         End If
+        InitLanguages()
 
         chkNormal.Checked = m_Profile.TTNormal
         chkTypewriter.Checked = m_Profile.TTTypewriter
